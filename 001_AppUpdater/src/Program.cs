@@ -32,7 +32,7 @@ namespace AppUpdater
 
                     foreach (string path in Files)
                     {
-                        NewFile = AppDomain.CurrentDomain.BaseDirectory + "Update\\Unzip\\" + Path.GetFileName(path);
+                        NewFile = Path.Combine(UpdateFolder, Path.GetFileName(path));
                         CopyPath = AppDomain.CurrentDomain.BaseDirectory + Path.GetFileName(path);
 
                         Console.WriteLine("Copying " + Path.GetFileName(path) + "...");

@@ -1,0 +1,36 @@
+Imports System.Diagnostics
+
+Public Class AppUpdaterTests
+
+    Private Shared Function RunUpdater(dir As String) As String
+        Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppUpdater.exe")
+        File.Copy(exe, Path.Combine(dir, "AppUpdater.exe"), True)
+        Dim psi As New ProcessStartInfo("mono", "AppUpdater.exe") With {
+            .WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = Process.Start(psi)
+            Dim output = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub CopiesTheUnpackedUpdateOverTheProgramFolder()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        ' The updater builds its paths with backslashes: on Linux that is one folder named "Update\Unzip".
+        Dim unzip = Directory.CreateDirectory(Path.Combine(dir, "Update\Unzip")).FullName
+        File.WriteAllText(Path.Combine(unzip, "SYMETRO.dat"), "new")
+        File.WriteAllText(Path.Combine(dir, "SYMETRO.dat"), "old")
+        Dim output = RunUpdater(dir)
+        Assert.Contains("Copying SYMETRO.dat", output)
+        Assert.Equal("new", File.ReadAllText(Path.Combine(dir, "SYMETRO.dat")))
+    End Sub
+
+    <Fact>
+    Public Sub SaysPathNotFoundWithoutAnUpdate()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim output = RunUpdater(dir)
+        Assert.Contains("Update\Unzip path not found.", output)
+    End Sub
+
+End Class
