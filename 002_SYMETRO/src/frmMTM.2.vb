@@ -330,12 +330,12 @@ Partial Public Class frmMTM
             ' True only for the first record, so that record's trader code is reused for all later
             ' ones.
             If Idx Mod 72 = 0 Then
-                TraderCode = GetTrimmedStr(text.Encoding.UTF8.GetString(ReplyArr, Idx - 9, 7))
+                TraderCode = GetTrimmedStr(System.Text.Encoding.UTF8.GetString(ReplyArr, Idx - 9, 7))
             End If
 
             DataRow("TraderCode") = TraderCode
             DataRow("GroupId") = "Group" & Format(GetNumber(ReplyArr, Idx + 12, 4), "00")
-            DataRow("ClientCode") = GetZTString(text.Encoding.UTF8.GetString(ReplyArr, Idx + 16, 12))
+            DataRow("ClientCode") = GetZTString(System.Text.Encoding.UTF8.GetString(ReplyArr, Idx + 16, 12))
             DataRow("ClientType") = tClientType
             DataRow("Product") = GetProductName(GetProductIdfromSeriesId(GetNumber(ReplyArr, Idx + 0, 4)))
             ' Buy quantity is at +8 and sell quantity at +4; keep that order.

@@ -32,7 +32,7 @@ Partial Public Class frmMTM
     Friend WithEvents MainGrid_Expiry As FarPoint.Win.Spread.FpSpread
     Friend WithEvents MainGrid_Expiry_Sheet1 As FarPoint.Win.Spread.SheetView
     Friend WithEvents btnDaily As Button
-    Friend WithEvents Timer1 As Timer
+    Friend WithEvents Timer1 As Windows.Forms.Timer
     Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
     Friend WithEvents MnuMark As ToolStripMenuItem
     Friend WithEvents MnuExpToxlswithHD As ToolStripMenuItem

@@ -9,7 +9,6 @@ Imports FarPoint.Win.Spread
 Partial Public Class frmMarketwatch
     Inherits System.Windows.Forms.Form
 
-    Dim tmpDataView As DataView
 
     Private Sub frmMarketwatch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim tmpColumn As New DataColumn
@@ -570,11 +569,11 @@ Partial Public Class frmMarketwatch
     End Function
 
     Private Sub MainGrid_CellClick(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.CellClickEventArgs) Handles MainGrid.CellClick
-        ALOStartTime = Now
+        Start.ALOStartTime = Now
     End Sub
 
     Private Sub MainGrid_CellDoubleClick(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.CellClickEventArgs) Handles MainGrid.CellDoubleClick
-        ALOStartTime = Now
+        Start.ALOStartTime = Now
         Call OpenBBO()
     End Sub
 

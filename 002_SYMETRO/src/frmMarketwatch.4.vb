@@ -2,8 +2,6 @@ Partial Public Class frmMarketwatch
     Inherits System.Windows.Forms.Form
 
     '*****SeriesIdArr Declaration  First Layer - Array of SeriesId, 2nd Layer - Array of Cell Color, 3rd Layer - Back or Fore
-    Private SeriesIdArr(,,) As Object               'Modi-01
-    Private LastSeriesIdArr As Integer              'Modi-01
     Enum cMainGrid
         ContractType
         ContractCode

@@ -398,7 +398,7 @@ Partial Public Class frmOrder
             ipOrdQty.Value = MWArr(tmpMWIdx).BuyQty
             ipOrdPrice.Value = MWArr(tmpMWIdx).BuyPrice / SeriesArr(tmpMWIdx).PriceDenom
         End If
-        ipOrdQty.Focus(True)
+        ipOrdQty.Focus()
     End Sub
 
 End Class
