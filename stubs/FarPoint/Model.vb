@@ -306,12 +306,6 @@ Namespace FarPoint.Win.Spread.Model
         End Function
     End Class
 
-    Public Class GroupInfo
-        Public Property BackColor As Color
-        Public Property IndentColor As Color
-        Public Property ForeColor As Color
-    End Class
-
 End Namespace
 
 Namespace FarPoint.Win.Spread.CellType

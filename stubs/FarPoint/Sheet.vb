@@ -20,6 +20,11 @@ Namespace FarPoint.Win.Spread
         Public Property VisualStyles As FarPoint.Win.VisualStyles
     End Class
 
+    Public Class GroupInfo
+        Public Property BackColor As Color
+        Public Property IndentColor As Color
+    End Class
+
     Public Class GroupBarInfo
         Public Property Visible As Boolean
         Public Property BackColor As Color
