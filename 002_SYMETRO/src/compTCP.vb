@@ -5,7 +5,8 @@ Imports System.Convert
 ''' <summary>
 ''' Manages TCP connection and data transfer.
 ''' </summary>
-Public Class TCPConn
+Public Class compTCP
+    Inherits System.ComponentModel.Component
     ''' <summary>
     ''' Holds the last error that occurred with the network socket.
     ''' </summary>
@@ -15,7 +16,7 @@ Public Class TCPConn
     ''' </summary>
     Private WithEvents RecQueue As New CirQueue(5000)
     Private tcpSock As Socket
-    Private WithEvents sockTimer As Timer
+    Private WithEvents sockTimer As System.Timers.Timer
 
     Public Sub New()
         ' create default tcp streaming socket
@@ -30,10 +31,10 @@ Public Class TCPConn
         tcpSock.ReceiveTimeout = 500
         ' Allows binding to an address that is still held by an earlier connection.
         tcpSock.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
-        sockTimer = New Timer()
+        sockTimer = New System.Timers.Timer()
         ' Polling stays off until Connect succeeds.
         sockTimer.Stop()
-        sockTimer.Interval = 500
+        sockTimer.Interval = 50
 
     End Sub
 
@@ -127,8 +128,8 @@ Public Class TCPConn
     ''' <param name="RetArr">Array of Byte values representing received data.</param>
     ''' <returns>Integer value indicating number of bytes received.</returns>
     Public Function ReceiveData(ByRef RetArr() As Byte) As Integer
-        ' The buffer holds 1001 bytes, so a poll reads at most 1001 bytes and the rest waits for
-        ' later ticks.
+        ' The buffer holds 1001 bytes, so a call reads at most 1001 bytes; the tick calls again
+        ' for the rest.
         Dim bByteArray(1000) As Byte
 
         ' halt processing incoming data
@@ -159,18 +160,68 @@ Public Class TCPConn
         sockTimer.Start()
     End Function
 
-    Private Sub sockTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sockTimer.Tick
+    Private Sub sockTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sockTimer.Elapsed
 
         Dim nRead As Integer
         Dim bRead() As Byte = Nothing
-        nRead = ReceiveData(bRead)
-        ' Zero and negative results are dropped, so poll errors never reach the queue.
-        If nRead > 0 Then
-            RecQueue.CQ_Append(bRead, nRead)
-        End If
+        Dim NoBytes As Integer
+        ' Each tick drains the socket, so a tick's bytes reach the queue together.
+        SyncLock RecLock
+            Do
+                nRead = ReceiveData(bRead)
+                ' Zero and negative results are dropped, so poll errors never reach the queue.
+                If nRead > 0 Then
+                    RecQueue.CQ_Append(bRead, nRead)
+                    NoBytes += nRead
+                End If
+            Loop While nRead > 0
+        End SyncLock
+        ' Raised on every tick while bytes wait, so a busy reader is called again.
+        If RecvFlag And RecQueue.CQ_Length > 0 Then RaiseEvent OnDataArrival(NoBytes, RecQueue.CQ_Length)
     End Sub
 
     Private Sub RecQueue_Err_CQ_Full() Handles RecQueue.Err_CQ_Full
+    End Sub
+
+    Public SocketName As String = "NoName"
+    Private RecvFlag As Boolean = True
+    Private RecLock As New Object
+
+    ''' <summary>
+    ''' Raised from the poll timer's thread while received bytes wait: NoBytes is what this poll
+    ''' read, QLen what the queue holds.
+    ''' </summary>
+    Public Event OnDataArrival(ByVal NoBytes As Integer, ByVal QLen As Integer)
+
+    ''' <summary>
+    ''' Hands over the queued bytes (all when MaxBytes is 0) in an array of their exact size;
+    ''' returns 0 and leaves RetArr as it was when none wait.
+    ''' </summary>
+    Public Function FetchData(ByRef RetArr() As Byte, ByVal MaxBytes As Integer) As Integer
+        SyncLock RecLock
+            Dim QLen As Integer = RecQueue.CQ_Length
+            If MaxBytes > 0 And MaxBytes < QLen Then QLen = MaxBytes
+            If QLen = 0 Then Return 0
+            RetArr = RecQueue.CQ_Fetch(QLen, False)
+            Return QLen
+        End SyncLock
+    End Function
+
+    Public Sub StartReceive()
+        RecvFlag = True
+    End Sub
+
+    Public Sub StopReceive()
+        RecvFlag = False
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            sockTimer.Stop()
+            sockTimer.Dispose()
+            tcpSock.Close()
+        End If
+        MyBase.Dispose(disposing)
     End Sub
 
 End Class
