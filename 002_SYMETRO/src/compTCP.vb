@@ -128,9 +128,8 @@ Public Class compTCP
     ''' <param name="RetArr">Array of Byte values representing received data.</param>
     ''' <returns>Integer value indicating number of bytes received.</returns>
     Public Function ReceiveData(ByRef RetArr() As Byte) As Integer
-        ' The buffer holds 1001 bytes, so a call reads at most 1001 bytes; the tick calls again
-        ' for the rest.
-        Dim bByteArray(1000) As Byte
+        ' The buffer holds at least 1001 bytes, more when more wait, so one poll reads them all.
+        Dim bByteArray(Math.Max(BytesAvaliable, 1000)) As Byte
 
         ' halt processing incoming data
         sockTimer.Stop()
@@ -160,24 +159,15 @@ Public Class compTCP
         sockTimer.Start()
     End Function
 
-    Private Sub sockTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sockTimer.Elapsed
+    Private Sub sockTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim nRead As Integer
         Dim bRead() As Byte = Nothing
-        Dim NoBytes As Integer
-        ' Each tick drains the socket, so a tick's bytes reach the queue together.
-        SyncLock RecLock
-            Do
-                nRead = ReceiveData(bRead)
-                ' Zero and negative results are dropped, so poll errors never reach the queue.
-                If nRead > 0 Then
-                    RecQueue.CQ_Append(bRead, nRead)
-                    NoBytes += nRead
-                End If
-            Loop While nRead > 0
-        End SyncLock
-        ' Raised on every tick while bytes wait, so a busy reader is called again.
-        If RecvFlag And RecQueue.CQ_Length > 0 Then RaiseEvent OnDataArrival(NoBytes, RecQueue.CQ_Length)
+        nRead = ReceiveData(bRead)
+        ' Zero and negative results are dropped, so poll errors never reach the queue.
+        If nRead > 0 Then
+            RecQueue.CQ_Append(bRead, nRead)
+        End If
     End Sub
 
     Private Sub RecQueue_Err_CQ_Full() Handles RecQueue.Err_CQ_Full
@@ -192,6 +182,20 @@ Public Class compTCP
     ''' read, QLen what the queue holds.
     ''' </summary>
     Public Event OnDataArrival(ByVal NoBytes As Integer, ByVal QLen As Integer)
+
+    ''' <summary>
+    ''' The timer runs on pool threads: one poll at a time, then the event, raised on every tick
+    ''' while bytes wait so that a busy reader is called again.
+    ''' </summary>
+    Private Sub sockTimer_Elapsed(ByVal sender As Object, ByVal e As EventArgs) Handles sockTimer.Elapsed
+        Dim QLen As Integer
+        SyncLock RecLock
+            QLen = RecQueue.CQ_Length
+            sockTimer_Tick(sender, e)
+            QLen = RecQueue.CQ_Length - QLen
+        End SyncLock
+        If RecvFlag And RecQueue.CQ_Length > 0 Then RaiseEvent OnDataArrival(QLen, RecQueue.CQ_Length)
+    End Sub
 
     ''' <summary>
     ''' Hands over the queued bytes (all when MaxBytes is 0) in an array of their exact size;
