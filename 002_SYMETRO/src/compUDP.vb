@@ -24,7 +24,6 @@ Public Class compUDP
             For Each Port As Integer In New Integer() {ConnPort, ConnPort_S, ConnPort_T}
                 If Port > 0 Then
                     Dim Sock As New System.Net.Sockets.Socket(System.Net.Sockets.AddressFamily.InterNetwork, System.Net.Sockets.SocketType.Dgram, System.Net.Sockets.ProtocolType.Udp)
-                    Sock.SetSocketOption(System.Net.Sockets.SocketOptionLevel.Socket, System.Net.Sockets.SocketOptionName.ReuseAddress, True)
                     Sock.Bind(New System.Net.IPEndPoint(System.Net.IPAddress.Parse(ConnIP), Port))
                     UdpSocks.Add(Sock)
                 End If

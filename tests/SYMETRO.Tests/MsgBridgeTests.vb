@@ -2,6 +2,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading
 
+<Collection("Init")>
 Public Class MsgBridgeTests
 
     Private Shared Function Packet(MsgType As Integer, Size As Integer) As Byte()
