@@ -5,7 +5,8 @@ Imports System.Convert
 ''' <summary>
 ''' Manages TCP connection and data transfer.
 ''' </summary>
-Public Class TCPConn
+Public Class compTCP
+    Inherits System.ComponentModel.Component
     ''' <summary>
     ''' Holds the last error that occurred with the network socket.
     ''' </summary>
@@ -15,7 +16,7 @@ Public Class TCPConn
     ''' </summary>
     Private WithEvents RecQueue As New CirQueue(5000)
     Private tcpSock As Socket
-    Private WithEvents sockTimer As Timer
+    Private WithEvents sockTimer As System.Timers.Timer
 
     Public Sub New()
         ' create default tcp streaming socket
@@ -30,10 +31,10 @@ Public Class TCPConn
         tcpSock.ReceiveTimeout = 500
         ' Allows binding to an address that is still held by an earlier connection.
         tcpSock.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
-        sockTimer = New Timer()
+        sockTimer = New System.Timers.Timer()
         ' Polling stays off until Connect succeeds.
         sockTimer.Stop()
-        sockTimer.Interval = 500
+        sockTimer.Interval = 50
 
     End Sub
 
@@ -127,9 +128,8 @@ Public Class TCPConn
     ''' <param name="RetArr">Array of Byte values representing received data.</param>
     ''' <returns>Integer value indicating number of bytes received.</returns>
     Public Function ReceiveData(ByRef RetArr() As Byte) As Integer
-        ' The buffer holds 1001 bytes, so a poll reads at most 1001 bytes and the rest waits for
-        ' later ticks.
-        Dim bByteArray(1000) As Byte
+        ' The buffer holds at least 1001 bytes, more when more wait, so one poll reads them all.
+        Dim bByteArray(Math.Max(BytesAvaliable, 1000)) As Byte
 
         ' halt processing incoming data
         sockTimer.Stop()
@@ -159,7 +159,7 @@ Public Class TCPConn
         sockTimer.Start()
     End Function
 
-    Private Sub sockTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sockTimer.Tick
+    Private Sub sockTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim nRead As Integer
         Dim bRead() As Byte = Nothing
@@ -171,6 +171,61 @@ Public Class TCPConn
     End Sub
 
     Private Sub RecQueue_Err_CQ_Full() Handles RecQueue.Err_CQ_Full
+    End Sub
+
+    Public SocketName As String = "NoName"
+    Private RecvFlag As Boolean = True
+    Private RecLock As New Object
+
+    ''' <summary>
+    ''' Raised from the poll timer's thread while received bytes wait: NoBytes is what this poll
+    ''' read, QLen what the queue holds.
+    ''' </summary>
+    Public Event OnDataArrival(ByVal NoBytes As Integer, ByVal QLen As Integer)
+
+    ''' <summary>
+    ''' The timer runs on pool threads: one poll at a time, then the event, raised on every tick
+    ''' while bytes wait so that a busy reader is called again.
+    ''' </summary>
+    Private Sub sockTimer_Elapsed(ByVal sender As Object, ByVal e As EventArgs) Handles sockTimer.Elapsed
+        Dim QLen As Integer
+        SyncLock RecLock
+            QLen = RecQueue.CQ_Length
+            sockTimer_Tick(sender, e)
+            QLen = RecQueue.CQ_Length - QLen
+        End SyncLock
+        If RecvFlag And RecQueue.CQ_Length > 0 Then RaiseEvent OnDataArrival(QLen, RecQueue.CQ_Length)
+    End Sub
+
+    ''' <summary>
+    ''' Hands over the queued bytes (all when MaxBytes is 0) in an array of their exact size;
+    ''' returns 0 and leaves RetArr as it was when none wait.
+    ''' </summary>
+    Public Function FetchData(ByRef RetArr() As Byte, ByVal MaxBytes As Integer) As Integer
+        SyncLock RecLock
+            Dim QLen As Integer = RecQueue.CQ_Length
+            If MaxBytes > 0 And MaxBytes < QLen Then QLen = MaxBytes
+            If QLen = 0 Then Return 0
+            RetArr = RecQueue.CQ_Fetch(QLen, False)
+            Return QLen
+        End SyncLock
+    End Function
+
+    Public Sub StartReceive()
+        RecvFlag = True
+    End Sub
+
+    Public Sub StopReceive()
+        RecvFlag = False
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            sockTimer.Stop()
+            sockTimer.Dispose()
+            tcpSock.Close()
+        End If
+        MyBase.Dispose(disposing)
     End Sub
 
 End Class
