@@ -20,9 +20,16 @@ Partial Module Utility
 
     ''' <summary>
     ''' The spread order database (Data.SELDAREX beside the program); ConnStr takes its path.
+    ''' Made on first use: Mono has no OleDb.
     ''' </summary>
     Public Const ConnStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source={0}"
-    Public Cn As New OleDbConnection(String.Format(ConnStr, Application.StartupPath & "\Data.SELDAREX"))
+    Private CnObj As OleDbConnection
+    Public ReadOnly Property Cn() As OleDbConnection
+        Get
+            If CnObj Is Nothing Then CnObj = New OleDbConnection(String.Format(ConnStr, Application.StartupPath & "\Data.SELDAREX"))
+            Return CnObj
+        End Get
+    End Property
     ''' <summary>
     ''' True on the first session of a new database: BeginSession then only stamps the day.
     ''' </summary>
