@@ -635,7 +635,8 @@ Namespace FarPoint.Win.Spread
                     Dim r = row(0), rowObj = s.Rows.Find(r)
                     Dim alt = s.AlternatingRows(g.VisibleRows.IndexOf(r) Mod s.AlternatingRows.Count)
                     If s.IsGroupRow(r) Then
-                        Dim rect As New Rectangle(g.DataLeft, row(1), g.Width - g.DataLeft, row(2))
+                        Dim right = If(g.Cols.Count = 0, g.Width, g.Cols.Last()(1) + g.Cols.Last()(2))
+                        Dim rect As New Rectangle(g.DataLeft, row(1), right - g.DataLeft, row(2))
                         Dim back = First(If(s.GroupInfos.Count > 0, s.GroupInfos(0).BackColor, Color.Empty), SystemColors.Control)
                         Using b As New SolidBrush(back)
                             gr.FillRectangle(b, rect)
@@ -648,17 +649,17 @@ Namespace FarPoint.Win.Spread
                         Dim c = col(0)
                         Dim rect As New Rectangle(col(1), row(1), col(2), row(2))
                         Dim st = s.CellStyle(r, c)
-                        Dim selected = s.OperationMode <> OperationMode.ReadOnly AndAlso
+                        Dim selected = s.OperationMode <> OperationMode.ReadOnly AndAlso s.SelectionStyle <> SelectionStyles.None AndAlso
                             (s.Models.Selection.IsSelected(r, c) OrElse
                              ((s.OperationMode = OperationMode.SingleSelect OrElse s.OperationMode = OperationMode.RowMode) AndAlso r = s.ActiveRowIndex))
-                        Dim useColors = selected AndAlso (s.SelectionStyle = SelectionStyles.SelectionColors OrElse s.SelectionStyle = SelectionStyles.Both OrElse SelectionRenderer Is Nothing)
+                        Dim useColors = selected AndAlso (s.SelectionStyle <> SelectionStyles.SelectionRenderer OrElse SelectionRenderer Is Nothing)
                         Dim back = First(If(st Is Nothing, Color.Empty, st.BackColor), If(rowObj Is Nothing, Color.Empty, rowObj.BackColor), alt.BackColor, defBack)
                         Dim fore = First(If(st Is Nothing, Color.Empty, st.ForeColor), If(rowObj Is Nothing, Color.Empty, rowObj.ForeColor), alt.ForeColor, defFore)
                         If useColors Then back = First(s.SelectionBackColor, SystemColors.Highlight) : fore = SystemColors.HighlightText
                         Using b As New SolidBrush(back)
                             gr.FillRectangle(b, rect)
                         End Using
-                        If selected AndAlso Not useColors AndAlso SelectionRenderer IsNot Nothing Then SelectionRenderer.PaintSelection(gr, rect.X, rect.Y, rect.Width, rect.Height)
+                        If selected AndAlso s.SelectionStyle <> SelectionStyles.SelectionColors AndAlso SelectionRenderer IsNot Nothing Then SelectionRenderer.PaintSelection(gr, rect.X, rect.Y, rect.Width, rect.Height)
                         gr.DrawRectangle(linePen, rect.X, rect.Y, rect.Width - 1, rect.Height - 1)
                         Dim kind = s.CellTypeOf(c)
                         Dim v = s.Cells(r, c).Value
