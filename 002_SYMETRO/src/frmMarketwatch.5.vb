@@ -38,6 +38,20 @@ Partial Public Class frmMarketwatch
         Return cc
     End Function
 
+    ''' <summary>
+    ''' Setting of a column that has none yet: white on black, and the bid, offer and last price
+    ''' coloured green or red on a rise or fall from their last value.
+    ''' </summary>
+    Friend Shared Function DefColorStr(ByVal Col As Init.eMWColumn) As String
+        Dim Same As String = "255,255,255,0,0,0"
+        If Col.ColName = "BuyPrice" Or Col.ColName = "SellPrice" Or Col.ColName = "LastTrdPrice" Then
+            Same &= "," & CLUModes(1) & "," & CLUBases(0) & ",255,255,255,0,128,0,255,255,255,192,0,0"
+        Else
+            Same &= "," & CLUModes(0) & "," & CLUBases(0) & "," & Same & "," & Same
+        End If
+        Return Same & "," & Col.ColWidth & "," & IIf(Col.ColVisible, "1", "0")
+    End Function
+
     Friend Shared Function RGBColor(ByVal a() As String, ByVal i As Integer) As Color
         Return Color.FromArgb(CInt(Val(a(i))), CInt(Val(a(i + 1))), CInt(Val(a(i + 2))))
     End Function
