@@ -159,6 +159,8 @@ Public Class frmExport
     Private Sub WritePdf(ByVal FileName As String, ByVal Title As String, ByVal Heads() As String, ByVal Rows As List(Of String()))
         If GlobalFontSettings.FontResolver Is Nothing Then GlobalFontSettings.FontResolver = New ExportFontResolver
         Dim Doc As New PdfDocument
+        ' Pages written with compressed streams did not render in Ghostscript here; uncompressed ones do.
+        Doc.Options.NoCompression = True
         Dim TitleFont As New XFont("Arial", 10, XFontStyleEx.Bold)
         Dim HeadFont As New XFont("Arial", 7, XFontStyleEx.Bold)
         Dim CellFont As New XFont("Arial", 7, XFontStyleEx.Regular)

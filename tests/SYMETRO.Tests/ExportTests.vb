@@ -15,7 +15,8 @@ Public Class ExportTests
         Cols.Rows.Add(True, "Contract Code")
         Cols.Rows.Add(True, "Buy Price")
         Dim Frm As New frmExport
-        Frm.ExpGrid.Sheets(0).DataSource = Cols
+        Dim ExpGrid As Object = Frm.Controls.Find("ExpGrid", True)(0)
+        ExpGrid.Sheets(0).DataSource = Cols
         Frm.tmpPassTbl = Data
         Frm.PassEntryName = "Market Watch"
         Return Frm
