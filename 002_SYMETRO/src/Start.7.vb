@@ -137,7 +137,7 @@ Partial Public Class Start
     Public Sub UpdateBBOWnd(ByVal SeriesId As Integer)
         For Each BBOWnd As Form In Application.OpenForms
             If TypeOf BBOWnd Is frmMWBBO AndAlso DirectCast(BBOWnd, frmMWBBO).SeriesId = SeriesId Then
-                CallByName(BBOWnd, "QueryMWBBO_New", CallType.Method)
+                DirectCast(BBOWnd, frmMWBBO).QueryMWBBO_New()
             End If
         Next
     End Sub

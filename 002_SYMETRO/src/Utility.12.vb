@@ -107,9 +107,8 @@ Partial Module Utility
     End Sub
 
     ''' <summary>
-    ''' Writes MWConfig.xml with the exchange's default market watch, every column shown at its
-    ''' default width. A column's setting is "fore R,G,B,back R,G,B,width,visible"; SEL_COLUMNS
-    ''' lists "name:visible" in display order.
+    ''' Writes MWConfig.xml with the exchange's default market watch, every column shown with its
+    ''' default width and colours; SEL_COLUMNS lists "name:visible" in display order.
     ''' </summary>
     Public Function CreateIsDefXMLFile()
         Dim objMW As New MWClass
@@ -127,7 +126,7 @@ Partial Module Utility
         objMW.IS_DEFAULT = "Y"
         objMW.BLANK_LINE_PRODUCT = "N"
         For I As Integer = 0 To UBound(MWColArr)
-            objMW.SetVal(MWColArr(I).ColName, "255,255,255,0,0,0," & MWColArr(I).ColWidth & "," & IIf(MWColArr(I).ColVisible, "1", "0"))
+            objMW.SetVal(MWColArr(I).ColName, frmMarketwatch.DefColorStr(MWColArr(I)))
             SelCols.Add(MWColArr(I).ColName & ":" & IIf(MWColArr(I).ColVisible, "1", "0"))
         Next
         objMW.SEL_COLUMNS = String.Join(",", SelCols)
