@@ -1,0 +1,219 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+Imports System.Threading.Tasks
+Imports System.Windows.Forms
+
+''' <summary>
+''' Order entry, order modification, change password and log off, each through its form against a
+''' socket that plays the server.
+''' </summary>
+<Collection("Init")>
+Public Class OrderFormsTests
+
+    Private Const Key As Byte = &H5B
+
+    ''' <summary>Connects NIML_MsgBridge to a local listener and hands over the session key.</summary>
+    Private Shared Function Connect(ByRef Listener As TcpListener) As NetworkStream
+        Listener = New TcpListener(IPAddress.Loopback, 0)
+        Listener.Start()
+        Init.NIML_MsgBridge = New MsgBridge()
+        Init.NIML_MsgBridge.FirstPacketFlag = False
+        Assert.True(Init.NIML_MsgBridge.ConnectTCP("127.0.0.1", CType(Listener.LocalEndpoint, IPEndPoint).Port))
+        Dim Stream = Listener.AcceptTcpClient().GetStream()
+        Dim KeyPkt(Init.RepPacketSize - 1) As Byte
+        KeyPkt(3) = 1
+        KeyPkt(9) = 5
+        KeyPkt(17) = Key Xor CByte(1)
+        Stream.Write(KeyPkt, 0, KeyPkt.Length)
+        Dim Deadline = Now.AddSeconds(10)
+        While Not Init.NIML_MsgBridge.FirstPacketFlag And Now < Deadline
+            Thread.Sleep(20)
+        End While
+        Return Stream
+    End Function
+
+    ''' <summary>Reads one request, answers it with Reply and returns the request decrypted.</summary>
+    Private Shared Function Serve(Stream As NetworkStream, Reply As Byte()) As Task(Of Byte())
+        Return Task.Run(Function()
+                            Dim Req(299) As Byte, n = 0
+                            While n < 300
+                                n += Stream.Read(Req, n, 300 - n)
+                            End While
+                            For i = 0 To 299
+                                Req(i) = Req(i) Xor Key
+                            Next
+                            Stream.Write(Reply, 0, Reply.Length)
+                            Return Req
+                        End Function)
+    End Function
+
+    Private Shared Function Reply(MsgType As Integer, Text As String) As Byte()
+        Dim R(Init.RepPacketSize_New - 1) As Byte
+        Utility.GetInt2ByteArr(MsgType).CopyTo(R, 0)
+        PutText(R, 63, Text)
+        Return R
+    End Function
+
+    Private Shared Sub PutText(Arr As Byte(), Offset As Integer, Text As String)
+        System.Text.Encoding.ASCII.GetBytes(Text).CopyTo(Arr, Offset)
+    End Sub
+
+    Private Shared Function Str(Arr As Byte(), Offset As Integer, Len As Integer) As String
+        Return System.Text.Encoding.ASCII.GetString(Arr, Offset, Len).Trim()
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(f As Form, Name As String) As T
+        Return CType(f.Controls.Find(Name, True)(0), T)
+    End Function
+
+    Private Shared Sub SetUpSeries()
+        Init.PathStr = IO.Path.Combine(IO.Path.GetTempPath(), "symetro-orders-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Init.PathStr)
+        Init.SeriesArr = {New Init.tSeries With {.SeriesId = 101, .SeriesCode = "GOLD-FUT", .PriceDenom = 100}}
+        Init.MWArr = {New Init.tMW With {.SeriesId = 101, .SeriesCode = "GOLD-FUT", .BBOArr = New Init.tBBO(4) {}}}
+        If CLRM.dsCLRM.Tables.Count = 0 Then CLRM.CreateCLRMTables()
+    End Sub
+
+    Private Shared Function NewOrderForm() As frmOrder
+        Dim f As New frmOrder()
+        f.FillSeriesId = 101
+        f.FormType = "B"c
+        f.Show()
+        Ctl(Of ComboBox)(f, "cmbTranType").SelectedIndex = 0
+        Ctl(Of ComboBox)(f, "cmbRetention").SelectedIndex = 0
+        Ctl(Of ComboBox)(f, "cmbClientType").SelectedIndex = 1
+        Ctl(Of Control)(f, "ipClientCode").Text = "C1"
+        Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value = 5
+        Ctl(Of FarPoint.Win.Input.FpDouble)(f, "ipOrdPrice").Value = 12.5
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub BuyOrderGoesOutAsANewOrderAndIsBookedWhenAccepted()
+        SetUpSeries()
+        Dim Listener As TcpListener = Nothing
+        Dim Stream = Connect(Listener)
+        Dim f = NewOrderForm()
+        Dim R = Reply(2501, "Order Accepted")
+        PutText(R, 234, "ORD1")
+        R(267) = Asc("N")
+        Dim Srv = Serve(Stream, R)
+
+        Ctl(Of Button)(f, "btnLimit").PerformClick()
+
+        Dim Req = Srv.Result
+        Assert.Equal(2001, Utility.GetNumber(Req, 0, 4))
+        Assert.Equal(101, Utility.GetNumber(Req, 70, 4))
+        Assert.Equal(5, Utility.GetNumber(Req, 74, 4))
+        Assert.Equal(1250, Utility.GetNumber(Req, 78, 4))
+        Assert.Equal("C1", Str(Req, 86, 25))
+        Assert.Equal("GFD", Str(Req, 111, 3))
+        Assert.Equal("NLB", Str(Req, 114, 3))
+        Assert.Equal("Order Accepted", Ctl(Of Label)(f, "lblReplyText").Text.Trim())
+        Assert.Contains("|B|L|ORD1|GFD|C1|N|", IO.File.ReadAllText(IO.Path.Combine(Init.PathStr, "DL_PEND_ORD.dat")))
+        Assert.Equal(5, CInt(CLRM.dsCLRM.Tables("Orders").Rows.Find("ORD1")("PendOrdQty")))
+        f.Close()
+        Init.NIML_MsgBridge.DisConnectAll()
+        Listener.Stop()
+        Init.TheKey = 0
+    End Sub
+
+    <Fact>
+    Public Sub OrderWithZeroQuantityOrBlankClientCodeIsRefusedBeforeSending()
+        SetUpSeries()
+        Dim f = NewOrderForm()
+        Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value = 0
+        Ctl(Of Button)(f, "btnLimit").PerformClick()
+        Assert.Equal("Quantity should be greater than zero !", Ctl(Of Label)(f, "lblReplyText").Text)
+        Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value = 5
+        Ctl(Of Control)(f, "ipClientCode").Text = ""
+        Ctl(Of Button)(f, "btnLimit").PerformClick()
+        Assert.Equal("Client Code can not be blank !", Ctl(Of Label)(f, "lblReplyText").Text)
+        Assert.False(IO.File.Exists(IO.Path.Combine(Init.PathStr, "DL_PEND_ORD.dat")))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ModifySendsTheNewQuantityForTheActiveRowOfTheOrderBook()
+        SetUpSeries()
+        Dim Listener As TcpListener = Nothing
+        Dim Stream = Connect(Listener)
+        Dim Book As New frmPendingOrders()
+        Dim Sheet = Ctl(Of FarPoint.Win.Spread.FpSpread)(Book, "MainGrid").ActiveSheet
+        Sheet.ColumnCount = frmPendingOrders.cMainGrid.TotCols
+        Sheet.RowCount = 1
+        Dim Cells = New Dictionary(Of frmPendingOrders.cMainGrid, String) From {
+            {frmPendingOrders.cMainGrid.SeriesId, "101"}, {frmPendingOrders.cMainGrid.OrderId, "ORD7"},
+            {frmPendingOrders.cMainGrid.OrderTypeInit, "L"}, {frmPendingOrders.cMainGrid.BuySell, "Sell"},
+            {frmPendingOrders.cMainGrid.Client, "C1"}, {frmPendingOrders.cMainGrid.ClientType, "N"},
+            {frmPendingOrders.cMainGrid.Quantity, "5"}, {frmPendingOrders.cMainGrid.Price, "12.50"},
+            {frmPendingOrders.cMainGrid.Retention, "GFD"}}
+        For Each c In Cells
+            Sheet.Cells(0, c.Key).Text = c.Value
+        Next
+        Dim f As New frmOrderMod()
+        f.ModiFormRef = Book
+        f.Show()
+        Assert.Equal(5, CInt(Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value))
+        Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value = 8
+        Dim Srv = Serve(Stream, Reply(2502, "Order Modified"))
+
+        Ctl(Of Button)(f, "btnLimit").PerformClick()
+
+        Dim Req = Srv.Result
+        Assert.Equal(2002, Utility.GetNumber(Req, 0, 4))
+        Assert.Equal(8, Utility.GetNumber(Req, frmPendingOrders.eOrderModReq.OrdQty, 4))
+        Assert.Equal(1250, Utility.GetNumber(Req, frmPendingOrders.eOrderModReq.OrdPrice, 4))
+        Assert.Equal("ORD7", Str(Req, frmPendingOrders.eOrderModReq.OrderId, 25))
+        Assert.Equal("NSL", Str(Req, frmPendingOrders.eOrderModReq.ClientType, 3))
+        Assert.True(f.ConfFlag)
+        Init.NIML_MsgBridge.DisConnectAll()
+        Listener.Stop()
+        Init.TheKey = 0
+    End Sub
+
+    <Fact>
+    Public Sub ChangePasswordSendsOldAndNewAndKeepsTheNewOnSuccess()
+        Dim Listener As TcpListener = Nothing
+        Dim Stream = Connect(Listener)
+        Dim f As New frmChangePW()
+        f.MenuFlag = True
+        f.Show()
+        Ctl(Of TextBox)(f, "txtOldPW").Text = "old1"
+        Ctl(Of TextBox)(f, "txtNewPW").Text = "new2"
+        Ctl(Of TextBox)(f, "txtConfPW").Text = "new2"
+        Dim Srv = Serve(Stream, Reply(Init.eMsgType.TCP_NSE_CHANGE_PW_RESP, "Password Changed"))
+
+        Ctl(Of Button)(f, "OK").PerformClick()
+
+        Dim Req = Srv.Result
+        Assert.Equal(CInt(Init.eMsgType.TCP_SELDAREX_CHANGE_PW_REQ), Utility.GetNumber(Req, 0, 4))
+        Assert.Equal("old1", Str(Req, 70, 15))
+        Assert.Equal("new2", Str(Req, 85, 15))
+        Assert.Equal("new2", Init.PWStr)
+        Assert.False(f.Visible)
+        Init.NIML_MsgBridge.DisConnectAll()
+        Listener.Stop()
+        Init.TheKey = 0
+    End Sub
+
+    <Fact>
+    Public Sub LogOffClosesTheConnectionAndLeavesTheTraderLoggedOut()
+        Dim Listener As TcpListener = Nothing
+        Dim Stream = Connect(Listener)
+        Init.LogOnStatus = Init.eLogOnStatus.LOGGED_ON
+        Dim f As New frmLogOff()
+        f.Show()
+
+        Ctl(Of Button)(f, "btnLogOff").PerformClick()
+
+        Assert.Equal(Init.eLogOnStatus.LOGGED_OUT, Init.LogOnStatus)
+        Assert.Equal(Init.eConnStatus.NO_STATUS, Init.ConnStatus)
+        Assert.Equal(0, CInt(Init.TheKey))
+        Stream.ReadTimeout = 5000
+        Assert.Equal(0, Stream.Read(New Byte(0) {}, 0, 1))
+        Listener.Stop()
+    End Sub
+
+End Class
