@@ -106,11 +106,6 @@ Partial Public Class frmQR_Base
         '
         'BtnPrint
         '
-        Me.BtnPrint.FlatAppearance.BorderColor = System.Drawing.Color.SlateGray
-        Me.BtnPrint.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Silver
-        Me.BtnPrint.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.BtnPrint.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
-        Me.BtnPrint.ForeColor = System.Drawing.Color.WhiteSmoke
         Me.BtnPrint.Location = New System.Drawing.Point(9, 6)
         Me.BtnPrint.Name = "BtnPrint"
         Me.BtnPrint.Size = New System.Drawing.Size(64, 22)
@@ -119,14 +114,8 @@ Partial Public Class frmQR_Base
         '
         'btnClose
         '
-        Me.btnClose.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnClose.FlatAppearance.BorderColor = System.Drawing.Color.SlateGray
-        Me.btnClose.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Silver
-        Me.btnClose.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnClose.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
-        Me.btnClose.ForeColor = System.Drawing.Color.WhiteSmoke
         Me.btnClose.Location = New System.Drawing.Point(810, 6)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(70, 22)
@@ -135,13 +124,7 @@ Partial Public Class frmQR_Base
         '
         'btnQuery
         '
-        Me.btnQuery.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnQuery.FlatAppearance.BorderColor = System.Drawing.Color.SlateGray
-        Me.btnQuery.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Silver
-        Me.btnQuery.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnQuery.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
-        Me.btnQuery.ForeColor = System.Drawing.Color.WhiteSmoke
+        Me.btnQuery.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnQuery.Location = New System.Drawing.Point(734, 6)
         Me.btnQuery.Name = "btnQuery"
         Me.btnQuery.Size = New System.Drawing.Size(70, 23)

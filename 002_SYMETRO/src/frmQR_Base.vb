@@ -208,6 +208,10 @@ Partial Public Class frmQR_Base
     Public Function SetColor() As Boolean
         Panel3.BackColor = clsCustColor.ActionBar_BackColor
         For Each Btn As Button In New Button() {BtnPrint, btnQuery, btnClose}
+            Btn.FlatStyle = FlatStyle.Flat
+            Btn.FlatAppearance.BorderColor = Color.SlateGray
+            Btn.FlatAppearance.MouseOverBackColor = Color.Silver
+            Btn.Font = New Font("Arial", 9.0!, FontStyle.Bold)
             Btn.ForeColor = clsCustColor.ActionButton_ForeColor
             Btn.BackColor = clsCustColor.ActionButton_BackColor
         Next
