@@ -6,7 +6,7 @@ Imports FarPoint.Win.Spread
 ''' program holds (FillData) or asks the server (PacketRequestId, answered by PacketReplyId in the
 ''' old reply layout: status at 8, text at 12, row count at 68, rows from 72 in each packet).
 ''' </summary>
-Partial Public Class frmQR_Base
+Partial Public MustInherit Class frmQR_Base
     Inherits System.Windows.Forms.Form
 
     Public WithEvents UMSRouteObj As New UMSRoute
@@ -19,7 +19,7 @@ Partial Public Class frmQR_Base
     Protected RepFields() As String
     Dim ExitFlag As Boolean
 
-    Public Sub New()
+    Protected Sub New()
         InitializeComponent()
     End Sub
 
