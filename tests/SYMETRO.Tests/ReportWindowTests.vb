@@ -7,10 +7,10 @@ Imports System.Windows.Forms
 Public Class ReportWindowTests
 
     ''' <summary>Shows the window (its Shown runs the query) and returns its grid's sheet.</summary>
-    Private Shared Function ShownSheet(Frm As Form) As Object
+    Private Shared Function ShownSheet(Frm As Form) As FarPoint.Win.Spread.SheetView
         Frm.Show()
         Application.DoEvents()
-        Return Frm.Controls.Find("MainGrid", True)(0).Sheets(0)
+        Return CType(Frm.Controls.Find("MainGrid", True)(0), FarPoint.Win.Spread.FpSpread).Sheets(0)
     End Function
 
     <Fact>
