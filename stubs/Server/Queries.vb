@@ -1,0 +1,139 @@
+' Stand-in for the trading server, written for this project: the queries of the workstation's
+' windows (market watch query 2402, DC best prices 1452, positions 1461 and 3061, group trades
+' 1469, client list 1487, trader groups 1214 and 1215), answered from the data and today's trades.
+
+Public Module Queries
+
+    Public Sub Send(ByVal S As Session, ByVal D As ServerData, ByVal ReqId As Integer, ByVal Req() As Byte)
+        Dim Off As Integer = Init.cSendArrOffset
+        Dim Member As String = S.Trader.MemberCode
+        Dim Trader As String = S.Trader.Code
+        Dim ReplyId As Integer = If(ReqId = 3061, 3561, ReqId + 100)
+        Dim Recs As New List(Of Byte())
+        Dim Packets As List(Of Byte())
+        Select Case ReqId
+            Case 2402
+                Dim C As Contract = D.FindContract(GetBE(Req, Off, 4))
+                Dim R() As Byte = NewReply(ReplyId, Req, If(C Is Nothing, 1, 0), If(C Is Nothing, "Invalid Contract", ""))
+                If C IsNot Nothing Then
+                    PutBE(R, 68, C.LTP, 4)
+                    PutBE(R, 72, C.LTQ, 4)
+                    PutBE(R, 76, If(C.NoOfTrades > 0, C.High, C.BasePrice), 4)
+                    PutTime(R, 80, If(C.NoOfTrades > 0, C.LastTradeTime, Today))
+                    PutBE(R, 88, If(C.NoOfTrades > 0, C.Low, C.BasePrice), 4)
+                    PutTime(R, 92, If(C.NoOfTrades > 0, C.LastTradeTime, Today))
+                    PutBE(R, 100, If(C.LTP <> 0, C.LTP, C.ClosePrice), 4)
+                    PutBE(R, 104, C.ClosePrice, 4)
+                    PutBE(R, 108, C.BasePrice, 4)
+                    PutBE(R, 112, C.Depth, 4)
+                    PutBE(R, 116, C.DPRHigh, 4)
+                    PutBE(R, 120, C.DPRLow, 4)
+                    PutBE(R, 124, C.Prod.TickSize, 4)
+                    PutStr(R, 128, C.Prod.PQFact, 11)
+                    PutStr(R, 139, C.Prod.TradingUnit, 11)
+                End If
+                Packets = New List(Of Byte()) From {R}
+            Case 1452
+                Dim C As Contract = D.FindContract(GetBE(Req, Off, 4))
+                Dim R() As Byte = OldReply(ReplyId, Req, If(C Is Nothing, 1, 0), If(C Is Nothing, "Invalid Contract", ""), Member, Trader)
+                If C IsNot Nothing Then
+                    Dim Bids As List(Of Integer()) = Market.Depth(C, "B"), Offers As List(Of Integer()) = Market.Depth(C, "S")
+                    Dim Fld() As Long = {C.Id, C.LTP, C.LTQ, C.High, If(C.NoOfTrades > 0, C.Low, 99999999), C.OpenPrice, C.ClosePrice}
+                    For i As Integer = 0 To Fld.Length - 1
+                        PutBE(R, 68 + i * 4, Fld(i), 4)
+                    Next
+                    If Bids.Count > 0 Then PutBE(R, 100, Bids(0)(0), 4) : PutBE(R, 104, Bids(0)(1), 4)
+                    If Offers.Count > 0 Then PutBE(R, 108, Offers(0)(0), 4) : PutBE(R, 112, Offers(0)(1), 4)
+                    PutBE(R, 116, C.NoOfTrades, 4)
+                    PutBE(R, 120, C.TotVol, 4)
+                    PutBE(R, 124, C.TotVal Mod 10000000L, 4)
+                    PutBE(R, 128, C.TotVal \ 10000000L, 4)
+                    For i As Integer = 0 To 4
+                        If i < Bids.Count Then PutBE(R, 188 + i * 20, Bids(i)(0), 4) : PutBE(R, 192 + i * 20, Bids(i)(1), 4)
+                        If i < Offers.Count Then PutBE(R, 196 + i * 20, Offers(i)(0), 4) : PutBE(R, 200 + i * 20, Offers(i)(1), 4)
+                    Next
+                    PutBE(R, 288, Bids.Sum(Function(L) L(1)), 4)
+                    PutBE(R, 296, Offers.Sum(Function(L) L(1)), 4)
+                End If
+                S.Send(R)
+                Return
+            Case 1461, 3061
+                ' Group at +0 (FF FF FF FF for all), client type at +4, member at +5, client (NUL-padded) at +12.
+                Dim ClType As String = Chr(Req(Off + 4)).ToString.Trim
+                Dim ClCode As String = GetStr(Req, Off + 12, 12)
+                Dim Pos As List(Of Byte()) = Download.Positions(D, Member, ClType, ClCode)
+                If ReqId = 3061 Then
+                    Packets = Pack(NewReply(ReplyId, Req, 0, "Client wise Position"), Pos, 4, 230, 232)
+                Else
+                    For Each P As Byte() In Pos
+                        Dim R(27) As Byte
+                        Array.Copy(P, 30, R, 0, 4)
+                        Array.Copy(P, 66, R, 4, 4)
+                        Array.Copy(P, 42, R, 8, 4)
+                        PutBE(R, 12, D.Traders(Trader).Group, 4)
+                        PutStr(R, 16, GetStr(P, 0, 25), 12, 0)
+                        Recs.Add(R)
+                    Next
+                    Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 15, 68, 72, 70)
+                End If
+            Case 1469
+                For Each T As Trade In D.Trades
+                    For Each O As Order In New Order() {T.Buy, T.Sell}
+                        If O.MemberCode <> Member Then Continue For
+                        Dim R(75) As Byte
+                        PutBE(R, 0, D.Traders(O.TraderCode).Group, 4)
+                        PutBE(R, 4, T.Con.Id, 4)
+                        PutBE(R, 8, D.Trades.IndexOf(T) + 1, 4)
+                        PutBE(R, 12, T.Qty, 4)
+                        PutBE(R, 16, T.Price, 4)
+                        PutStr(R, 20, O.OrderId, 16)
+                        PutStr(R, 36, O.TraderCode, 7)
+                        PutTime(R, 43, T.Time)
+                        PutTime(R, 51, O.EntryTime)
+                        PutStr(R, 59, O.ClientCode, 12, 0)
+                        PutStr(R, 71, O.Side, 1)
+                        PutStr(R, 72, O.ClientType, 1)
+                        PutStr(R, 73, O.OrdType, 1)
+                        Recs.Add(R)
+                    Next
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 5, 68, 72, 70)
+            Case 1487
+                For Each C As Client In Download.MemberClients(D, Member)
+                    Dim R(11) As Byte
+                    PutStr(R, 0, C.Code, 12, 0)
+                    Recs.Add(R)
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 36, 68, 72, 70)
+            Case 1214
+                For Each T As Trader In D.Traders.Values
+                    If T.MemberCode <> Member Then Continue For
+                    Dim R(19) As Byte
+                    PutBE(R, 0, T.Group, 4)
+                    PutStr(R, 12, If(T.Admin, "Y", "N"), 1)
+                    PutStr(R, 13, T.Code, 7)
+                    Recs.Add(R)
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 21, 68, 72, 70)
+            Case Else
+                ' 1215: count at +0, then 12-byte entries {group 4, admin flag 1, trader 7}.
+                Dim Status As Integer = If(S.Trader.Admin, 0, 1)
+                If S.Trader.Admin Then
+                    For i As Integer = 0 To GetBE(Req, Off, 4) - 1
+                        Dim T As Trader = Nothing
+                        If D.Traders.TryGetValue(GetStr(Req, Off + 4 + i * 12 + 5, 7), T) AndAlso T.MemberCode = Member Then
+                            T.Group = GetBE(Req, Off + 4 + i * 12, 4)
+                            T.Admin = Req(Off + 4 + i * 12 + 4) = Asc("Y")
+                        End If
+                    Next
+                End If
+                S.Send(OldReply(ReplyId, Req, Status, If(Status = 0, "Trader Groups Updated", "Not a group administrator"), Member, Trader))
+                Return
+        End Select
+        For Each Pkt As Byte() In Packets
+            S.Send(Pkt)
+        Next
+        S.Send(EndOfQuery(ReplyId))
+    End Sub
+
+End Module
