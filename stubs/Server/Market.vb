@@ -47,7 +47,7 @@ Public Module Market
                 .Low = Math.Min(.Low, T.Price)
                 .NoOfTrades += 1
                 .TotVol += Qty
-                .TotVal += CLng(Qty) * T.Price * O.Con.Prod.Multiplier \ O.Con.Prod.PriceDenom
+                .TotVal += CLng(Qty) * T.Price * O.Con.Prod.Multiplier * 100 \ O.Con.Prod.PriceDenom
                 .LastTradeTime = T.Time
             End With
         End While

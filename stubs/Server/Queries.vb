@@ -1,6 +1,7 @@
 ' Stand-in for the trading server, written for this project: the queries of the workstation's
 ' windows (market watch query 2402, DC best prices 1452, positions 1461 and 3061, group trades
-' 1469, client list 1487, trader groups 1214 and 1215), answered from the data and today's trades.
+' 1469, client list 1487, trader groups 1214 and 1215, exchange calendar 1441, pending session
+' timings 1442), answered from the data and today's trades.
 
 Public Module Queries
 
@@ -63,7 +64,19 @@ Public Module Queries
                 Dim ClCode As String = GetStr(Req, Off + 12, 12)
                 Dim Pos As List(Of Byte()) = Download.Positions(D, Member, ClType, ClCode)
                 If ReqId = 3061 Then
-                    Packets = Pack(NewReply(ReplyId, Req, 0, "Client wise Position"), Pos, 4, 230, 232)
+                    ' eClientOpenPosReplyDet, 50 bytes: contract, total and today's sell, total and
+                    ' today's buy, client, client type, blocked quantity.
+                    For Each P As Byte() In Pos
+                        Dim R(49) As Byte
+                        Array.Copy(P, 30, R, 0, 4)
+                        Array.Copy(P, 66, R, 4, 4)
+                        Array.Copy(P, 78, R, 8, 4)
+                        Array.Copy(P, 42, R, 12, 4)
+                        Array.Copy(P, 54, R, 16, 4)
+                        Array.Copy(P, 0, R, 20, 26)
+                        Recs.Add(R)
+                    Next
+                    Packets = Pack(NewReply(ReplyId, Req, 0, "Client wise Position"), Recs, 9, 230, 232)
                 Else
                     For Each P As Byte() In Pos
                         Dim R(27) As Byte
@@ -105,6 +118,26 @@ Public Module Queries
                     Recs.Add(R)
                 Next
                 Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 36, 68, 72, 70)
+            Case 1441
+                For Each H As String() In D.Holidays
+                    Dim R(47) As Byte
+                    PutTime(R, 0, Date.ParseExact(H(0), "dd-MM-yyyy", Globalization.CultureInfo.InvariantCulture))
+                    PutStr(R, 8, H(1), 40)
+                    Recs.Add(R)
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 9, 68, 72, 70)
+            Case 1442
+                ' The sessions of today that have not ended yet.
+                For Each Ses As String() In D.SessionTimes
+                    Dim EndTime As Date = Today.Add(TimeSpan.Parse(Ses(2)))
+                    If EndTime < Now Then Continue For
+                    Dim R(19) As Byte
+                    PutBE(R, 0, CInt(Ses(0)), 4)
+                    PutTime(R, 4, Today.Add(TimeSpan.Parse(Ses(1))))
+                    PutTime(R, 12, EndTime)
+                    Recs.Add(R)
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 21, 68, 72, 70)
             Case 1214
                 For Each T As Trader In D.Traders.Values
                     If T.MemberCode <> Member Then Continue For

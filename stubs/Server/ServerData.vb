@@ -1,5 +1,5 @@
 ' Stand-in for the trading server, written for this project: its data (members, traders,
-' products, contracts, clients, news, resting orders), read from ServerData.xml, and the
+' products, contracts, clients, news, calendar, session timings, resting orders), read from ServerData.xml, and the
 ' market state that orders and trades change.
 
 Imports System.Xml.Linq
@@ -26,7 +26,7 @@ Public Class Contract
     Public Prod As Product
     Public Code, Name, ContractType, StartDate, ExpDate, Month, SMSide As String
     Public Delivery As Boolean
-    ' Market state: prices in price units, set by trades.
+    ' Market state: prices in price units, values in hundredths, set by trades.
     Public LTP, LTQ, High, Low, OpenPrice, NoOfTrades As Integer
     Public TotVol As Long, TotVal As Long
     Public LastTradeTime As Date
@@ -71,6 +71,9 @@ Public Class ServerData
     Public Contracts As New List(Of Contract)
     Public Clients As New List(Of Client)
     Public News As New List(Of NewsItem)
+    ' Exchange calendar {date dd-MM-yyyy, description} and today's sessions {id, HH:mm, HH:mm}.
+    Public Holidays As New List(Of String())
+    Public SessionTimes As New List(Of String())
     ' Every order the server has taken today: pending, stop-loss and returned.
     Public Orders As New List(Of Order)
     Public Trades As New List(Of Trade)
@@ -122,6 +125,12 @@ Public Class ServerData
         Next
         For Each E As XElement In Root.Elements("News")
             D.News.Add(New NewsItem With {.Id = Num(E, "Id"), .Priority = Num(E, "Priority"), .Text = Att(E, "Text")})
+        Next
+        For Each E As XElement In Root.Elements("Holiday")
+            D.Holidays.Add(New String() {Att(E, "Date"), Att(E, "Description")})
+        Next
+        For Each E As XElement In Root.Elements("SessionTiming")
+            D.SessionTimes.Add(New String() {Att(E, "Session"), Att(E, "Start"), Att(E, "End")})
         Next
         For Each E As XElement In Root.Elements("Order")
             Dim T As Trader = D.Traders(Att(E, "Trader"))
