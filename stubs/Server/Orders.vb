@@ -103,16 +103,12 @@ Public Module Orders
     End Sub
 
     ''' <summary>
-    ''' Tells the traders of each trade, triggers the stop-loss orders the new prices reach, returns
-    ''' the rest of a killed order and broadcasts the changed contracts.
+    ''' Triggers the stop-loss orders the new prices reach and tells their traders first, then the
+    ''' traders of each trade; returns the rest of a killed order and broadcasts the changed
+    ''' contracts.
     ''' </summary>
     Private Sub AfterOrder(ByVal D As ServerData, ByVal O As Order, ByVal Trades As List(Of Trade))
         Dim Fired As List(Of Order) = If(Trades.Count > 0, Market.TriggerStoploss(D, Trades), New List(Of Order))
-        For Each T As Trade In Trades
-            TradeMsg(T, T.Buy)
-            TradeMsg(T, T.Sell)
-            Broadcast.SendLastTrade(T)
-        Next
         For Each F As Order In Fired
             Dim Msg(Init.RepPacketSize_New - 1) As Byte
             PutBE(Msg, 0, 1600, 4)
@@ -121,6 +117,11 @@ Public Module Orders
             Dim Rec() As Byte = Download.OrderRec(F, F.Con.Delivery, False)
             Array.Copy(Rec, 0, Msg, 232, Rec.Length)
             Session.Notify(F.TraderCode, Msg)
+        Next
+        For Each T As Trade In Trades
+            TradeMsg(T, T.Buy)
+            TradeMsg(T, T.Sell)
+            Broadcast.SendLastTrade(T)
         Next
         For Each X As Order In New List(Of Order)(Fired) From {O}
             If X.ReasonId <> 0 Then
