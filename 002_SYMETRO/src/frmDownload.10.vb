@@ -17,6 +17,26 @@ Partial Public Class frmDownload
     End Sub
 
     ''' <summary>
+    ''' The server's 1605 naming the reply a step waits for ends that step's wait.
+    ''' </summary>
+    Private Sub UMSRouteObj_UMSArrived(ByVal UMSType As Integer) Handles UMSRouteObj.UMSArrived
+        Dim ReceivedArr() As Byte = UMSRouteObj.Fetch()
+        If UMSType = 1605 And GetNumber(ReceivedArr, 24, 4) = CurrReq Then ExitFlag = True
+    End Sub
+
+    ''' <summary>
+    ''' No BBO packet for a whole interval ends the BBO wait (DL_BBO restarts it on each packet).
+    ''' </summary>
+    Private Sub BBOTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BBOTimer.Tick
+        BBOTimer.Stop()
+        ExitFlag = True
+    End Sub
+
+    Private Sub btnContinue_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnContinue.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
     ''' Sends one master-list query (new header, no payload) and gathers its packets until the 1605
     ''' end message; returns the reply, or an empty array when it failed or held no data.
     ''' </summary>
