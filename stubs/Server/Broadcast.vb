@@ -24,7 +24,10 @@ Public Module Broadcast
     End Function
 
     Private Sub Send(ByVal Arr() As Byte, ByVal PortIdx As Integer)
-        If Ports(PortIdx) > 0 Then Udp.Send(Arr, Arr.Length, New IPEndPoint(Address, Ports(PortIdx)))
+        Try
+            If Ports(PortIdx) > 0 Then Udp.Send(Arr, Arr.Length, New IPEndPoint(Address, Ports(PortIdx)))
+        Catch ex As SocketException
+        End Try
     End Sub
 
     ''' <summary>

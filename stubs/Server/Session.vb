@@ -41,7 +41,11 @@ Public Class Session
                     MsgType = GetBE(Req, 0, 4)
                 End If
                 SyncLock Market.Lock
-                    Handle(MsgType, Req)
+                    Try
+                        Handle(MsgType, Req)
+                    Catch ex As Exception When Not TypeOf ex Is SocketException
+                        Console.WriteLine("Request " & MsgType & " failed: " & ex.Message)
+                    End Try
                 End SyncLock
             End While
         Catch ex As Exception When TypeOf ex Is SocketException Or TypeOf ex Is ObjectDisposedException
