@@ -374,7 +374,7 @@ Partial Public Class frmMTM
     End Sub
 
 
-    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Ends the receive loops by setting ExitFlag.
         ExitFlag = True
     End Sub
@@ -402,8 +402,8 @@ Partial Public Class frmMTM
             Utility.UpdateFBStatus(lblReplyImage, lblReplyText, Init.eFBStatus.eFBStatus_Warning, "Get Group Trades Query Sent, Waiting for Reply !")
             ExitFlag = False
             Dim FirstPacket As Boolean = False
-            ' This loop neither starts Timer1 nor checks the reply length; it ends only when
-            ' ExitFlag is set outside it.
+            ' The loop does not check the reply length; it ends when Timer1 ticks and sets ExitFlag.
+            Timer1.Start()
             While Not ExitFlag
                 If Me.Tag.GetType.IsArray Then
                     RecByteArr = CType(Me.Tag, Byte())
@@ -420,6 +420,7 @@ Partial Public Class frmMTM
                 End If
                 Application.DoEvents()
             End While
+            Timer1.Stop()
 
             RecByteArr_Stage_3 = Init.SocketRcvArr
             FirstPacket = IIf(RecByteArr_Stage_3.Length = 0, False, True)

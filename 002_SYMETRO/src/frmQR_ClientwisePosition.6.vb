@@ -161,7 +161,7 @@ Partial Public Class frmQR_ClientwisePosition
     ''' <summary>
     ''' Square off the active row at the best price.
     ''' </summary>
-    Private Sub SquareOffOrderToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SquareOffOrderToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SquareOffOrderToolStripMenuItem.Click
         Dim ActRow As Integer = MainGrid.Sheets(0).ActiveRowIndex
         If ActRow = -1 Then Exit Sub
         SquareOffOrder(ActRow, True)

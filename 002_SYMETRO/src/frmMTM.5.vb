@@ -1,0 +1,63 @@
+Partial Public Class frmMTM
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Builds the day's table (cMainGrid order, filled from the group trades) and the integrated
+    ''' one (cMainGrid_Expiry order, the server's positions merged with the day's trades).
+    ''' </summary>
+    Private Sub frmMTM_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Utility.setFormPosition(Me)
+        SetColor()
+
+        For Each ColName As String In [Enum].GetNames(GetType(cMainGrid))
+            If ColName <> "TotCols" Then tmpTable_DGT.Columns.Add(ColName, MTMColType(ColName))
+        Next
+        For Each ColName As String In [Enum].GetNames(GetType(cMainGrid_Expiry))
+            If ColName <> "TotCols" Then tmpTable_Exp.Columns.Add(ColName, MTMColType(ColName))
+        Next
+
+        tmpDataView = New DataView(tmpTable_DGT)
+        tmpDataView.Sort = "GroupId,ClientType,ClientCode,Product,SeriesId"
+        MainGrid.Sheets(0).DataSource = tmpDataView
+        MainGrid.Sheets(0).SetColumnAllowAutoSort(-1, True)
+        ConfMainGrid()
+
+        LastCol = 0
+        Utility.UpdateFBStatus(lblReplyImage, lblReplyText, Init.eFBStatus.eFBStatus_Warning, "Getting Net Position, Please Wait !")
+    End Sub
+
+    ''' <summary>
+    ''' Codes and names are text, quantities whole numbers, amounts and prices Double.
+    ''' </summary>
+    Private Shared Function MTMColType(ByVal ColName As String) As Type
+        Select Case ColName
+            Case "TraderCode", "ClientCode", "Product", "Series", "ClientType", "GroupId"
+                Return GetType(String)
+            Case "BuyQty", "SellQty", "NetQty", "PBuyQty", "PSellQty", "TDBuyQty", "TDSellQty", "SeriesId"
+                Return GetType(Integer)
+            Case Else
+                Return GetType(Double)
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' The day's net position from the group trades (1469), then the integrated net position from
+    ''' the server's positions (1461) beside it.
+    ''' </summary>
+    Private Sub frmMTM_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        Me.Refresh()
+        DownloadGroupTrade()
+        ConfMainGrid()
+        If Not Me.Visible Then Exit Sub
+        FillMainGrid_Expiry()
+        SplitContainer1.Panel2Collapsed = False
+    End Sub
+
+    Private Sub frmMTM_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Ends a reply wait still running.
+        ExitFlag = True
+        Timer1.Stop()
+        Utility.getFormPosition(Me)
+    End Sub
+
+End Class
