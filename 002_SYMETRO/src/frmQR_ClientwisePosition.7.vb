@@ -166,34 +166,38 @@ Partial Public Class frmQR_ClientwisePosition
         End If
     End Sub
 
-    ''' <summary>
-    ''' Typing looks up the active column: text columns by prefix, others by their text; a key that
-    ''' finds nothing is dropped from lblSearch.
-    ''' </summary>
     Private Sub MainGrid_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles MainGrid.KeyPress
+        SearchKey(MainGrid, tmpTable, lblSearch, e.KeyChar)
+    End Sub
+
+    ''' <summary>
+    ''' Typing looks up the active column of a grid bound to Tbl: text columns by prefix, others by
+    ''' their text; a key that finds nothing is dropped from lblSearch.
+    ''' </summary>
+    Friend Shared Sub SearchKey(ByVal Grid As FpSpread, ByVal Tbl As DataTable, ByVal lblSearch As Label, ByVal KeyChar As Char)
         Dim RowIdx, ColIdx As Integer
         Dim FindRow() As DataRow
-        Dim Col As Integer = MainGrid.Sheets(0).ActiveColumnIndex
-        Dim ColName As String = tmpTable.Columns(Col).ColumnName
+        Dim Col As Integer = Grid.Sheets(0).ActiveColumnIndex
+        Dim ColName As String = Tbl.Columns(Col).ColumnName
         Dim LastText As String = lblSearch.Text
 
-        If e.KeyChar = ChrW(8) Then
+        If KeyChar = ChrW(8) Then
             If lblSearch.Text.Length = 0 Then Exit Sub
             lblSearch.Text = Strings.Left(lblSearch.Text, lblSearch.Text.Length - 1)
         Else
-            lblSearch.Text &= e.KeyChar
+            lblSearch.Text &= KeyChar
         End If
 
         RowIdx = -1
-        If tmpTable.Columns(ColName).DataType Is GetType(String) Then
-            FindRow = tmpTable.Select(ColName & " LIKE '" & lblSearch.Text.Replace("'", "''") & "*' ", ColName & " Asc")
-            If FindRow.Length > 0 Then MainGrid.Search(0, FindRow(0).Item(ColName), False, True, False, False, 0, Col, MainGrid.Sheets(0).RowCount, Col, RowIdx, ColIdx)
+        If Tbl.Columns(ColName).DataType Is GetType(String) Then
+            FindRow = Tbl.Select(ColName & " LIKE '" & lblSearch.Text.Replace("'", "''") & "*' ", ColName & " Asc")
+            If FindRow.Length > 0 Then Grid.Search(0, FindRow(0).Item(ColName), False, True, False, False, 0, Col, Grid.Sheets(0).RowCount, Col, RowIdx, ColIdx)
         Else
-            MainGrid.Search(0, lblSearch.Text, False, False, False, True, 0, Col, MainGrid.Sheets(0).RowCount, Col, RowIdx, ColIdx)
+            Grid.Search(0, lblSearch.Text, False, False, False, True, 0, Col, Grid.Sheets(0).RowCount, Col, RowIdx, ColIdx)
         End If
         If RowIdx <> -1 Then
-            MainGrid.Sheets(0).ActiveRowIndex = RowIdx
-        ElseIf e.KeyChar <> ChrW(8) Then
+            Grid.Sheets(0).ActiveRowIndex = RowIdx
+        ElseIf KeyChar <> ChrW(8) Then
             lblSearch.Text = LastText
         End If
     End Sub
