@@ -211,15 +211,15 @@ nextNode:
     End Function
 
     Private Sub MnuMark_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuMark.Click
-
+        ExportGroups(sender)
     End Sub
 
     Private Sub ExportToXmlToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExportToXmlToolStripMenuItem.Click
-
+        ExportGroups(sender)
     End Sub
 
     Private Sub MnuExpToxlswithHD_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuExpToxlswithHD.Click
-
+        ExportGroups(sender)
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
