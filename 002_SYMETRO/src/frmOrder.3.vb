@@ -124,36 +124,41 @@ Partial Public Class frmOrder
         OrdTime = Mid(Utility.GetTimeStr(System.Text.Encoding.UTF8.GetString(ReplyArr, eOrderReply.TimeStamp, eOrderReply.TimeStamp_Len), False), 12, 8)
         RRFlag = Chr(ReplyArr(eOrderReply.RRFlag))
 
-        If SLFlag Then
-            tmpRow = dsCLRM.Tables("Orders_SL").NewRow()
-            tmpRow.Item("TriggerPrice") = CDec(ipProtPrice.Value)
-            tmpRow.Item("NoofDays") = Days
-        Else
-            tmpRow = dsCLRM.Tables("Orders").NewRow()
-            tmpRow.Item("OrdRetentionDays") = Days
+        ' As in the download, only orders of clients that CLRM knows go into its tables.
+        If CLRM.IsValidClientCode(ClientCd, ClientType) Then
+            tmpRow = dsCLRM.Tables(IIf(SLFlag, "Orders_SL", "Orders")).NewRow()
+            If SLFlag Then
+                tmpRow.Item("TriggerPrice") = CDec(ipProtPrice.Value)
+                tmpRow.Item("NoofDays") = Days
+            Else
+                tmpRow.Item("OrdRetentionDays") = Days
+            End If
+            tmpRow.Item("ContractId") = FillSeriesId
+            tmpRow.Item("OrgOrdQty") = Qty
+            tmpRow.Item("PendOrdQty") = Qty
+            tmpRow.Item("OrdPrice") = CDec(ipOrdPrice.Value)
+            tmpRow.Item("BSFlag") = FormType
+            tmpRow.Item("OrdType") = OrdType
+            tmpRow.Item("OrderId") = OrderId
+            tmpRow.Item("OrdRetention") = cmbRetention.Text.Trim
+            tmpRow.Item("ClientCd") = ClientCd
+            tmpRow.Item("ClientType") = ClientType
+            tmpRow.Item("RRFlag") = RRFlag
+            tmpRow.Table.Rows.Add(tmpRow)
+            tmpRow.Table.AcceptChanges()
+            If SLFlag Then
+                CLRM.UpdateOrder_SLQty(ClientCd, ClientType, FillSeriesId, Qty)
+            Else
+                CLRM.UpdateOrderQty(ClientCd, ClientType, FillSeriesId, Qty)
+            End If
         End If
-        tmpRow.Item("ContractId") = FillSeriesId
-        tmpRow.Item("OrgOrdQty") = Qty
-        tmpRow.Item("PendOrdQty") = Qty
-        tmpRow.Item("OrdPrice") = CDec(ipOrdPrice.Value)
-        tmpRow.Item("BSFlag") = FormType
-        tmpRow.Item("OrdType") = OrdType
-        tmpRow.Item("OrderId") = OrderId
-        tmpRow.Item("OrdRetention") = cmbRetention.Text.Trim
-        tmpRow.Item("ClientCd") = ClientCd
-        tmpRow.Item("ClientType") = ClientType
-        tmpRow.Item("RRFlag") = RRFlag
-        tmpRow.Table.Rows.Add(tmpRow)
-        tmpRow.Table.AcceptChanges()
 
         If SLFlag Then
-            CLRM.UpdateOrder_SLQty(ClientCd, ClientType, FillSeriesId, Qty)
             FinLine = FillSeriesId & "|" & Qty & "|" & Qty & "|" & CInt(Math.Round(CDec(ipOrdPrice.Value) * PriceDenom)) & "|" _
                 & CInt(Math.Round(CDec(ipProtPrice.Value) * PriceDenom)) & "|" & cmbRetention.Text.Trim & "|" & Days & "|" & OrdType & "|" _
                 & FormType & "|" & ClientType & "|" & OrderId & "|" & ClientCd & "|" & OrdTime & vbNewLine
             My.Computer.FileSystem.WriteAllText(PathStr & "\DL_PEND_SL_ORD.dat", FinLine, True)
         Else
-            CLRM.UpdateOrderQty(ClientCd, ClientType, FillSeriesId, Qty)
             FinLine = FillSeriesId & "|" & Qty & "|" & Qty & "|" & CInt(Math.Round(CDec(ipOrdPrice.Value) * PriceDenom)) & "|" _
                 & Days & "|" & FormType & "|" & OrdType & "|" & OrderId & "|" & cmbRetention.Text.Trim & "|" & ClientCd & "|" _
                 & ClientType & "|" & RRFlag & "|" & OrdTime & vbNewLine

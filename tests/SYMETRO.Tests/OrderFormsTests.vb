@@ -13,8 +13,17 @@ Public Class OrderFormsTests
 
     Private Const Key As Byte = &H5B
 
-    ''' <summary>Connects NIML_MsgBridge to a local listener and hands over the session key.</summary>
+    ''' <summary>The program's own Start window (My.Forms.Start), whose Load makes its queues.</summary>
+    Private Shared Function MainWindow() As Start
+        Dim Forms = GetType(Start).Assembly.GetType("SYMETRO.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Return CType(Forms.GetType().GetProperty("Start").GetValue(Forms), Start)
+    End Function
+
+    ''' <summary>
+    ''' Shows Start, then connects NIML_MsgBridge to a local listener and hands over the session key.
+    ''' </summary>
     Private Shared Function Connect(ByRef Listener As TcpListener) As NetworkStream
+        MainWindow().Show()
         Listener = New TcpListener(IPAddress.Loopback, 0)
         Listener.Start()
         Init.NIML_MsgBridge = New MsgBridge()
@@ -51,7 +60,7 @@ Public Class OrderFormsTests
     Private Shared Function Reply(MsgType As Integer, Text As String) As Byte()
         Dim R(Init.RepPacketSize_New - 1) As Byte
         Utility.GetInt2ByteArr(MsgType).CopyTo(R, 0)
-        PutText(R, 63, Text)
+        PutText(R, 63, Text.PadRight(150))
         Return R
     End Function
 
@@ -73,6 +82,15 @@ Public Class OrderFormsTests
         Init.SeriesArr = {New Init.tSeries With {.SeriesId = 101, .SeriesCode = "GOLD-FUT", .PriceDenom = 100}}
         Init.MWArr = {New Init.tMW With {.SeriesId = 101, .SeriesCode = "GOLD-FUT", .BBOArr = New Init.tBBO(4) {}}}
         If CLRM.dsCLRM.Tables.Count = 0 Then CLRM.CreateCLRMTables()
+        ' The contract and the client as the download leaves them in CLRM.
+        Dim Tbl = CLRM.dsCLRM.Tables("Contracts")
+        If Tbl.Select("ContractId=101").Length = 0 Then
+            Dim Row = Tbl.NewRow() : Row("ContractId") = 101 : Tbl.Rows.Add(Row)
+        End If
+        Tbl = CLRM.dsCLRM.Tables("ClientLevelMargin")
+        If Tbl.Select("ClientCode='C1' AND ClientType='N'").Length = 0 Then
+            Dim Row = Tbl.NewRow() : Row("ClientCode") = "C1" : Row("ClientType") = "N" : Tbl.Rows.Add(Row)
+        End If
     End Sub
 
     Private Shared Function NewOrderForm() As frmOrder
@@ -175,6 +193,7 @@ Public Class OrderFormsTests
 
     <Fact>
     Public Sub ChangePasswordSendsOldAndNewAndKeepsTheNewOnSuccess()
+        SetUpSeries()
         Dim Listener As TcpListener = Nothing
         Dim Stream = Connect(Listener)
         Dim f As New frmChangePW()
@@ -200,6 +219,7 @@ Public Class OrderFormsTests
 
     <Fact>
     Public Sub LogOffClosesTheConnectionAndLeavesTheTraderLoggedOut()
+        SetUpSeries()
         Dim Listener As TcpListener = Nothing
         Dim Stream = Connect(Listener)
         Init.LogOnStatus = Init.eLogOnStatus.LOGGED_ON
