@@ -279,7 +279,7 @@ Partial Public Class frmDownload
                 drOrd.Item("OrgOrdQty") = GetNumber(ReplyArr, iStart + frmPendingOrders.ePendOrdReplyDet.OrgOrdQty, 4)
                 drOrd.Item("PendOrdQty") = GetNumber(ReplyArr, iStart + frmPendingOrders.ePendOrdReplyDet.PendOrdQty, 4)
                 drOrd.Item("OrdPrice") = GetNumberBoth(ReplyArr, iStart + frmPendingOrders.ePendOrdReplyDet.OrdPrice, 4) / SeriesArr(FindSeriesArrIndex(drOrd.Item("ContractId"))).PriceDenom
-                drOrd.Item("TimeStamp_Exp") = GetTimeStr(Encoding.UTF8.GetString(ReplyArr, iStart + frmPendingOrders.ePendOrdReplyDet.TimeStamp_Exp, 8), False)
+                drOrd.Item("TimeStamp_Exp") = Date.ParseExact(GetTimeStr(Encoding.UTF8.GetString(ReplyArr, iStart + frmPendingOrders.ePendOrdReplyDet.TimeStamp_Exp, 8), False), "dd-MM-yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
                 drOrd.Item("BSFlag") = Chr(ReplyArr(iStart + frmPendingOrders.ePendOrdReplyDet.BSFlag))
                 drOrd.Item("OrdType") = Chr(ReplyArr(iStart + frmPendingOrders.ePendOrdReplyDet.OrdType))
                 drOrd.Item("OrderId") = Encoding.UTF8.GetString(ReplyArr, iStart + frmPendingOrders.ePendOrdReplyDet.OrderId, 25).Trim
@@ -288,7 +288,7 @@ Partial Public Class frmDownload
                 drOrd.Item("ClientCd") = sClient
                 drOrd.Item("ClientType") = sClientType
                 drOrd.Item("RRFlag") = Chr(ReplyArr(iStart + frmPendingOrders.ePendOrdReplyDet.RRFlag))
-                drOrd.Item("TimeStamp") = GetTimeStr(Encoding.UTF8.GetString(ReplyArr, iStart + frmPendingOrders.ePendOrdReplyDet.TimeStamp_Ent, 8), False)
+                drOrd.Item("TimeStamp") = Date.ParseExact(GetTimeStr(Encoding.UTF8.GetString(ReplyArr, iStart + frmPendingOrders.ePendOrdReplyDet.TimeStamp_Ent, 8), False), "dd-MM-yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
                 dtPendOrd.Rows.Add(drOrd)
             End If
         Next

@@ -69,7 +69,7 @@ Public Module Download
                 Next
                 PerPacket = 11
             Case 3085
-                Recs = Positions(D, Member, "", "")
+                Recs = Positions(D, Member, "", "", False)
                 PerPacket = 4
             Case 3001, 3009, 5001
                 For Each O As Order In D.Orders.FindAll(Function(X) X.MemberCode = Member And X.PendQty > 0 And X.ReasonId = 0 And X.Con.Delivery = (ReqId = 5001) And X.Stoploss = (ReqId = 3009))
@@ -273,14 +273,14 @@ Public Module Download
     End Function
 
     ''' <summary>
-    ''' Client-wise positions of the member's clients from today's trades, as eCOPReplyDet (114
-    ''' bytes); values are in hundredths.
+    ''' Client-wise positions of the member's clients in the delivery (or the other) contracts from
+    ''' today's trades, as eCOPReplyDet (114 bytes); values are in hundredths.
     ''' </summary>
-    Public Function Positions(ByVal D As ServerData, ByVal Member As String, ByVal ClientType As String, ByVal ClientCode As String) As List(Of Byte())
+    Public Function Positions(ByVal D As ServerData, ByVal Member As String, ByVal ClientType As String, ByVal ClientCode As String, ByVal Delivery As Boolean) As List(Of Byte())
         Dim Recs As New List(Of Byte())
         For Each Cl As Client In MemberClients(D, Member)
             If (ClientType <> "" And Cl.ClientType <> ClientType) Or (ClientCode <> "" And Cl.Code <> ClientCode) Then Continue For
-            For Each C As Contract In D.Contracts
+            For Each C As Contract In D.Contracts.FindAll(Function(X) X.Delivery = Delivery)
                 Dim BQ As Integer = 0, SQ As Integer = 0, BV As Long = 0, SV As Long = 0
                 For Each T As Trade In D.Trades.FindAll(Function(X) X.Con Is C)
                     Dim Val As Long = CLng(T.Qty) * T.Price * C.Prod.Multiplier * 100 \ C.Prod.PriceDenom

@@ -1,5 +1,5 @@
 ' Stand-in for the trading server, written for this project: the queries of the workstation's
-' windows (market watch query 2402, DC best prices 1452, positions 1461 and 3061, group trades
+' windows (market watch query 2402, DC best prices 1452, positions 1461, 3061 and 5061, group trades
 ' 1469, client list 1487, trader groups 1214 and 1215, exchange calendar 1441, pending session
 ' timings 1442), answered from the data and today's trades.
 
@@ -9,7 +9,7 @@ Public Module Queries
         Dim Off As Integer = Init.cSendArrOffset
         Dim Member As String = S.Trader.MemberCode
         Dim Trader As String = S.Trader.Code
-        Dim ReplyId As Integer = If(ReqId = 3061, 3561, ReqId + 100)
+        Dim ReplyId As Integer = If(ReqId = 3061 Or ReqId = 5061, ReqId + 500, ReqId + 100)
         Dim Recs As New List(Of Byte())
         Dim Packets As List(Of Byte())
         Select Case ReqId
@@ -58,12 +58,12 @@ Public Module Queries
                 End If
                 S.Send(R)
                 Return
-            Case 1461, 3061
+            Case 1461, 3061, 5061
                 ' Group at +0 (FF FF FF FF for all), client type at +4, member at +5, client (NUL-padded) at +12.
                 Dim ClType As String = Chr(Req(Off + 4)).ToString.Trim
                 Dim ClCode As String = GetStr(Req, Off + 12, 12)
-                Dim Pos As List(Of Byte()) = Download.Positions(D, Member, ClType, ClCode)
-                If ReqId = 3061 Then
+                Dim Pos As List(Of Byte()) = Download.Positions(D, Member, ClType, ClCode, ReqId = 5061)
+                If ReqId <> 1461 Then
                     ' eClientOpenPosReplyDet, 50 bytes: contract, total and today's sell, total and
                     ' today's buy, client, client type, blocked quantity.
                     For Each P As Byte() In Pos

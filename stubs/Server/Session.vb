@@ -107,11 +107,11 @@ Public Class Session
                 LoggedOn = Ok
                 OtpPending = False
                 Send(NewReply(CInt(Init.eMsgType.TCP_NSE_OTP_Authenticate_Resp), Req, If(Ok, 0, 1), If(Ok, "OTP Verified", "Invalid OTP")))
-            Case 1002
+            Case CInt(Init.eMsgType.TCP_SELDAREX_CHANGE_PW_REQ)
                 ChangePassword(Req)
             Case 3097, 3099, 5099, 3081, 3082, 3083, 3084, 3085, 3001, 3009, 3006, 3055, 3002, 3010, 3007, 5001, 5006, 5055, 5002
                 Download.Send(Me, D, MsgType, Req)
-            Case 2402, 1452, 1461, 1469, 3061, 1487, 1214, 1215, 1441, 1442
+            Case 2402, 1452, 1461, 1469, 3061, 5061, 1487, 1214, 1215, 1441, 1442
                 Queries.Send(Me, D, MsgType, Req)
             Case 2001, 2030, 4001, 2002, 2031, 2003, 2032
                 Orders.Handle(Me, D, MsgType, Req)
@@ -214,7 +214,7 @@ Public Class Session
             Trader.Password = NewPw
             Trader.PasswordExpired = False
         End If
-        Send(NewReply(1502, Req, Status, Text))
+        Send(NewReply(CInt(Init.eMsgType.TCP_NSE_CHANGE_PW_RESP), Req, Status, Text))
     End Sub
 
     ''' <summary>
