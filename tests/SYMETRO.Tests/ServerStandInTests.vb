@@ -83,10 +83,9 @@ Public Class ServerStandInTests
             Assert.True(Init.IsDCDayFlag)
             Assert.Equal(901, Init.SeriesDCArr(1).SeriesId)
         Finally
-            Init.NIML_MsgBridge.StopMsgBridge()
-            Init.NIML_MsgBridge.DisConnectAll()
-            Init.ConnStatus = Init.eConnStatus.NO_STATUS
             Server.Kill()
+            Init.ConnStatus = Init.eConnStatus.NO_STATUS
+            Init.NIML_MsgBridge.StopMsgBridge()
         End Try
     End Sub
 
