@@ -72,7 +72,11 @@ Public Class OrderFormsTests
         IO.Directory.CreateDirectory(Init.PathStr)
         Init.SeriesArr = {New Init.tSeries With {.SeriesId = 101, .SeriesCode = "GOLD-FUT", .PriceDenom = 100}}
         Init.MWArr = {New Init.tMW With {.SeriesId = 101, .SeriesCode = "GOLD-FUT", .BBOArr = New Init.tBBO(4) {}}}
-        If CLRM.dsCLRM.Tables.Count = 0 Then CLRM.CreateCLRMTables()
+        CLRM.dsCLRM = New DataSet
+        CLRM.CreateCLRMTables()
+        Dim Contract = CLRM.dsCLRM.Tables("Contracts").NewRow()
+        Contract("ContractId") = 101
+        CLRM.dsCLRM.Tables("Contracts").Rows.Add(Contract)
     End Sub
 
     Private Shared Function NewOrderForm() As frmOrder
