@@ -81,16 +81,16 @@ Public Class OrderFormsTests
         IO.Directory.CreateDirectory(Init.PathStr)
         Init.SeriesArr = {New Init.tSeries With {.SeriesId = 101, .SeriesCode = "GOLD-FUT", .PriceDenom = 100}}
         Init.MWArr = {New Init.tMW With {.SeriesId = 101, .SeriesCode = "GOLD-FUT", .BBOArr = New Init.tBBO(4) {}}}
-        If CLRM.dsCLRM.Tables.Count = 0 Then CLRM.CreateCLRMTables()
+        CLRM.dsCLRM = New DataSet
+        CLRM.CreateCLRMTables()
         ' The contract and the client as the download leaves them in CLRM.
-        Dim Tbl = CLRM.dsCLRM.Tables("Contracts")
-        If Tbl.Select("ContractId=101").Length = 0 Then
-            Dim Row = Tbl.NewRow() : Row("ContractId") = 101 : Tbl.Rows.Add(Row)
-        End If
-        Tbl = CLRM.dsCLRM.Tables("ClientLevelMargin")
-        If Tbl.Select("ClientCode='C1' AND ClientType='N'").Length = 0 Then
-            Dim Row = Tbl.NewRow() : Row("ClientCode") = "C1" : Row("ClientType") = "N" : Tbl.Rows.Add(Row)
-        End If
+        Dim Contract = CLRM.dsCLRM.Tables("Contracts").NewRow()
+        Contract("ContractId") = 101
+        CLRM.dsCLRM.Tables("Contracts").Rows.Add(Contract)
+        Dim Client = CLRM.dsCLRM.Tables("ClientLevelMargin").NewRow()
+        Client("ClientCode") = "C1"
+        Client("ClientType") = "N"
+        CLRM.dsCLRM.Tables("ClientLevelMargin").Rows.Add(Client)
     End Sub
 
     Private Shared Function NewOrderForm() As frmOrder
