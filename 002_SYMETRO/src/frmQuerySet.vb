@@ -8,15 +8,13 @@ Public Class frmQuerySet
         MyBase.New("Single Query for All Flat Files", "File|S", "Record|S")
     End Sub
 
-    ''' <summary>The program names its files PathStr, a backslash and the name, on every system.</summary>
     Protected Overrides Sub FillData()
-        For Each FileName As String In Directory.GetFiles(Path.GetDirectoryName(Init.PathStr & "\x"))
-            If FileName.StartsWith(Init.PathStr & "\") And _
-               New String() {".dat", ".mas", ".txt"}.Contains(Path.GetExtension(FileName).ToLower) Then
+        For Each Pattern As String In New String() {"*.dat", "*.mas", "*.txt"}
+            For Each FileName As String In Directory.GetFiles(Init.PathStr, Pattern)
                 For Each Line As String In File.ReadAllLines(FileName)
-                    AddRow(FileName.Substring(Init.PathStr.Length + 1), Line)
+                    AddRow(Path.GetFileName(FileName), Line)
                 Next
-            End If
+            Next
         Next
     End Sub
 End Class
