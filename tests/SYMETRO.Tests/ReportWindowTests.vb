@@ -99,4 +99,24 @@ Public Class ReportWindowTests
         Listener.Stop()
     End Sub
 
+    <Fact>
+    Public Sub AfterLogOnTheMastersAndTheCalendarShowTheStandInsData()
+        Dim Server = ServerStandInTests.StartServer()
+        Try
+            ServerStandInTests.LogOnAs("pass1")
+            Using Products As New frmQR_ProductMaster, Contracts As New frmQR_SeriesMaster, Calendar As New frmQR_ExchCalendar
+                Assert.Equal("COTTON", ShownSheet(Products).Cells(1, 2).Text)
+                Assert.Equal("GOLDFEB2027", ShownSheet(Contracts).Cells(1, 1).Text)
+                Dim Sheet = ShownSheet(Calendar)
+                Assert.Equal("26-01-2027", Sheet.Cells(1, 0).Text)
+                Assert.Equal("Republic Day", Sheet.Cells(1, 1).Text)
+            End Using
+        Finally
+            Init.NIML_MsgBridge.StopMsgBridge()
+            Init.NIML_MsgBridge.DisConnectAll()
+            Init.ConnStatus = Init.eConnStatus.NO_STATUS
+            Server.Kill()
+        End Try
+    End Sub
+
 End Class

@@ -16,7 +16,7 @@ Public Class ServerStandInTests
     ''' <summary>
     ''' Starts the stand-in on a free port and points DefSet.xml of a fresh PathStr at it (no UDP).
     ''' </summary>
-    Private Shared Function StartServer() As Process
+    Friend Shared Function StartServer() As Process
         Dim Bin = AppDomain.CurrentDomain.BaseDirectory
         Dim L As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         L.Start()
@@ -41,7 +41,7 @@ Public Class ServerStandInTests
         Return CType(Forms.GetType().GetProperty("Start").GetValue(Forms), Start)
     End Function
 
-    Private Shared Function LogOnAs(Password As String) As frmLogon
+    Friend Shared Function LogOnAs(Password As String) As frmLogon
         ' The program reads its dates day first (dd-MM-yyyy), as in the culture it was made for.
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
         Dim Main = MainWindow()
