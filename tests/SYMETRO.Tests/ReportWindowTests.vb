@@ -103,6 +103,8 @@ Public Class ReportWindowTests
     Public Sub AfterLogOnTheMastersAndTheCalendarShowTheStandInsData()
         Dim Server = ServerStandInTests.StartServer()
         Try
+            ' A fresh dataset: the download clears ClientLevelMargin before its child tables.
+            CLRM.dsCLRM = New DataSet
             ServerStandInTests.LogOnAs("pass1")
             Using Products As New frmQR_ProductMaster, Contracts As New frmQR_SeriesMaster, Calendar As New frmQR_ExchCalendar
                 Assert.Equal("COTTON", ShownSheet(Products).Cells(1, 2).Text)
