@@ -18,15 +18,7 @@ Partial Public Class frmOrder
         ClientCd = ipClientCode.Text.Trim
         ClientType = cmbClientType.Text.Trim
 
-        If CInt(ipOrdQty.Value) <= 0 Then
-            ErrMsg = "Quantity should be greater than zero !"
-        ElseIf cmbTranType.SelectedIndex <> eOrderType.Market And CDec(ipOrdPrice.Value) <= 0 Then
-            ErrMsg = "Price should be greater than zero !"
-        ElseIf ClientCd = "" Then
-            ErrMsg = "Client Code can not be blank !"
-        Else
-            ErrMsg = CLRM.CheckTradingRestriction(ClientCd, ClientType, FillSeriesId, FormType, CInt(ipOrdQty.Value), CDec(ipOrdPrice.Value))
-        End If
+        ErrMsg = CLRM.CheckTradingRestriction(ClientCd, ClientType, FillSeriesId, FormType, CInt(ipOrdQty.Value), CDec(ipOrdPrice.Value))
         If ErrMsg <> "" Then
             Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, ErrMsg)
             Exit Sub

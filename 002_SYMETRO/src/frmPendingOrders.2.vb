@@ -638,12 +638,12 @@ Partial Public Class frmPendingOrders
     ''' <summary>
     ''' The grid is reconfigured after the grouping change so the new grouping is shown.
     ''' </summary>
-    Private Sub llGrouping_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub llGrouping_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llGrouping.LinkClicked
         Call Utility.SetGrouping(llGrouping, MainGrid, lblGroupingPolicy, cbGroupingPolicy)
         Call ConfMainGrid()
     End Sub
 
-    Private Sub cbGroupingPolicy_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub cbGroupingPolicy_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cbGroupingPolicy.SelectedIndexChanged
         Call Utility.ApplyGroupingPolicy(MainGrid, cbGroupingPolicy)
     End Sub
 
