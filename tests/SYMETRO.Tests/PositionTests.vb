@@ -12,7 +12,7 @@ Imports Server
 <Collection("Init")>
 Public Class PositionTests
 
-    Private Shared Function StandIn() As ServerData
+    Friend Shared Function StandIn() As ServerData
         Dim Data = ServerData.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ServerData.xml"))
         Dim L As New TcpListener(IPAddress.Loopback, 0)
         L.Start()
@@ -35,7 +35,7 @@ Public Class PositionTests
         Return Data
     End Function
 
-    Private Shared Sub WaitUntil(Done As Func(Of Boolean))
+    Friend Shared Sub WaitUntil(Done As Func(Of Boolean))
         Dim Deadline = Now.AddSeconds(20)
         While Not Done() And Now < Deadline
             Application.DoEvents()
@@ -46,7 +46,7 @@ Public Class PositionTests
 
     Private Shared Sub StandInTrade(Data As ServerData, Client As String, Side As String, Qty As Integer, Price As Integer)
         SyncLock Market.Lock
-            Market.Enter(Data, New Order With {.TraderCode = "TRD01", .MemberCode = "MEM01", .ClientCode = Client, .ClientType = "C",
+            Market.Enter(Data, New Order With {.TraderCode = "TRD01", .MemberCode = "MEM01", .ClientCode = Client, .ClientType = "N",
                                                .Side = Side, .OrdType = "L", .Retention = "GFD", .Con = Data.FindContract(101), .OrgQty = Qty, .Price = Price}, Nothing)
         End SyncLock
     End Sub
@@ -58,7 +58,7 @@ Public Class PositionTests
         Return -1
     End Function
 
-    Private Shared Sub Disconnect()
+    Friend Shared Sub Disconnect()
         Init.NIML_MsgBridge.DisConnectAll()
         Init.TheKey = 0
     End Sub

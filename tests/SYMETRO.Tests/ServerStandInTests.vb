@@ -79,7 +79,7 @@ Public Class ServerStandInTests
             Assert.Equal(649500, Init.MWArr(Gold).BuyPrice)
             Assert.Equal(650500, Init.MWArr(Gold).SellPrice)
             ' The member's order resting in the book comes down into the pending order file.
-            Assert.StartsWith("201|2|2|2155000|0|S|L|1000006|GFD|CL001|C|N|", File.ReadAllLines(Path.Combine(Init.PathStr, "DL_PEND_ORD.dat"))(0))
+            Assert.StartsWith("201|2|2|2155000|0|S|L|1000006|GFD|CL001|N|N|", File.ReadAllLines(Path.Combine(Init.PathStr, "DL_PEND_ORD.dat"))(0))
             Assert.True(Init.IsDCDayFlag)
             Assert.Equal(901, Init.SeriesDCArr(1).SeriesId)
         Finally
