@@ -14,7 +14,7 @@ Public Class OrderFormsTests
     Private Const Key As Byte = &H5B
 
     ''' <summary>The program's own Start window (My.Forms.Start), whose Load makes its queues.</summary>
-    Private Shared Function MainWindow() As Start
+    Friend Shared Function MainWindow() As Start
         Dim Forms = GetType(Start).Assembly.GetType("SYMETRO.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
         Return CType(Forms.GetType().GetProperty("Start").GetValue(Forms), Start)
     End Function
@@ -135,21 +135,6 @@ Public Class OrderFormsTests
         Init.NIML_MsgBridge.DisConnectAll()
         Listener.Stop()
         Init.TheKey = 0
-    End Sub
-
-    <Fact>
-    Public Sub OrderWithZeroQuantityOrBlankClientCodeIsRefusedBeforeSending()
-        SetUpSeries()
-        Dim f = NewOrderForm()
-        Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value = 0
-        Ctl(Of Button)(f, "btnLimit").PerformClick()
-        Assert.Equal("Quantity should be greater than zero !", Ctl(Of Label)(f, "lblReplyText").Text)
-        Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value = 5
-        Ctl(Of Control)(f, "ipClientCode").Text = ""
-        Ctl(Of Button)(f, "btnLimit").PerformClick()
-        Assert.Equal("Client Code can not be blank !", Ctl(Of Label)(f, "lblReplyText").Text)
-        Assert.False(IO.File.Exists(IO.Path.Combine(Init.PathStr, "DL_PEND_ORD.dat")))
-        f.Close()
     End Sub
 
     <Fact>

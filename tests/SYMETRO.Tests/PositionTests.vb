@@ -134,7 +134,7 @@ Public Class PositionTests
     End Sub
 
     ''' <summary>A row whose numbers are 0 but for the given column values.</summary>
-    Private Shared Sub AddRow(Table As String, ParamArray Values() As Object)
+    Friend Shared Sub AddRow(Table As String, ParamArray Values() As Object)
         Dim Tbl = CLRM.dsCLRM.Tables(Table)
         Dim R = Tbl.NewRow()
         For Each Col As DataColumn In Tbl.Columns

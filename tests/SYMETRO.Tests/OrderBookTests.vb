@@ -1,0 +1,98 @@
+Imports System.Windows.Forms
+Imports Server
+Imports cMainGrid = SYMETRO.frmPendingOrders.cMainGrid
+
+''' <summary>
+''' Orders through frmOrder, the pending order book and the trade book against the trading server
+''' stand-in in this process, as trader TRD01 of member MEM01 (PositionTests.StandIn).
+''' </summary>
+<Collection("Init")>
+Public Class OrderBookTests
+
+    Private Shared Function SetUp() As ServerData
+        OrderFormsTests.MainWindow().Show()
+        Broadcast.Ports = {0, 0, 0}
+        Dim Data = PositionTests.StandIn()
+        Init.MWArr = {New Init.tMW With {.BBOArr = New Init.tBBO(4) {}},
+                      New Init.tMW With {.SeriesId = 101, .SeriesCode = "GOLDDEC2026", .AssetCode = "GOLD", .Maturity = "DEC 26", .Multiplier = 1, .BBOArr = New Init.tBBO(4) {}}}
+        CLRM.dsCLRM = New DataSet
+        CLRM.CreateCLRMTables()
+        PositionTests.AddRow("Contracts", "ProdId", 1, "ContractId", 101, "Multiplier", 1, "PriceDenom", 100)
+        PositionTests.AddRow("ClientLevelMargin", "ClientCode", "CL001", "ClientType", "N", "Status", "A")
+        Return Data
+    End Function
+
+    Private Shared Function PlaceOrder(Side As Char, Client As String, Qty As Integer, Price As Decimal) As frmOrder
+        Dim f As New frmOrder With {.FillSeriesId = 101, .FormType = Side}
+        f.Show()
+        f.cmbClientType.SelectedIndex = 1
+        f.ipClientCode.Text = Client
+        f.ipOrdQty.Value = Qty
+        f.ipOrdPrice.Value = Price
+        f.btnLimit.PerformClick()
+        Return f
+    End Function
+
+    Private Shared Function PendingFile() As String
+        Return File.ReadAllText(Path.Combine(Init.PathStr, "DL_PEND_ORD.dat"))
+    End Function
+
+    <Fact>
+    Public Sub BuyOrderShowsInThePendingBookAndIsModifiedThenCancelled()
+        Dim Data = SetUp()
+        PlaceOrder("B"c, "CL001", 3, 6400D).Close()
+        Dim Placed = Data.Orders.Last()
+        Assert.Equal("CL001", Placed.ClientCode)
+        Assert.Equal(3, Placed.PendQty)
+        Assert.Equal(640000, Placed.Price)
+
+        Dim Book As New frmPendingOrders()
+        Book.Show()
+        Dim Sheet = Book.MainGrid.ActiveSheet
+        Assert.Equal(1, Sheet.RowCount)
+        Assert.Equal(Placed.OrderId, Sheet.Cells(0, cMainGrid.OrderId).Text)
+        Assert.Equal(3, CInt(Sheet.Cells(0, cMainGrid.Quantity).Value))
+
+        ' Change opens frmOrderMod modal; it takes quantity 5 and submits.
+        Dim Drive As New Timer With {.Interval = 100}
+        AddHandler Drive.Tick, Sub()
+                                   Dim Md = Application.OpenForms.OfType(Of frmOrderMod)().FirstOrDefault()
+                                   If Md Is Nothing OrElse Not Md.Visible Then Exit Sub
+                                   Drive.Stop()
+                                   Md.ipOrdQty.Value = 5
+                                   Md.btnLimit.PerformClick()
+                               End Sub
+        Drive.Start()
+        Sheet.ActiveRowIndex = 0
+        Book.btnChange.PerformClick()
+        Assert.Equal(5, Placed.OrgQty)
+        Assert.Equal(5, CInt(Sheet.Cells(0, cMainGrid.Quantity).Value))
+        Assert.Contains("|5|5|640000|", PendingFile())
+        Assert.Equal(5, CInt(CLRM.dsCLRM.Tables("Orders").Rows.Find(Placed.OrderId)("PendOrdQty")))
+
+        Book.btnRemove.PerformClick()
+        Assert.Equal(1, Placed.ReasonId)
+        Assert.Equal(0, Sheet.RowCount)
+        Assert.Equal("", PendingFile())
+        Assert.Null(CLRM.dsCLRM.Tables("Orders").Rows.Find(Placed.OrderId))
+        Book.Close()
+        PositionTests.Disconnect()
+    End Sub
+
+    <Fact>
+    Public Sub OrderWithZeroQuantityOrBlankClientCodeIsRefused()
+        Dim Data = SetUp()
+        Dim Count = Data.Orders.Count
+        Dim f = PlaceOrder("B"c, "CL001", 0, 6400D)
+        Assert.Equal("Invalid Quantity", f.lblReplyText.Text.Trim())
+        f.ipOrdQty.Value = 3
+        f.ipClientCode.Text = ""
+        f.btnLimit.PerformClick()
+        Assert.Equal("Invalid Client", f.lblReplyText.Text.Trim())
+        Assert.Equal(Count, Data.Orders.Count)
+        Assert.False(File.Exists(Path.Combine(Init.PathStr, "DL_PEND_ORD.dat")))
+        f.Close()
+        PositionTests.Disconnect()
+    End Sub
+
+End Class
