@@ -31,12 +31,13 @@ Partial Public Class Start
     ''' <summary>
     ''' Order entry for the contract of the active market watch's selected row, filled with the
     ''' best opposite quantity and price (RequeryOrdPara); the delivery market watch opens the
-    ''' delivery order entry.
+    ''' delivery order entry. The contracts come with the log-on download; before it nothing opens.
     ''' </summary>
     Public Sub OpenOrder(ByVal Side As Char)
         Dim SeriesId, BQty, SQty As Integer
         Dim BPrice, SPrice As Decimal
 
+        If MWArr Is Nothing Then Exit Sub
         If TypeOf ActiveMdiChild Is frmMarketwatchDC Then
             Dim MWDC As frmMarketwatchDC = ActiveMdiChild
             If MWDC.MainGrid.ActiveSheet.ActiveRowIndex = -1 Then Exit Sub
@@ -70,7 +71,11 @@ Partial Public Class Start
         Ord.BringToFront()
     End Sub
 
+    ''' <summary>
+    ''' The books read their contracts from SeriesArr (SeriesDCArr), which the log-on download fills.
+    ''' </summary>
     Private Sub PendingOrderToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PendingOrderToolStripMenuItem.Click, OrdersToolStripMenuItem.Click, ToolStripButton3.ButtonClick, MnuRepPendOrd.Click
+        If SeriesArr Is Nothing Then Exit Sub
         frmPendingOrders.MdiParent = Me
         PictureBox1.SendToBack()
         frmPendingOrders.BringToFront()
@@ -125,6 +130,7 @@ Partial Public Class Start
     ''' </summary>
     Public Sub OpenBook(ByVal Book As frmBook.eBook)
         Dim BookForm As frmBook = Nothing
+        If SeriesArr Is Nothing Or (SeriesDCArr Is Nothing And Book >= frmBook.eBook.DCPending And Book <= frmBook.eBook.DCTradeBook) Then Exit Sub
         For Each Child As Form In Me.MdiChildren
             If TypeOf Child Is frmBook AndAlso CType(Child, frmBook).Book = Book Then BookForm = Child
         Next
