@@ -47,8 +47,8 @@ Partial Public Class frmMTM
     Private Sub frmMTM_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Me.Refresh()
         DownloadGroupTrade()
-        ConfMainGrid()
         If Not Me.Visible Then Exit Sub
+        ConfMainGrid()
         FillMainGrid_Expiry()
         SplitContainer1.Panel2Collapsed = False
     End Sub
