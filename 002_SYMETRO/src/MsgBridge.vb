@@ -235,7 +235,7 @@ Public Class MsgBridge
             End If
 
             RcvMsg = UDP_PostFetchArr.CQ_Fetch(4, True)
-            MsgLen = GetNumber(RcvMsg, 0, 4)
+            MsgLen = GetNumberLE(RcvMsg, 0, 4)
 
             If UDP_PostFetchArr.CQ_Length >= iHLFRemainLen Then
                 If FixedOutLenFlag Then

@@ -18,7 +18,7 @@ Partial Public Class Start
     ''' <summary>
     ''' Alerts fired by the traded prices, oldest first: time, contract, alert, price, quantity.
     ''' </summary>
-    Public FiredAlertList As New ArrayList
+    Public Shared FiredAlertList As New ArrayList
 
     Private Sub Start_Load_BCast(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Colours 1, 2 and 3 of the tickers' \cf codes: price down, up and unchanged.
