@@ -137,6 +137,8 @@ Public Class MainWindowTests
         End Using
         Assert.Contains("<frmSettings>77,123,", IO.File.ReadAllText(Init.PathStr & "\Forms.xml"))
         Using Frm As New frmSettings
+            ' Mono centres a CenterScreen window after its Load has placed it.
+            Frm.StartPosition = FormStartPosition.Manual
             Frm.Show()
             Assert.Equal(123, Frm.Left)
             Assert.Equal(77, Frm.Top)
