@@ -64,12 +64,12 @@ Public Class frmMWDCDel
         Dim cntr As Integer
 
         For Each frm As Form In Start.MdiChildren
-            If frm.GetType.ToString = "SELDAREX.frmMarketwatch" Then
+            If frm.GetType.ToString = "SYMETRO.frmMarketwatchDC" Then
                 Dim t As String = frm.Text
-                ' Titles are assumed to carry a 14-character prefix and a 2-character suffix
-                ' around the layout name. A title shorter than 16 characters gives Right or Left a
+                ' Titles are assumed to carry an 18-character prefix and a 2-character suffix
+                ' around the layout name. A title shorter than 20 characters gives Right or Left a
                 ' negative length, which throws.
-                Dim new_text As String = Trim(Microsoft.VisualBasic.Right(t, Len(t) - 14))
+                Dim new_text As String = Trim(Microsoft.VisualBasic.Right(t, Len(t) - 18))
                 Dim last_text As String = Trim(Microsoft.VisualBasic.Left(new_text, Len(new_text) - 2))
                 If last_text = sName Then
                     frm.Close()

@@ -388,7 +388,7 @@ Partial Public Class frmMarketwatch
             ' 1234500 with PriceDenom 100 shows 12345. A value that is not positive leaves the
             ' cell null.
             If MWArr(r_ind).AssetValue > 0 Then
-                NewRow("AssetValue") = CDbl(MWArr(r_ind).AssetValue / CDbl(SeriesArr(i).PriceDenom))
+                NewRow("UnderlyingValue") = CDbl(MWArr(r_ind).AssetValue / CDbl(SeriesArr(i).PriceDenom))
             End If
 
             ' Quotes are only filled when a close price exists and the series is not a spread

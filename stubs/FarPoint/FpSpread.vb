@@ -758,6 +758,8 @@ Namespace FarPoint.Win.Spread
                         Dim v = s.Cells(r, c).Value
                         s.Cells(r, c).Value = Not (v IsNot Nothing AndAlso CBool(v))
                         RaiseEvent ButtonClicked(Me, New EditorNotifyEventArgs(r, c))
+                    ElseIf e.Button = MouseButtons.Left AndAlso TypeOf s.CellTypeOf(c) Is FPCT.ButtonCellType Then
+                        RaiseEvent ButtonClicked(Me, New EditorNotifyEventArgs(r, c))
                     End If
             End Select
         End Sub

@@ -338,6 +338,11 @@ Namespace FarPoint.Win.Spread.CellType
         Implements ICellType
     End Class
 
+    Public Class ButtonCellType
+        Implements ICellType
+        Public Property Text As String
+    End Class
+
     Public Class DateTimeCellType
         Implements ICellType
         Public Property DateTimeFormat As DateTimeFormat = DateTimeFormat.ShortDate
