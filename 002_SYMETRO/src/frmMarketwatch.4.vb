@@ -241,7 +241,7 @@ Partial Public Class frmMarketwatch
         Dim ContIdCol As Integer
         ContIdCol = MWArrFindByColName("ContractId")
         If ContIdCol <> -1 Then
-            SelectedSeriesId = Val(MainGrid.ActiveSheet.Cells(0, ContIdCol).Value)
+            SelectedSeriesId = Val(MainGrid.ActiveSheet.Cells(0, MWColArr(ContIdCol).ColCurrIdx).Value)
         End If
         BCastRouteObj.RegisterUMSType(1704)
         BCastRouteObj.RegisterUMSType(1707)

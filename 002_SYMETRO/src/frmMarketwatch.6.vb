@@ -176,7 +176,9 @@ Partial Public Class frmMarketwatch
     End Sub
 
     Private Sub MainGrid_LeaveCell(ByVal sender As System.Object, ByVal e As FarPoint.Win.Spread.LeaveCellEventArgs) Handles MainGrid.LeaveCell
-        ' The typed text belongs to one column, so it is cleared when the active column changes.
+        ' The contract of the new row is the one Market Watch Query takes. The typed text belongs
+        ' to one column, so it is cleared when the active column changes.
+        If e.NewRow >= 0 Then SelectedSeriesId = Val(MainGrid.Sheets(0).Cells(e.NewRow, MyMWColArr(cMainGrid.ContractId).ColCurrIdx).Value & "")
         If LastCol = e.NewColumn Then Exit Sub
         lblSearch.Text = ""
         LastCol = e.NewColumn

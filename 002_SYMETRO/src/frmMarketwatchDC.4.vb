@@ -174,7 +174,7 @@ Partial Public Class frmMarketwatchDC
         Dim intCI As Integer = MWDCArrFindByColName("ContractId")
         'Need selected seriesid for prevclose
         If intCI <> -1 Then
-            SelectedSeriesId = Val(MainGrid.ActiveSheet.Cells(0, intCI).Value)
+            SelectedSeriesId = Val(MainGrid.ActiveSheet.Cells(0, MWDCColArr(intCI).ColCurrIdx).Value)
         End If
         ' Both message types are registered on the route before it is added to the broadcast
         ' register. The fetch timer starts only after that.
