@@ -142,7 +142,7 @@ Partial Public Class Start
     ''' and then PostUMSFetchArr1. Every consumer of either queue therefore sees every message, in
     ''' arrival order.
     ''' </summary>
-    Private Sub UMSRouteObj_UMSArrived(ByVal UMSType As Integer)
+    Private Sub UMSRouteObj_UMSArrived(ByVal UMSType As Integer) Handles UMSRouteObj.UMSArrived
         Dim UMSArr As Byte()
         Dim str As String = ""
         UMSArr = UMSRouteObj.Fetch()
