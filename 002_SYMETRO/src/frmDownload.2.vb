@@ -7,7 +7,7 @@ Partial Public Class frmDownload
     Public WithEvents UMSRouteObj As UMSRoute
 
     Private Sub frmDownload_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If dsCLRM.Tables.Count = 0 Then CreateCLRMTables()
+        If dsCLRM.Tables.Count = 0 Then CreateCLRMTables() Else dsCLRM.Clear()
     End Sub
 
     ''' <summary>
