@@ -12,7 +12,7 @@ Public Class MyMsgBox_98
         Try
             If Utility.DownloadUpdateFiles() Then
                 System.Diagnostics.Process.Start("AppUpdater.exe")
-                Application.Exit()
+                End
             Else
                 MsgBox("Please check your VPN Connection.", MsgBoxStyle.Critical)
             End If

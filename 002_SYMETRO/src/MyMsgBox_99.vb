@@ -33,14 +33,14 @@ Public Class MyMsgBox_99
         End Try
 
         ' Reached after success, failure or a logged error alike.
-        Application.Exit()
+        End
 
 
     End Sub
 
     Private Sub btnExitSELDAREX_Click(sender As Object, e As EventArgs) Handles btnExitSELDAREX.Click
 
-        Application.Exit()
+        End
 
     End Sub
 End Class
