@@ -27,7 +27,7 @@ Partial Public Class Start
         frmQR_ClientwiseMargin.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub MembersOrdersToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MembersOrdersToolStripMenuItem.Click
+    Private Sub MembersOrdersToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MembersOrdersToolStripMenuItem.Click, RepMemberOrderToolStrip.Click
         frmQR_MemberOrders.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_MemberOrders.BringToFront()
@@ -37,7 +37,7 @@ Partial Public Class Start
         frmQR_MemberOrders.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub TMsTradesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TMsTradesToolStripMenuItem.Click
+    Private Sub TMsTradesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TMsTradesToolStripMenuItem.Click, RepTMTradesToolStrip.Click
         frmQR_TMTrades.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_TMTrades.BringToFront()
@@ -47,7 +47,7 @@ Partial Public Class Start
         frmQR_TMTrades.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub MembersTradesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MembersTradesToolStripMenuItem.Click
+    Private Sub MembersTradesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MembersTradesToolStripMenuItem.Click, RepMemberTradesToolStrip.Click
         frmQR_MemberTrades.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_MemberTrades.BringToFront()
@@ -57,7 +57,7 @@ Partial Public Class Start
         frmQR_MemberTrades.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub GroupToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupToolStripMenuItem.Click
+    Private Sub GroupToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupToolStripMenuItem.Click, RepGroupTradesToolStrip.Click
         frmQR_GroupTrades.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_GroupTrades.BringToFront()
@@ -67,7 +67,7 @@ Partial Public Class Start
         frmQR_GroupTrades.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub ProductMasterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProductMasterToolStripMenuItem.Click
+    Private Sub ProductMasterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProductMasterToolStripMenuItem.Click, MnuProdMasterToolStrip.Click
         frmQR_ProductMaster.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_ProductMaster.BringToFront()
@@ -77,7 +77,7 @@ Partial Public Class Start
         frmQR_ProductMaster.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub SeriesMasterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SeriesMasterToolStripMenuItem.Click
+    Private Sub SeriesMasterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SeriesMasterToolStripMenuItem.Click, RepSeriesMasterToolStrip.Click
         frmQR_SeriesMaster.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_SeriesMaster.BringToFront()
@@ -87,7 +87,7 @@ Partial Public Class Start
         frmQR_SeriesMaster.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub InstMasterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles InstMasterToolStripMenuItem.Click
+    Private Sub InstMasterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles InstMasterToolStripMenuItem.Click, RepInstMasterToolStrip.Click
         frmQR_InstMaster.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_InstMaster.BringToFront()
@@ -97,7 +97,7 @@ Partial Public Class Start
         frmQR_InstMaster.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub MarketSummaryToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarketSummaryToolStripMenuItem.Click
+    Private Sub MarketSummaryToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarketSummaryToolStripMenuItem.Click, RepMarketSummaryToolStrip.Click
         frmQR_MarketSummary.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_MarketSummary.BringToFront()
@@ -107,7 +107,7 @@ Partial Public Class Start
         frmQR_MarketSummary.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub PendingSessionToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PendingSessionToolStripMenuItem.Click
+    Private Sub PendingSessionToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PendingSessionToolStripMenuItem.Click, RepPendSessionTMToolStrip.Click
         frmQR_PendingSession.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_PendingSession.BringToFront()
@@ -117,7 +117,7 @@ Partial Public Class Start
         frmQR_PendingSession.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub ExchangeCalendarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExchangeCalendarToolStripMenuItem.Click
+    Private Sub ExchangeCalendarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExchangeCalendarToolStripMenuItem.Click, RepExchangeCalToolStrip.Click
         frmQR_ExchCalendar.MdiParent = Me
         PictureBox1.SendToBack()
         frmQR_ExchCalendar.BringToFront()
@@ -127,7 +127,7 @@ Partial Public Class Start
         frmQR_ExchCalendar.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub CollateralToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CollateralToolStripMenuItem.Click
+    Private Sub CollateralToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CollateralToolStripMenuItem.Click, MnuRepCollStatus.Click
         frmCollStatus.MdiParent = Me
         PictureBox1.SendToBack()
         frmCollStatus.BringToFront()

@@ -18,7 +18,7 @@ Partial Public Class Start
 
 #Region "Menu strip tools Click"
 
-    Private Sub QuerySetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub QuerySetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SingleQueryForAllFlatFilesToolStripMenuItem.Click
         frmQuerySet.MdiParent = Me
         PictureBox1.SendToBack()
         frmQuerySet.BringToFront()
@@ -50,7 +50,7 @@ Partial Public Class Start
         frmTMLimit.WindowState = FormWindowState.Normal
     End Sub
 
-    Private Sub MarginCollectingReportToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MarginCollectingReportToolStripMenuItem.Click
+    Private Sub MarginCollectingReportToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MarginCollectingReportToolStripMenuItem.Click, MarginUtilizationMTMToolStripMenuItem.Click, MnuRepMarginColreporting.Click
         frmMarginCollRep_New.MdiParent = Me
         PictureBox1.SendToBack()
         frmMarginCollRep_New.BringToFront()

@@ -1,7 +1,8 @@
 ' Stand-in for the trading server, written for this project: the queries of the workstation's
 ' windows (market watch query 2402, DC best prices 1452, positions 1461, 3061 and 5061, group trades
 ' 1469, client list 1487, trader groups 1214 and 1215, exchange calendar 1441, pending session
-' timings 1442), answered from the data and today's trades.
+' timings 1442, group and member limits 1443 and 1444, collateral status 1445, member turnover
+' 1446), answered from the data and today's trades.
 
 Public Module Queries
 
@@ -138,6 +139,46 @@ Public Module Queries
                     Recs.Add(R)
                 Next
                 Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 21, 68, 72, 70)
+            Case 1443
+                ' Limits and what the group's (member's, 1444) trades of today used, in whole currency units.
+                For Each G As KeyValuePair(Of Integer, Long) In D.Members(Member).GroupLimits
+                    Dim R(11) As Byte
+                    PutBE(R, 0, G.Key, 4)
+                    PutBE(R, 4, G.Value \ 100, 4)
+                    PutBE(R, 8, Traded(D, Member, Function(O, T) D.Traders(O.TraderCode).Group = G.Key)(1), 4)
+                    Recs.Add(R)
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 36, 68, 72, 70)
+            Case 1444
+                Dim R(15) As Byte
+                PutStr(R, 0, Member, 7)
+                PutBE(R, 8, D.Members(Member).TradingLimit \ 100, 4)
+                PutBE(R, 12, Traded(D, Member, Function(O, T) True)(1), 4)
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), New List(Of Byte()) From {R}, 27, 68, 72, 70)
+            Case 1445
+                ' What the member's clients hold as collateral is taken from the deposits in order.
+                Dim Left As Long = D.Clients.Where(Function(C) C.MemberCode = Member).Sum(Function(C) C.Collateral)
+                For Each Col As String() In D.Members(Member).Collaterals
+                    Dim R(19) As Byte
+                    Dim Used As Long = Math.Min(Left, CLng(Col(1)))
+                    Left -= Used
+                    PutStr(R, 0, Col(0), 10)
+                    PutBE(R, 12, CLng(Col(1)) \ 100, 4)
+                    PutBE(R, 16, Used \ 100, 4)
+                    Recs.Add(R)
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 21, 68, 72, 70)
+            Case 1446
+                For Each P As Product In D.Products
+                    Dim Sum() As Long = Traded(D, Member, Function(O, T) T.Con.Prod Is P)
+                    If Sum(0) = 0 Then Continue For
+                    Dim R(11) As Byte
+                    PutBE(R, 0, P.Id, 4)
+                    PutBE(R, 4, Sum(0), 4)
+                    PutBE(R, 8, Sum(1), 4)
+                    Recs.Add(R)
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 36, 68, 72, 70)
             Case 1214
                 For Each T As Trader In D.Traders.Values
                     If T.MemberCode <> Member Then Continue For
@@ -168,5 +209,18 @@ Public Module Queries
         Next
         S.Send(EndOfQuery(ReplyId))
     End Sub
+
+    ''' <summary>Quantity and value (whole currency units) of today's trades of the member's orders that Take picks.</summary>
+    Private Function Traded(ByVal D As ServerData, ByVal Member As String, ByVal Take As Func(Of Order, Trade, Boolean)) As Long()
+        Dim Sum() As Long = {0, 0}
+        For Each T As Trade In D.Trades
+            For Each O As Order In New Order() {T.Buy, T.Sell}
+                If O.MemberCode <> Member OrElse Not Take(O, T) Then Continue For
+                Sum(0) += T.Qty
+                Sum(1) += CLng(T.Qty) * T.Price * T.Con.Prod.Multiplier \ T.Con.Prod.PriceDenom
+            Next
+        Next
+        Return Sum
+    End Function
 
 End Module

@@ -13,6 +13,10 @@ End Class
 
 Public Class Member
     Public Code, ClrCode, Name, MemberType, Status As String
+    ' Trading limits (hundredths): the member's and each trader group's; collateral deposited {type, hundredths}.
+    Public TradingLimit As Long
+    Public GroupLimits As New Dictionary(Of Integer, Long)
+    Public Collaterals As New List(Of String())
 End Class
 
 Public Class Product
@@ -95,8 +99,14 @@ Public Class ServerData
         D.LatestVersionNo = Num(Root, "LatestVersionNo")
         D.MaxGTDDays = Num(Root, "MaxGTDDays")
         For Each E As XElement In Root.Elements("Member")
-            Dim M As New Member With {.Code = Att(E, "Code"), .ClrCode = Att(E, "ClrCode"), .Name = Att(E, "Name"), .MemberType = Att(E, "Type"), .Status = Att(E, "Status")}
+            Dim M As New Member With {.Code = Att(E, "Code"), .ClrCode = Att(E, "ClrCode"), .Name = Att(E, "Name"), .MemberType = Att(E, "Type"), .Status = Att(E, "Status"), .TradingLimit = Num(E, "TradingLimit")}
             D.Members(M.Code) = M
+            For Each G As XElement In E.Elements("Group")
+                M.GroupLimits(Num(G, "Id")) = Num(G, "TradingLimit")
+            Next
+            For Each C As XElement In E.Elements("Collateral")
+                M.Collaterals.Add(New String() {Att(C, "Type"), Att(C, "Deposited")})
+            Next
             For Each T As XElement In E.Elements("Trader")
                 D.Traders(Att(T, "Code")) = New Trader With {.Code = Att(T, "Code"), .Name = Att(T, "Name"), .Password = Att(T, "Password"), .Otp = Att(T, "Otp"),
                     .MemberCode = M.Code, .Group = Num(T, "Group"), .DealerType = Num(T, "DealerType"), .Admin = Att(T, "Admin") = "Y", .PasswordExpired = Att(T, "PasswordExpired") = "Y"}
