@@ -31,6 +31,7 @@ Partial Public Class frmDownload
         FillProdArr()
         DL_ContractList()
         FillSeriesArr()
+        DL_InstClientList()
         FillInstClientArr()
         FillMktWatchArr()
         DL_ClientList()

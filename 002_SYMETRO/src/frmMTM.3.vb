@@ -158,12 +158,12 @@ Partial Public Class frmMTM
         ' The table is rebuilt from each reply, so totals never carry over from an earlier reply.
         tmpTable_DGT.Rows.Clear()
         For iCnt = 1 To RepCount
-            ' Replies arrive in 512-byte packets, each holding a 72-byte header and then up to
+            ' Replies arrive in RepPacketSize-byte (504) packets, each holding a 72-byte header and then up to
             ' FldReply.PacketRepCount detail records. For record 7, CurPacket = Int(6 / 5) = 1, so
-            ' RepIdx = 512 + (7 - 5 - 1) * 76 = 588. Each field is then read at RepIdx + 72 + its
+            ' RepIdx = 504 + (7 - 5 - 1) * 76 = 580. Each field is then read at RepIdx + 72 + its
             ' offset.
             CurPacket = Int((iCnt - 1) / FldReply.PacketRepCount)
-            RepIdx = CurPacket * 512 + (iCnt - CurPacket * FldReply.PacketRepCount - 1) * FldReplyDet.TotSize
+            RepIdx = CurPacket * RepPacketSize + (iCnt - CurPacket * FldReply.PacketRepCount - 1) * FldReplyDet.TotSize
 
             SessionStr = System.Text.Encoding.UTF8.GetString(ReplyArr, RepIdx + (FldReply.TotSize + FldReplyDet.TradeCode), 7)
             TraderCode = GetTrimmedStr(SessionStr)

@@ -19,6 +19,20 @@ Public Module Download
                 For Each C As Contract In D.Contracts.FindAll(Function(X) X.Delivery = (ReqId = 5099))
                     Recs.Add(ContractRec(C))
                 Next
+            Case 3098
+                ' The institutional client master, one record per packet: name 100, code 25, id 4,
+                ' type 1, clearing member name 100 and code 10, group 4.
+                For Each I As String() In D.InstClients
+                    Dim R(243) As Byte
+                    PutStr(R, 0, I(0), 100)
+                    PutStr(R, 100, I(1), 25)
+                    PutBE(R, 125, CInt(I(2)), 4)
+                    PutStr(R, 129, I(3), 1)
+                    PutStr(R, 130, I(4), 100)
+                    PutStr(R, 230, I(5), 10)
+                    PutBE(R, 240, CInt(I(6)), 4)
+                    Recs.Add(R)
+                Next
             Case 3081
                 For Each C As Client In MemberClients(D, Member)
                     Dim R(26) As Byte

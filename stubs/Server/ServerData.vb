@@ -1,5 +1,5 @@
 ' Stand-in for the trading server, written for this project: its data (members, traders,
-' products, contracts, clients, news, calendar, session timings, resting orders), read from ServerData.xml, and the
+' products, contracts, clients, institutional clients, news, calendar, session timings, resting orders), read from ServerData.xml, and the
 ' market state that orders and trades change.
 
 Imports System.Xml.Linq
@@ -78,6 +78,8 @@ Public Class ServerData
     ' Exchange calendar {date dd-MM-yyyy, description} and today's sessions {id, HH:mm, HH:mm}.
     Public Holidays As New List(Of String())
     Public SessionTimes As New List(Of String())
+    ' Institutional clients {name, code, id, type, clearing member name, clearing member code, group}.
+    Public InstClients As New List(Of String())
     ' Every order the server has taken today: pending, stop-loss and returned.
     Public Orders As New List(Of Order)
     Public Trades As New List(Of Trade)
@@ -138,6 +140,9 @@ Public Class ServerData
         Next
         For Each E As XElement In Root.Elements("Holiday")
             D.Holidays.Add(New String() {Att(E, "Date"), Att(E, "Description")})
+        Next
+        For Each E As XElement In Root.Elements("InstClient")
+            D.InstClients.Add(New String() {Att(E, "Name"), Att(E, "Code"), Att(E, "Id"), Att(E, "Type"), Att(E, "ClrMemberName"), Att(E, "ClrMemberCode"), Att(E, "Group")})
         Next
         For Each E As XElement In Root.Elements("SessionTiming")
             D.SessionTimes.Add(New String() {Att(E, "Session"), Att(E, "Start"), Att(E, "End")})
