@@ -12,7 +12,7 @@ Imports Server
 <Collection("Init")>
 Public Class PositionTests
 
-    Private Shared Function StandIn() As ServerData
+    Friend Shared Function StandIn() As ServerData
         Dim Data = ServerData.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ServerData.xml"))
         Dim L As New TcpListener(IPAddress.Loopback, 0)
         L.Start()
@@ -44,7 +44,7 @@ Public Class PositionTests
         Assert.True(Done())
     End Sub
 
-    Private Shared Sub StandInTrade(Data As ServerData, Client As String, Side As String, Qty As Integer, Price As Integer)
+    Friend Shared Sub StandInTrade(Data As ServerData, Client As String, Side As String, Qty As Integer, Price As Integer)
         SyncLock Market.Lock
             Market.Enter(Data, New Order With {.TraderCode = "TRD01", .MemberCode = "MEM01", .ClientCode = Client, .ClientType = "C",
                                                .Side = Side, .OrdType = "L", .Retention = "GFD", .Con = Data.FindContract(101), .OrgQty = Qty, .Price = Price}, Nothing)

@@ -106,9 +106,11 @@ Public Class ReportWindowTests
             ' A fresh dataset: the download clears ClientLevelMargin before its child tables.
             CLRM.dsCLRM = New DataSet
             ServerStandInTests.LogOnAs("pass1")
-            Using Products As New frmQR_ProductMaster, Contracts As New frmQR_SeriesMaster, Calendar As New frmQR_ExchCalendar
+            Using Products As New frmQR_ProductMaster, Contracts As New frmQR_SeriesMaster, Insts As New frmQR_InstMaster, Calendar As New frmQR_ExchCalendar
                 Assert.Equal("COTTON", ShownSheet(Products).Cells(1, 2).Text)
                 Assert.Equal("GOLDFEB2027", ShownSheet(Contracts).Cells(1, 1).Text)
+                Assert.Equal("INST02", ShownSheet(Insts).Cells(1, 0).Text)
+                Assert.Equal("Custodial Clearing Ltd", ShownSheet(Insts).Cells(1, 5).Text)
                 Dim Sheet = ShownSheet(Calendar)
                 Assert.Equal("26-01-2027", Sheet.Cells(1, 0).Text)
                 Assert.Equal("Republic Day", Sheet.Cells(1, 1).Text)
@@ -119,6 +121,25 @@ Public Class ReportWindowTests
             Init.ConnStatus = Init.eConnStatus.NO_STATUS
             Server.Kill()
         End Try
+    End Sub
+
+    ''' <summary>A trade made at the stand-in (in this process) shows in the group trades (1469) and member turnover (1446) windows.</summary>
+    <Fact>
+    Public Sub GroupTradesAndTurnoverShowATradeMadeInTheTest()
+        Dim Data = PositionTests.StandIn()
+        PositionTests.StandInTrade(Data, "CL001", "B", 2, 650500)
+        Using Trades As New frmQR_GroupTrades, Turnover As New frmMemberTurnOver
+            Dim Sheet = ShownSheet(Trades)
+            Assert.Equal(1, Sheet.RowCount)
+            Assert.Equal("GOLDDEC2026", Sheet.Cells(0, 1).Text)
+            Assert.Equal("CL001", Sheet.Cells(0, 9).Text)
+            Sheet = ShownSheet(Turnover)
+            Assert.Equal("GOLD", Sheet.Cells(0, 0).Text)
+            Assert.Equal(2, CInt(Sheet.Cells(0, 1).Value))
+            Assert.Equal(13010, CInt(Sheet.Cells(0, 2).Value))
+        End Using
+        Init.NIML_MsgBridge.DisConnectAll()
+        Init.TheKey = 0
     End Sub
 
 End Class
