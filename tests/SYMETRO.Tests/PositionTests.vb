@@ -44,7 +44,7 @@ Public Class PositionTests
         Assert.True(Done())
     End Sub
 
-    Private Shared Sub StandInTrade(Data As ServerData, Client As String, Side As String, Qty As Integer, Price As Integer)
+    Friend Shared Sub StandInTrade(Data As ServerData, Client As String, Side As String, Qty As Integer, Price As Integer)
         SyncLock Market.Lock
             Market.Enter(Data, New Order With {.TraderCode = "TRD01", .MemberCode = "MEM01", .ClientCode = Client, .ClientType = "N",
                                                .Side = Side, .OrdType = "L", .Retention = "GFD", .Con = Data.FindContract(101), .OrgQty = Qty, .Price = Price}, Nothing)
