@@ -121,8 +121,15 @@ Partial Public Class Start
         OpenBook(frmBook.eBook.SpreadTrades)
     End Sub
 
-    Private Sub MnuRepSubErrorRect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRepSubErrorRect.Click, MnuRepPositionTransfer.Click
-        OpenBook(frmBook.eBook.ErrorRect)
+    Private Sub MnuRepSubErrorRect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRepSubErrorRect.Click
+        ShowChild(frmErrRect)
+    End Sub
+
+    ''' <summary>
+    ''' Position transfers, like their entries in the Futures menu, are kept by nothing here.
+    ''' </summary>
+    Private Sub MnuRepPositionTransfer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRepPositionTransfer.Click
+        OpenMyMsgBox(MnuRepPositionTransfer.Text, "Not available in this workstation.")
     End Sub
 
     ''' <summary>
