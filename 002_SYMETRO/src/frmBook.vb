@@ -42,7 +42,7 @@ Public Class frmBook
                 Files = {RetOrdFileName, RetStockLSFileName}
                 Maps = {RetMap, New Integer() {0, 9, 1, 2, 3, 4, 5, 6, 7, 8, 11, 10, 12, 13}}
             Case eBook.TradeBook, eBook.DCTradeBook
-                Files = {IIf(DCFlag, TradeFileDCName, TradeFileName)}
+                Files = {If(DCFlag, TradeFileDCName, TradeFileName)}
                 Maps = {TradeMap}
             Case eBook.InstPending
                 Files = {PendInstOrdFileName}
@@ -108,15 +108,15 @@ Public Class frmBook
     End Sub
 
     Private Function PriceDenom(ByVal SeriesId As Integer) As Integer
-        Dim Idx As Integer = IIf(DCFlag, FindSeriesDCArrIndex(SeriesId), FindSeriesArrIndex(SeriesId))
+        Dim Idx As Integer = If(DCFlag, FindSeriesDCArrIndex(SeriesId), FindSeriesArrIndex(SeriesId))
         If Idx = -1 Then Return 1
-        Return IIf(DCFlag, SeriesDCArr(Idx).PriceDenom, SeriesArr(Idx).PriceDenom)
+        Return If(DCFlag, SeriesDCArr(Idx).PriceDenom, SeriesArr(Idx).PriceDenom)
     End Function
 
     Private Function ContractCode(ByVal SeriesId As Integer) As String
-        Dim Idx As Integer = IIf(DCFlag, FindSeriesDCArrIndex(SeriesId), FindSeriesArrIndex(SeriesId))
+        Dim Idx As Integer = If(DCFlag, FindSeriesDCArrIndex(SeriesId), FindSeriesArrIndex(SeriesId))
         If Idx = -1 Then Return SeriesId.ToString
-        Return IIf(DCFlag, SeriesDCArr(Idx).SeriesCode, SeriesArr(Idx).SeriesCode)
+        Return If(DCFlag, SeriesDCArr(Idx).SeriesCode, SeriesArr(Idx).SeriesCode)
     End Function
 
     ''' <summary>

@@ -146,8 +146,8 @@ Partial Public Class frmOrder
             If PosRow("ClientCode").ToString = ipClientCode.Text.Trim And PosRow("ClientType").ToString = cmbClientType.Text And Val(PosRow("ContractId").ToString) = FillSeriesId Then
                 lblTotBuy.Text = PosRow("TotBuyQty").ToString
                 lblTotSell.Text = PosRow("TotSellQty").ToString
-                lblBuyAvg.Text = Format(IIf(Val(PosRow("TotBuyQty").ToString) = 0, 0, Val(PosRow("TotBuyVal").ToString) / Val(PosRow("TotBuyQty").ToString)), "0.0000")
-                lblSellAvg.Text = Format(IIf(Val(PosRow("TotSellQty").ToString) = 0, 0, Val(PosRow("TotSellVal").ToString) / Val(PosRow("TotSellQty").ToString)), "0.0000")
+                lblBuyAvg.Text = Format(If(Val(PosRow("TotBuyQty").ToString) = 0, 0, Val(PosRow("TotBuyVal").ToString) / Val(PosRow("TotBuyQty").ToString)), "0.0000")
+                lblSellAvg.Text = Format(If(Val(PosRow("TotSellQty").ToString) = 0, 0, Val(PosRow("TotSellVal").ToString) / Val(PosRow("TotSellQty").ToString)), "0.0000")
                 lblNetPos.Text = PosRow("NetQty").ToString
             End If
         Next

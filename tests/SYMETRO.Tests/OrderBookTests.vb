@@ -18,7 +18,7 @@ Public Class OrderBookTests
         CLRM.dsCLRM = New DataSet
         CLRM.CreateCLRMTables()
         PositionTests.AddRow("Contracts", "ProdId", 1, "ContractId", 101, "Multiplier", 1, "PriceDenom", 100)
-        PositionTests.AddRow("ClientLevelMargin", "ClientCode", "CL001", "ClientType", "N", "Status", "A")
+        PositionTests.AddRow("ClientLevelMargin", "ClientCode", "CL001", "ClientType", "N", "Status", "A", "TradingLimit", 1000000)
         Return Data
     End Function
 
@@ -75,6 +75,41 @@ Public Class OrderBookTests
         Assert.Equal(0, Sheet.RowCount)
         Assert.Equal("", PendingFile())
         Assert.Null(CLRM.dsCLRM.Tables("Orders").Rows.Find(Placed.OrderId))
+        Book.Close()
+        PositionTests.Disconnect()
+    End Sub
+
+    ''' <summary>
+    ''' A sell of CL002 at 6500.00 rests between the stand-in's bid and offer; a buy of CL001 at the
+    ''' same price trades with it. The server's 1602 messages reach Start's queues (as its own
+    ''' route does), which write the trade file and take the trade to CLRM.
+    ''' </summary>
+    <Fact>
+    Public Sub CrossingBuyAndSellMakeATradeInTheTradeBookAndTheCLRMPosition()
+        Dim Data = SetUp()
+        Dim Route = GetType(Start).GetProperty("UMSRouteObj", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(OrderFormsTests.MainWindow())
+        Init.NIML_MsgBridge.UMSRouteRegister.Add(Route)
+        PositionTests.AddRow("ContractIM", "ContractId", 101, "IMPerc", 5, "ELMPerc", 1, "SMSide", "B", "AppliedPrice", 6500)
+        PositionTests.AddRow("ClientOpenPosMargin", "ClientCode", "CL001", "ClientType", "N", "ProductId", 1, "ContractId", 101)
+        PositionTests.AddRow("IdxCOPM", "idxKey", "CL001_N_1", "StartPos", 0, "EndPos", 0)
+
+        PlaceOrder("S"c, "CL002", 3, 6500D).Close()
+        PlaceOrder("B"c, "CL001", 3, 6500D).Close()
+        Dim TradeFile = Path.Combine(Init.PathStr, Init.TradeFileName)
+        PositionTests.WaitUntil(Function() File.Exists(TradeFile) AndAlso File.ReadAllLines(TradeFile).Length = 2 AndAlso CLRM.dsCLRM.Tables("TradeBook").Rows.Count = 1)
+
+        Dim Book As New frmBook(frmBook.eBook.TradeBook)
+        Book.Show()
+        Dim Sheet = Book.MainGrid.ActiveSheet
+        Assert.Equal(2, Sheet.RowCount)
+        For Row = 0 To 1
+            Assert.Equal("GOLDDEC2026", Sheet.Cells(Row, 0).Text)
+            Assert.Equal(If(Sheet.Cells(Row, 2).Text = "B", "CL001", "CL002"), Sheet.Cells(Row, 7).Text)
+            Assert.Equal(3, CInt(Sheet.Cells(Row, 3).Value))
+            Assert.Equal(6500D, CDec(Sheet.Cells(Row, 4).Value))
+        Next
+        Assert.Equal(3, CInt(CLRM.dsCLRM.Tables("ClientOpenPosMargin").Rows(0)("NetQty")))
+        Assert.Equal("", PendingFile())
         Book.Close()
         PositionTests.Disconnect()
     End Sub
