@@ -126,10 +126,11 @@ Partial Public Class Start
     End Sub
 
     ''' <summary>
-    ''' Position transfers, like their entries in the Futures menu, are kept by nothing here.
+    ''' Position transfers, like their entries in the Futures menu, and order batches are kept by
+    ''' nothing here.
     ''' </summary>
-    Private Sub MnuRepPositionTransfer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRepPositionTransfer.Click
-        OpenMyMsgBox(MnuRepPositionTransfer.Text, "Not available in this workstation.")
+    Private Sub MnuRepPositionTransfer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRepPositionTransfer.Click, BatchEntryToolStripMenuItem.Click
+        OpenMyMsgBox(CType(sender, ToolStripMenuItem).Text.Replace("&", ""), "Not available in this workstation.")
     End Sub
 
     ''' <summary>
