@@ -324,7 +324,7 @@ Partial Public Class Start
     Private Sub SettingsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SettingsToolStripMenuItem.Click
         Dim MainSet As New AlertMainSettingsClass
         MainSet.ReadSettings()
-        Dim MainCls As AlertMainClass = IIf(MainSet.AltDet.Count > 0, MainSet.AltDet(0), New AlertMainClass)
+        Dim MainCls As AlertMainClass = If(MainSet.AltDet.Count > 0, MainSet.AltDet(0), New AlertMainClass)
         Dim MainTbl As New DataTable("General")
         Dim MainFlds() As Reflection.FieldInfo = GetType(AlertMainClass).GetFields()
         For Each Fld As Reflection.FieldInfo In MainFlds
