@@ -42,8 +42,8 @@ Partial Public Class Start
 
     ''' <summary>
     ''' Runs on the broadcast thread: the message goes to PostBCastFetchArr, which
-    ''' BCastFetchTimer_Tick reads. A message that names a contract waits until the download has
-    ''' filled the market watch array it is looked up in.
+    ''' BCastFetchTimer_Tick reads. A message that names a contract is dropped until the download
+    ''' has filled the market watch array that the tick looks it up in.
     ''' </summary>
     Private Sub BCastRouteObj_UMSArrived(ByVal UMSType As Integer) Handles BCastRouteObj.UMSArrived
         Dim BCastArr As Byte() = BCastRouteObj.Fetch()
