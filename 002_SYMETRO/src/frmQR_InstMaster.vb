@@ -8,6 +8,8 @@ Public Class frmQR_InstMaster
     End Sub
 
     Protected Overrides Sub FillData()
+        ' A master with no rows leaves InstClientArr unset.
+        If Init.InstClientArr Is Nothing Then Exit Sub
         For i As Integer = 1 To Init.InstClientArr.GetLength(0) - 1
             With Init.InstClientArr(i)
                 AddRow(.ClientCode, .ClientName, .ClientId, .ClientType, .ClrMemberCd, .ClrMemberName, .GroupId)
