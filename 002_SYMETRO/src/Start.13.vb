@@ -415,8 +415,11 @@ Partial Public Class Start
         OpenMyMsgBox(CType(sender, ToolStripMenuItem).Text.Replace("&&", "&"), "Not available in this workstation.")
     End Sub
 
+    ''' <summary>
+    ''' The book of ErrorRectFileName, which DL_ErrRect writes.
+    ''' </summary>
     Private Sub SubmittedErrorRectificationToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SubmittedErrorRectificationToolStripMenuItem.Click
-        ShowChild(frmErrRect)
+        OpenBook(frmBook.eBook.ErrorRect)
     End Sub
 
 #End Region
