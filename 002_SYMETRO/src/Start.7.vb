@@ -43,7 +43,10 @@ Partial Public Class Start
     Public Function OpenPMBConnection() As Boolean
         TempTCP = New compTCP
         TempTCP.SocketName = "PMB"
-        If TempTCP.Connect(GetCTSIP(), CInt(Val(GetDefSetVal("TCPPORT")))) = False Then Return False
+        If TempTCP.Connect(GetCTSIP(), CInt(Val(GetDefSetVal("TCPPORT")))) = False Then
+            ConfirmCTSIP()
+            If TempTCP.Connect(GetCTSIP(), CInt(Val(GetDefSetVal("TCPPORT")))) = False Then Return False
+        End If
         TempTCP.DisConnect()
         TempTCP.Dispose()
         PortAllocationFlag = True
