@@ -45,6 +45,7 @@ Partial Public Class Start
         TempTCP.SocketName = "PMB"
         If TempTCP.Connect(GetCTSIP(), CInt(Val(GetDefSetVal("TCPPORT")))) = False Then
             ConfirmCTSIP()
+            TempTCP = New compTCP
             If TempTCP.Connect(GetCTSIP(), CInt(Val(GetDefSetVal("TCPPORT")))) = False Then Return False
         End If
         TempTCP.DisConnect()
