@@ -42,8 +42,8 @@ Partial Public Class Start
 
     ''' <summary>
     ''' Runs on the broadcast thread: the message goes to PostBCastFetchArr, which
-    ''' BCastFetchTimer_Tick reads. A message that names a contract waits until the download has
-    ''' filled the market watch array it is looked up in.
+    ''' BCastFetchTimer_Tick reads. A message that names a contract is dropped until the download
+    ''' has filled the market watch array that the tick looks it up in.
     ''' </summary>
     Private Sub BCastRouteObj_UMSArrived(ByVal UMSType As Integer) Handles BCastRouteObj.UMSArrived
         Dim BCastArr As Byte() = BCastRouteObj.Fetch()
@@ -324,7 +324,7 @@ Partial Public Class Start
     Private Sub SettingsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SettingsToolStripMenuItem.Click
         Dim MainSet As New AlertMainSettingsClass
         MainSet.ReadSettings()
-        Dim MainCls As AlertMainClass = IIf(MainSet.AltDet.Count > 0, MainSet.AltDet(0), New AlertMainClass)
+        Dim MainCls As AlertMainClass = If(MainSet.AltDet.Count > 0, MainSet.AltDet(0), New AlertMainClass)
         Dim MainTbl As New DataTable("General")
         Dim MainFlds() As Reflection.FieldInfo = GetType(AlertMainClass).GetFields()
         For Each Fld As Reflection.FieldInfo In MainFlds
@@ -415,8 +415,11 @@ Partial Public Class Start
         OpenMyMsgBox(CType(sender, ToolStripMenuItem).Text.Replace("&&", "&"), "Not available in this workstation.")
     End Sub
 
+    ''' <summary>
+    ''' The book of ErrorRectFileName, which DL_ErrRect writes.
+    ''' </summary>
     Private Sub SubmittedErrorRectificationToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SubmittedErrorRectificationToolStripMenuItem.Click
-        ShowChild(frmErrRect)
+        OpenBook(frmBook.eBook.ErrorRect)
     End Sub
 
 #End Region

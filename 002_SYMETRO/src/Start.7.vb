@@ -43,7 +43,11 @@ Partial Public Class Start
     Public Function OpenPMBConnection() As Boolean
         TempTCP = New compTCP
         TempTCP.SocketName = "PMB"
-        If TempTCP.Connect(GetCTSIP(), CInt(Val(GetDefSetVal("TCPPORT")))) = False Then Return False
+        If TempTCP.Connect(GetCTSIP(), CInt(Val(GetDefSetVal("TCPPORT")))) = False Then
+            ConfirmCTSIP()
+            TempTCP = New compTCP
+            If TempTCP.Connect(GetCTSIP(), CInt(Val(GetDefSetVal("TCPPORT")))) = False Then Return False
+        End If
         TempTCP.DisConnect()
         TempTCP.Dispose()
         PortAllocationFlag = True
