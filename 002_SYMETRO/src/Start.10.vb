@@ -122,7 +122,7 @@ Partial Public Class Start
     End Sub
 
     Private Sub MnuRepSubErrorRect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRepSubErrorRect.Click
-        ShowChild(frmErrRect)
+        OpenBook(frmBook.eBook.ErrorRect)
     End Sub
 
     ''' <summary>

@@ -2,10 +2,10 @@ Imports System.IO
 
 ''' <summary>
 ''' The order and trade books that no form of the program shows: the returned orders, the trade
-''' book, the institutional, delivery and spread books. One window lists the lines of the book's
-''' files, as the download, Start.4.vb and Start.8.vb keep them, a column per field (Maps: the
-''' field of each column in each file, -1 for none); the spread books list their tables of the
-''' spread-order database. Refresh reads them again.
+''' book, the institutional, delivery and spread books and the error rectifications. One window
+''' lists the lines of the book's files, as the download, Start.4.vb and Start.8.vb keep them, a
+''' column per field (Maps: the field of each column in each file, -1 for none); the spread books
+''' list their tables of the spread-order database. Refresh reads them again.
 ''' </summary>
 Public Class frmBook
     Inherits frmQR_Base
@@ -18,6 +18,7 @@ Public Class frmBook
         DCPending
         DCReturned
         DCTradeBook
+        ErrorRect
         SpreadPending
         SpreadTrades
     End Enum
@@ -56,6 +57,9 @@ Public Class frmBook
             Case eBook.DCReturned
                 Files = {RetOrdFileDCName}
                 Maps = {RetMap}
+            Case eBook.ErrorRect
+                Files = {ErrorRectFileName}
+                Maps = {New Integer() {0, 1, 2, 3, 4, 5, 6, 7, 8}}
             Case eBook.SpreadPending
                 SelStr = "SELECT * FROM SpreadOrders WHERE RemQty > 0 AND NOT DelFlag"
             Case eBook.SpreadTrades
@@ -68,7 +72,7 @@ Public Class frmBook
 
     Private Shared Function BookCaption(ByVal PassBook As eBook) As String
         Return New String() {"Returned Orders", "Trade Book", "Inst. Orders (Pending)", "Inst. Orders (Returned)", "Order Book (Pending) (DC)", _
-            "Order Book (Returned) (DC)", "Trade Book (DC)", "Spread Order Book (Pending)", "Spread Trade Book"}(PassBook)
+            "Order Book (Returned) (DC)", "Trade Book (DC)", "Submitted Error Rectifications", "Spread Order Book (Pending)", "Spread Trade Book"}(PassBook)
     End Function
 
     Private Shared Function BookCols(ByVal PassBook As eBook) As String
@@ -78,6 +82,7 @@ Public Class frmBook
             Case eBook.InstPending : Return "Contract|C,Buy/Sell|S,Quantity|I,Price|R,Trigger Price|R,Days|I,Order Type|S,Order Id|S,Client Type|S,Client Code|S,Time|S,Date|S"
             Case eBook.InstReturned : Return "Contract|C,Buy/Sell|S,Quantity|I,Price|R,Trigger Price|R,Reason|I,Days|I,Order Type|S,Order Id|S,Client Code|S,Time|S"
             Case eBook.DCPending : Return "Contract|C,Buy/Sell|S,Order Quantity|I,Pending Quantity|I,Price|R,Days|I,Order Type|S,Order Id|S,Retention|S,Client Code|S,Client Type|S,Time|S"
+            Case eBook.ErrorRect : Return "Contract|C,Trade Id|S,Quantity|I,Price|R,Client Code|S,New Client Code|S,Time|S,Client Type|S,Status|S"
         End Select
         Return "Order Id|S"
     End Function
