@@ -14,7 +14,7 @@ Partial Module Utility
             Dim lclMWClass As MWClass
             ' If the file is missing, MWDet is left exactly as it was rather than emptied.
             If File.Exists(FileNameStr) = True Then
-                Dim XR As XmlReader = XmlReader.Create(New StringReader(File.ReadAllText(FileNameStr)), lclXmlReadSettings)
+                Dim XR As XmlReader = XmlReader.Create(FileNameStr, lclXmlReadSettings)
                 ' Cleared only after the reader has opened, so a file that cannot be opened leaves
                 ' the current entries in place.
                 MWDet.Clear()

@@ -147,7 +147,7 @@ Partial Module Utility
             Dim temprot As MWDCClass
 
             If File.Exists(FileNameStr) Then
-                reader = XmlReader.Create(New StringReader(File.ReadAllText(FileNameStr)), settings)
+                reader = XmlReader.Create(FileNameStr, settings)
 
                 ' The list is cleared only when the file exists. Without the file, whatever is
                 ' already in memory is kept.
