@@ -813,6 +813,11 @@ Namespace FarPoint.Win.Spread
             Return MyBase.IsInputKey(keyData)
         End Function
 
+        ''' <summary>Typed characters belong to the grid, not to the form's mnemonics.</summary>
+        Protected Overrides Function IsInputChar(charCode As Char) As Boolean
+            Return True
+        End Function
+
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             MyBase.OnKeyDown(e)
             Dim s = ActiveSheet
