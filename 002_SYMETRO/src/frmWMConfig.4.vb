@@ -28,12 +28,13 @@ Partial Public Class frmWMConfig
 
     ''' <summary>
     ''' The Column tab: one row per market watch column (tick = shown, name, hidden column name), in
-    ''' the layout's SEL_COLUMNS order ("name:1" a column), the columns it leaves out after them.
+    ''' the layout's SEL_COLUMNS order ("name:1" a column), the columns it leaves out after them
+    ''' (slots with no column are left out).
     ''' </summary>
     Friend Shared Sub FillColGrid(ByVal Grid As FpSpread, ByVal ColArr() As Init.eMWColumn, ByVal SelCols As String)
         Dim Order As New List(Of Integer), Shown As New List(Of Boolean)
         For Each Ent As String In Split(SelCols, ",")
-            If Ent.Length < 2 Then Continue For
+            If Ent.Length < 3 Then Continue For
             For c As Integer = 0 To ColArr.Length - 1
                 If UCase(ColArr(c).ColName) = UCase(Strings.Left(Ent, Ent.Length - 2)) And Not Order.Contains(c) Then
                     Order.Add(c) : Shown.Add(Strings.Right(Ent, 1) = "1")
@@ -41,7 +42,7 @@ Partial Public Class frmWMConfig
             Next
         Next
         For c As Integer = 0 To ColArr.Length - 1
-            If Not Order.Contains(c) Then Order.Add(c) : Shown.Add(True)
+            If Not Order.Contains(c) And ColArr(c).ColName <> "" Then Order.Add(c) : Shown.Add(True)
         Next
         With Grid.Sheets(0)
             .ColumnCount = 3
