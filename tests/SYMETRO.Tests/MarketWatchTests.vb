@@ -5,6 +5,7 @@ Imports FarPoint.Win.Spread
 ''' <summary>
 ''' The futures market watch: its layout created, opened and deleted through the program's forms,
 ''' a market picture broadcast reaching its grid, and the market watch query against the stand-in.
+''' Each test hides the main window again, so that its tickers stay still for the tests after it.
 ''' </summary>
 <Collection("Init")>
 Public Class MarketWatchTests
@@ -80,6 +81,7 @@ Public Class MarketWatchTests
         End Using
         Assert.DoesNotContain("<Name>Metals</Name>", File.ReadAllText(XmlFile))
         MW.Close()
+        MainWindow().Hide()
     End Sub
 
     <Fact>
@@ -109,6 +111,7 @@ Public Class MarketWatchTests
         Assert.Equal(6510.0, CDbl(Cell.Value))
         Assert.Equal(651000, Init.MWArr(1).BuyPrice)
         MW.Close()
+        MainWindow().Hide()
     End Sub
 
     <Fact>
@@ -134,6 +137,8 @@ Public Class MarketWatchTests
             Query.Close()
         Finally
             Server.Kill()
+            MainWindow().Hide()
+            Init.LogOnStatus = Init.eLogOnStatus.NOT_LOGGED_ON
             Init.ConnStatus = Init.eConnStatus.NO_STATUS
             Init.NIML_MsgBridge.StopMsgBridge()
         End Try
