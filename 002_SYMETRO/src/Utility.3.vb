@@ -82,6 +82,8 @@ Partial Module Utility
                 End With
             Next
         Else
+            CreateIsDefDCXMLFile()
+            AddMenuItemDC()
         End If
     End Function
 

@@ -92,15 +92,15 @@ Public Class frmMWDCBBO
         lblSeriesCode.Text = SeriesDCArr(IdxSeriesDCArr).SeriesCode & " - " & SeriesArr(IdxSeriesArr).SeriesCode
         ' Prices are stored as integers scaled by PriceDenom, e.g. 123450 with PriceDenom 100
         ' shows 1,234.5000 under a culture grouping by three.
-        lblLTP.Text = Format(MWDCArr(Idx).LastTradePrice / SeriesDCArr(IdxSeriesArr).PriceDenom, "##,##,##0.0000")
+        lblLTP.Text = Format(MWDCArr(Idx).LastTradePrice / SeriesDCArr(IdxSeriesDCArr).PriceDenom, "##,##,##0.0000")
         lblLTQ.Text = MWDCArr(Idx).LastTradeQty
         ' "00:00:00" means no trade yet and is shown as N/A.
         LastTrdTime.Text = IIf(MWDCArr(Idx).LastTrdTime.Equals("00:00:00"), "N/A", MWDCArr(Idx).LastTrdTime)
 
         ' Day high and low hold sentinels beyond ±9999999 until a trade sets them; those leave the
         ' labels blank.
-        If MWDCArr(Idx).HighPrice > -9999999 Then lblDayHigh.Text = Format(MWDCArr(Idx).HighPrice / SeriesDCArr(IdxSeriesArr).PriceDenom, "##,##,##0.0000")
-        If MWDCArr(Idx).LowPrice < 9999999 Then lblDayLow.Text = Format(MWDCArr(Idx).LowPrice / SeriesDCArr(IdxSeriesArr).PriceDenom, "##,##,##0.0000")
+        If MWDCArr(Idx).HighPrice > -9999999 Then lblDayHigh.Text = Format(MWDCArr(Idx).HighPrice / SeriesDCArr(IdxSeriesDCArr).PriceDenom, "##,##,##0.0000")
+        If MWDCArr(Idx).LowPrice < 9999999 Then lblDayLow.Text = Format(MWDCArr(Idx).LowPrice / SeriesDCArr(IdxSeriesDCArr).PriceDenom, "##,##,##0.0000")
         lblNoTrades.Text = MWDCArr(Idx).NoOfTrades
         lblTradeVol.Text = MWDCArr(Idx).TotVol
         If MWDCArr(Idx).TotVol > 0 Then
@@ -117,15 +117,15 @@ Public Class frmMWDCBBO
         For I As Integer = 0 To 4
             With BBOGrid.Sheets(0)
                 .Cells.Item(I, cBBOGrid.BidQty).Text = IIf(MWDCArr(Idx).BBOArr(I).BuyQty = 0, "", MWDCArr(Idx).BBOArr(I).BuyQty)
-                .Cells.Item(I, cBBOGrid.BidPrice).Text = IIf(MWDCArr(Idx).BBOArr(I).BuyPrice = 0, "", Format(MWDCArr(Idx).BBOArr(I).BuyPrice / SeriesDCArr(IdxSeriesArr).PriceDenom, "##,##,##0.0000"))
-                .Cells.Item(I, cBBOGrid.OfferPrice).Text = IIf(MWDCArr(Idx).BBOArr(I).SellPrice = 0, "", Format(MWDCArr(Idx).BBOArr(I).SellPrice / SeriesDCArr(IdxSeriesArr).PriceDenom, "##,##,##0.0000"))
+                .Cells.Item(I, cBBOGrid.BidPrice).Text = IIf(MWDCArr(Idx).BBOArr(I).BuyPrice = 0, "", Format(MWDCArr(Idx).BBOArr(I).BuyPrice / SeriesDCArr(IdxSeriesDCArr).PriceDenom, "##,##,##0.0000"))
+                .Cells.Item(I, cBBOGrid.OfferPrice).Text = IIf(MWDCArr(Idx).BBOArr(I).SellPrice = 0, "", Format(MWDCArr(Idx).BBOArr(I).SellPrice / SeriesDCArr(IdxSeriesDCArr).PriceDenom, "##,##,##0.0000"))
                 .Cells.Item(I, cBBOGrid.OfferQty).Text = IIf(MWDCArr(Idx).BBOArr(I).SellQty = 0, "", MWDCArr(Idx).BBOArr(I).SellQty)
             End With
 
         Next I
         ' These are the stored DPR percentages, shown with two decimals.
-        lblDPRHighVal.Text = Format((SeriesDCArr(IdxSeriesArr).DPRPerc_High), "######0.00")
-        lblDPRLowVal.Text = Format((SeriesDCArr(IdxSeriesArr).DPRPerc_Low), "######0.00")
+        lblDPRHighVal.Text = Format((SeriesDCArr(IdxSeriesDCArr).DPRPerc_High), "######0.00")
+        lblDPRLowVal.Text = Format((SeriesDCArr(IdxSeriesDCArr).DPRPerc_Low), "######0.00")
 
 
 

@@ -371,8 +371,8 @@ Partial Public Class frmMarketwatchDC
 
             workRow("MarketLot") = SeriesDCArr(Idx).MarketLot
             workRow("ContractName") = SeriesDCArr(Idx).SeriesName
-            workRow("PQF") = GetProductPQF(SeriesDCArr(McastIdx).ProdId)
-            workRow("TradingUnit") = GetProductTU(SeriesDCArr(McastIdx).ProdId)
+            workRow("PQF") = GetProductPQF(SeriesArr(McastIdx).ProdId)
+            workRow("TradingUnit") = GetProductTU(SeriesArr(McastIdx).ProdId)
             workRow("Multiplier") = SeriesDCArr(Idx).Multiplier
 
             ' Volume and value default to 0, so these cells are never empty even when no trade is

@@ -181,6 +181,7 @@ Public Module Download
         PutBE(R, 167, C.Depth, 4)
         PutStr(R, 171, "", 1)
         PutStr(R, 172, "", 2)
+        PutBE(R, 178, C.NearId, 4)
         PutStr(R, 186, C.StartDate, 10)
         PutStr(R, 196, C.ExpDate, 10)
         PutStr(R, 206, C.Month, 6)

@@ -26,6 +26,8 @@ End Class
 
 Public Class Contract
     Public Id, Depth, DPRHigh, DPRLow, BasePrice, ClosePrice, OpenInterest As Integer
+    ' A delivery contract's near futures contract.
+    Public NearId As Integer
     Public IM, IMSpread, ELM, ELMSpread, AM, SM, OM As Integer
     Public Prod As Product
     Public Code, Name, ContractType, StartDate, ExpDate, Month, SMSide As String
@@ -125,7 +127,7 @@ Public Class ServerData
                 .ContractType = Att(E, "Type"), .StartDate = Att(E, "Start"), .ExpDate = Att(E, "Expiry"), .Month = Att(E, "Month"), .Depth = Num(E, "Depth"),
                 .DPRHigh = Num(E, "DPRHigh"), .DPRLow = Num(E, "DPRLow"), .BasePrice = Num(E, "BasePrice"), .ClosePrice = Num(E, "ClosePrice"), .OpenInterest = Num(E, "OpenInterest"),
                 .IM = Num(E, "IM"), .IMSpread = Num(E, "IMSpread"), .ELM = Num(E, "ELM"), .ELMSpread = Num(E, "ELMSpread"), .AM = Num(E, "AM"), .SM = Num(E, "SM"),
-                .SMSide = Att(E, "SMSide"), .OM = Num(E, "OM"), .Delivery = Att(E, "Delivery") = "Y"})
+                .SMSide = Att(E, "SMSide"), .OM = Num(E, "OM"), .Delivery = Att(E, "Delivery") = "Y", .NearId = Num(E, "Near")})
         Next
         For Each E As XElement In Root.Elements("Client")
             Dim C As New Client With {.Code = Att(E, "Code"), .ClientType = Att(E, "Type"), .MemberCode = Att(E, "Member"), .Status = Att(E, "Status"),
