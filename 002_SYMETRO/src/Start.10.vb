@@ -52,6 +52,14 @@ Partial Public Class Start
             OrdDC.ipOrdPrice.Value = IIf(Side = "B", SPrice, BPrice)
             Exit Sub
         End If
+        ' The delivery market picture fills the order from its active depth row.
+        If TypeOf ActiveMdiChild Is frmMWDCBBO Then
+            Dim BBO As frmMWDCBBO = ActiveMdiChild
+            Dim OrdDC As New frmOrderDC With {.FormType = Side, .FillSeriesId = BBO.SeriesId, .MdiParent = Me}
+            OrdDC.Show()
+            BBO.setOrderProp(OrdDC)
+            Exit Sub
+        End If
 
         Dim Ord As New frmOrder
         Ord.FormType = Side
