@@ -118,14 +118,18 @@ Partial Public Class Start
         If Cfg.ShowDialog(Me) = DialogResult.OK Then OpenMarketWatch(Cfg.txtMWName.Text, True)
     End Sub
 
+    ''' <summary>
+    ''' The delete forms are shown modeless: they close the deleted layout's window, and Mono closes
+    ''' no window while a modal one is up.
+    ''' </summary>
     Private Sub DeleteMarketWatchToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteMarketWatchToolStripMenuItem.Click
         Dim Del As New frmMWDel
-        Del.ShowDialog(Me)
+        Del.Show(Me)
     End Sub
 
     Private Sub ToolStripMenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         Dim Del As New frmMWDCDel
-        Del.ShowDialog(Me)
+        Del.Show(Me)
     End Sub
 
     ''' <summary>

@@ -5,7 +5,6 @@ Imports FarPoint.Win.Spread
 ''' <summary>
 ''' The futures market watch: its layout created, opened and deleted through the program's forms,
 ''' a market picture broadcast reaching its grid, and the market watch query against the stand-in.
-''' Each test hides the main window again, so that its tickers stay still for the tests after it.
 ''' </summary>
 <Collection("Init")>
 Public Class MarketWatchTests
@@ -72,16 +71,15 @@ Public Class MarketWatchTests
                                      Next
                                  Next
                              End Sub
-        Using Del As New frmMWDel
-            Del.Show()
+        MainWindow().DeleteMarketWatchToolStripMenuItem.PerformClick()
+        Using Del = Application.OpenForms.OfType(Of frmMWDel)().Single()
             Ctl(Of ComboBox)(Del, "cmbMWName").SelectedItem = "Metals"
             Yes.Start()
             Ctl(Of Button)(Del, "btnQuery").PerformClick()
             Yes.Stop()
         End Using
         Assert.DoesNotContain("<Name>Metals</Name>", File.ReadAllText(XmlFile))
-        MW.Close()
-        MainWindow().Hide()
+        Assert.DoesNotContain(MW, MainWindow().MdiChildren)
     End Sub
 
     <Fact>
@@ -111,7 +109,6 @@ Public Class MarketWatchTests
         Assert.Equal(6510.0, CDbl(Cell.Value))
         Assert.Equal(651000, Init.MWArr(1).BuyPrice)
         MW.Close()
-        MainWindow().Hide()
     End Sub
 
     <Fact>
@@ -137,7 +134,31 @@ Public Class MarketWatchTests
             Query.Close()
         Finally
             Server.Kill()
-            MainWindow().Hide()
+            Init.LogOnStatus = Init.eLogOnStatus.NOT_LOGGED_ON
+            Init.ConnStatus = Init.eConnStatus.NO_STATUS
+            Init.NIML_MsgBridge.StopMsgBridge()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheDefaultDeliveryMarketWatchShowsTheStandInsDeliveryContract()
+        Dim Server = ServerStandInTests.StartServer()
+        Try
+            CLRM.dsCLRM = New DataSet
+            ' The download asks through MITAREN_MsgBridge, the log-on through NIML_MsgBridge: one bridge, as Start_Load makes them.
+            Init.MITAREN_MsgBridge = Init.NIML_MsgBridge
+            ServerStandInTests.LogOnAs("pass1")
+            ' As at start-up: with no MWDCConfig.xml the default delivery layout is written and listed.
+            Utility.AddMenuItemDC()
+            Dim Entry = MainWindow().ToolStripDropDownButtonDC.DropDownItems(0).Text
+            Dim MW = CType(MainWindow().OpenMarketWatch(Entry, True), frmMarketwatchDC)
+            Dim Sheet = Ctl(Of FpSpread)(MW, "MainGrid").Sheets(0)
+            Assert.Equal("COTTONDEC2026", Sheet.Cells(0, ColumnOf(MW.MainGrid, "ContractCode")).Text)
+            Assert.Equal("COTTONJAN2027", Sheet.Cells(0, ColumnOf(MW.MainGrid, "FContractCode")).Text)
+            Assert.Equal(21410.0, CDbl(Sheet.Cells(0, ColumnOf(MW.MainGrid, "SellPrice")).Value))
+            MW.Close()
+        Finally
+            Server.Kill()
             Init.LogOnStatus = Init.eLogOnStatus.NOT_LOGGED_ON
             Init.ConnStatus = Init.eConnStatus.NO_STATUS
             Init.NIML_MsgBridge.StopMsgBridge()

@@ -16,6 +16,8 @@ Public Class StartTests
             ' With no saved market watch, Load writes the default one.
             Assert.True(IO.File.Exists(Init.PathStr & "\MWConfig.xml"))
             Main.Close()
+            ' A closed main window's timers stop: its tickers write no more into its disposed boxes.
+            Assert.False(Main.BCastFetchTimer.Enabled)
         Finally
             IO.File.Delete(Init.PathStr & "\MWConfig.xml")
             IO.Directory.Delete(Init.PathStr, True)
