@@ -27,4 +27,3 @@ Imports System.Runtime.InteropServices
 <Assembly: AssemblyVersion("1.0.2.0")>
 
 <Assembly: AssemblyFileVersion("1.0.2.0")>
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("SYMETRO.Tests")>
