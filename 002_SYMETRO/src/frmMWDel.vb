@@ -44,10 +44,8 @@ Public Class frmMWDel
         ' The exchange default becomes the default when the deleted layout was it.
         If is_def Then
             mwConfig = mw.GetElementByName("IIBX Default")
-            If mwConfig IsNot Nothing Then
-                mwConfig.IS_DEFAULT = "Y"
-                mw.SetElement(mwConfig)
-            End If
+            mwConfig.IS_DEFAULT = "Y"
+            mw.SetElement(mwConfig)
         End If
 
         ' An open window of the deleted layout ("Market Watch [ name ]") is closed.

@@ -44,16 +44,6 @@ Public Class frmOrderDC
         ClientCd = ipClientCode.Text.Trim
         ClientType = cmbClientType.Text.Trim
         Qty = CInt(ipOrdQty.Value)
-        If Qty <= 0 Then
-            Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Quantity should be greater than zero !")
-            Exit Sub
-        ElseIf CDec(ipOrdPrice.Value) <= 0 Then
-            Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Price should be greater than zero !")
-            Exit Sub
-        ElseIf ClientCd = "" Then
-            Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Client Code can not be blank !")
-            Exit Sub
-        End If
 
         PriceDenom = SeriesDCArr(Utility.FindSeriesDCArrIndex(FillSeriesId)).PriceDenom
         Price = CInt(Math.Round(CDec(ipOrdPrice.Value) * PriceDenom))

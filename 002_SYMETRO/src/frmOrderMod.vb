@@ -68,11 +68,6 @@ Public Class frmOrderMod
         Dim ReqId, ReplyId, RetVal, PriceDenom, Days As Integer
         Dim oDays, oOrderId, oRet, oClient, oClType, oBS, oOrdType, oTick As Integer
 
-        If CInt(ipOrdQty.Value) <= 0 Then
-            Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Quantity should be greater than zero !")
-            Exit Sub
-        End If
-
         PriceDenom = SeriesArr(Utility.FindSeriesArrIndex(SeriesId)).PriceDenom
         Days = IIf(cmbRetention.SelectedIndex = frmOrder.eRetentionType.GTD, CInt(ipNoDays.Value), 0)
         If SLFlag Then

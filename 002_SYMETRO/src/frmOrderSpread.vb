@@ -50,12 +50,6 @@ Public Class frmOrderSpread
         If Idx = -1 Then
             Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Select a Spread Contract !")
             Exit Sub
-        ElseIf Qty <= 0 Then
-            Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Quantity should be greater than zero !")
-            Exit Sub
-        ElseIf ipClientCode.Text.Trim = "" Then
-            Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Client Code can not be blank !")
-            Exit Sub
         End If
 
         OrderId = Utility.GetOrderId(SpreadSeriesArr(Idx).SeriesId)

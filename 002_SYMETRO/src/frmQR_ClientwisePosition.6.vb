@@ -98,21 +98,13 @@ Partial Public Class frmQR_ClientwisePosition
             NetQty = Val(.Cells(RowIdx, cMainGrid.NetQuantity).Value & "")
         End With
         MWIdx = GetMWArrIdx(SeriesId)
-        If NetQty = 0 Or MWIdx = -1 Then
-            UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Warning, "No open position to square off !")
-            Return False
-        End If
+        If MWIdx = -1 Then Return False
         BuySell = If(NetQty > 0, "S", "B")
         If BestPriceFlag Then
             Price = IIf(NetQty > 0, MWArr(MWIdx).BBOArr(0).BuyPrice, MWArr(MWIdx).BBOArr(0).SellPrice)
         Else
             Price = GetBestPrice(NetQty, SeriesId)
         End If
-        If Price = 0 Then
-            UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Warning, "No opposite order in the market !")
-            Return False
-        End If
-        If MsgBox(IIf(BuySell = "B", "Buy ", "Sell ") & Abs(NetQty) & " " & GetSeriesCode(SeriesId) & " @ " & Format(Price / SeriesArr(FindSeriesArrIndex(SeriesId)).PriceDenom, "0.00##") & " for " & ClientCode & " ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Square Off") = MsgBoxResult.No Then Return False
 
         SendArr = GetSendArr(1201)
         Array.Copy(GetInt2ByteArr(SeriesId), 0, SendArr, cSendArrOffset + 0, 4)

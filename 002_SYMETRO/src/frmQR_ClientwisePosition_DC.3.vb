@@ -198,10 +198,7 @@ Partial Public Class frmQR_ClientwisePosition_DC
         SeriesId = Val(MainGrid.Sheets(0).Cells(RowIdx, cMainGrid.SeriesId).Value & "")
         NetQty = Val(MainGrid.Sheets(0).Cells(RowIdx, cMainGrid.NetQuantity).Value & "")
         MWIdx = GetMWDCArrIdx(SeriesId)
-        If NetQty = 0 Or MWIdx = -1 Or FindSeriesDCArrIndex(SeriesId) = -1 Then
-            UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Warning, "No open position to square off !")
-            Return False
-        End If
+        If MWIdx = -1 Or FindSeriesDCArrIndex(SeriesId) = -1 Then Return False
         For Level As Integer = 0 To IIf(BestPriceFlag, 0, 4)
             With MWDCArr(MWIdx).BBOArr(Level)
                 If IIf(NetQty > 0, .BuyPrice, .SellPrice) <> 0 Then Price = IIf(NetQty > 0, .BuyPrice, .SellPrice)
