@@ -25,8 +25,6 @@ Partial Class frmChangePW
         Me.txtOldPW = New System.Windows.Forms.TextBox
         Me.lblNewPW = New System.Windows.Forms.Label
         Me.txtNewPW = New System.Windows.Forms.TextBox
-        Me.lblConfPW = New System.Windows.Forms.Label
-        Me.txtConfPW = New System.Windows.Forms.TextBox
         Me.OK = New System.Windows.Forms.Button
         Me.Cancel = New System.Windows.Forms.Button
         Me.lblReplyText = New System.Windows.Forms.Label
@@ -75,37 +73,16 @@ Partial Class frmChangePW
         Me.txtNewPW.Size = New System.Drawing.Size(151, 24)
         Me.txtNewPW.TabIndex = 3
         '
-        'lblConfPW
-        '
-        Me.lblConfPW.Font = New System.Drawing.Font("Arial", 10.8!)
-        Me.lblConfPW.Location = New System.Drawing.Point(12, 92)
-        Me.lblConfPW.Name = "lblConfPW"
-        Me.lblConfPW.Size = New System.Drawing.Size(150, 26)
-        Me.lblConfPW.TabIndex = 4
-        Me.lblConfPW.Text = "Con&firm Password"
-        Me.lblConfPW.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        '
-        'txtConfPW
-        '
-        Me.txtConfPW.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.txtConfPW.Font = New System.Drawing.Font("Arial", 10.8!)
-        Me.txtConfPW.Location = New System.Drawing.Point(166, 94)
-        Me.txtConfPW.MaxLength = 15
-        Me.txtConfPW.Name = "txtConfPW"
-        Me.txtConfPW.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.txtConfPW.Size = New System.Drawing.Size(151, 24)
-        Me.txtConfPW.TabIndex = 5
-        '
         'OK
         '
         Me.OK.BackColor = System.Drawing.Color.Black
         Me.OK.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.OK.Font = New System.Drawing.Font("Arial", 10.8!)
         Me.OK.ForeColor = System.Drawing.Color.White
-        Me.OK.Location = New System.Drawing.Point(193, 134)
+        Me.OK.Location = New System.Drawing.Point(193, 98)
         Me.OK.Name = "OK"
         Me.OK.Size = New System.Drawing.Size(124, 27)
-        Me.OK.TabIndex = 6
+        Me.OK.TabIndex = 4
         Me.OK.Text = "&Change Password"
         Me.OK.UseVisualStyleBackColor = False
         '
@@ -116,10 +93,10 @@ Partial Class frmChangePW
         Me.Cancel.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Cancel.Font = New System.Drawing.Font("Arial", 10.8!)
         Me.Cancel.ForeColor = System.Drawing.Color.Black
-        Me.Cancel.Location = New System.Drawing.Point(65, 134)
+        Me.Cancel.Location = New System.Drawing.Point(65, 98)
         Me.Cancel.Name = "Cancel"
         Me.Cancel.Size = New System.Drawing.Size(124, 27)
-        Me.Cancel.TabIndex = 7
+        Me.Cancel.TabIndex = 5
         Me.Cancel.Text = "&Cancel"
         Me.Cancel.UseVisualStyleBackColor = False
         '
@@ -129,19 +106,19 @@ Partial Class frmChangePW
         Me.lblReplyText.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.lblReplyText.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblReplyText.ForeColor = System.Drawing.Color.Blue
-        Me.lblReplyText.Location = New System.Drawing.Point(20, 176)
+        Me.lblReplyText.Location = New System.Drawing.Point(20, 140)
         Me.lblReplyText.Name = "lblReplyText"
         Me.lblReplyText.Size = New System.Drawing.Size(380, 19)
-        Me.lblReplyText.TabIndex = 8
+        Me.lblReplyText.TabIndex = 6
         Me.lblReplyText.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblReplyImage
         '
         Me.lblReplyImage.BackColor = System.Drawing.Color.Ivory
-        Me.lblReplyImage.Location = New System.Drawing.Point(-1, 176)
+        Me.lblReplyImage.Location = New System.Drawing.Point(-1, 140)
         Me.lblReplyImage.Name = "lblReplyImage"
         Me.lblReplyImage.Size = New System.Drawing.Size(21, 19)
-        Me.lblReplyImage.TabIndex = 9
+        Me.lblReplyImage.TabIndex = 7
         '
         'frmChangePW
         '
@@ -150,13 +127,11 @@ Partial Class frmChangePW
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Beige
         Me.CancelButton = Me.Cancel
-        Me.ClientSize = New System.Drawing.Size(401, 200)
+        Me.ClientSize = New System.Drawing.Size(401, 164)
         Me.Controls.Add(Me.lblReplyImage)
         Me.Controls.Add(Me.lblReplyText)
         Me.Controls.Add(Me.Cancel)
         Me.Controls.Add(Me.OK)
-        Me.Controls.Add(Me.txtConfPW)
-        Me.Controls.Add(Me.lblConfPW)
         Me.Controls.Add(Me.txtNewPW)
         Me.Controls.Add(Me.lblNewPW)
         Me.Controls.Add(Me.txtOldPW)
@@ -177,8 +152,6 @@ Partial Class frmChangePW
     Friend WithEvents txtOldPW As System.Windows.Forms.TextBox
     Friend WithEvents lblNewPW As System.Windows.Forms.Label
     Friend WithEvents txtNewPW As System.Windows.Forms.TextBox
-    Friend WithEvents lblConfPW As System.Windows.Forms.Label
-    Friend WithEvents txtConfPW As System.Windows.Forms.TextBox
     Friend WithEvents OK As System.Windows.Forms.Button
     Friend WithEvents Cancel As System.Windows.Forms.Button
     Friend WithEvents lblReplyText As System.Windows.Forms.Label

@@ -19,7 +19,6 @@ Public Class frmChangePW
         Me.ControlBox = MenuFlag
         txtOldPW.Text = ""
         txtNewPW.Text = ""
-        txtConfPW.Text = ""
         Utility.UpdateFBStatus(lblReplyImage, lblReplyText, Init.eFBStatus.eFBStatus_Warning, IIf(MenuFlag, "", "Your password has expired, please change it."))
         txtOldPW.Focus()
     End Sub
@@ -33,11 +32,6 @@ Public Class frmChangePW
         Dim ReplyArr() As Byte
         Dim tmpArr() As Byte
         Dim ReturnVal As Integer
-
-        If txtNewPW.Text <> txtConfPW.Text Then
-            Utility.UpdateFBStatus(lblReplyImage, lblReplyText, Init.eFBStatus.eFBStatus_Error, "New Password and Confirm Password do not match !")
-            Exit Sub
-        End If
 
         SendArr = Utility.GetSendArr_New(CInt(Init.eMsgType.TCP_SELDAREX_CHANGE_PW_REQ))
         tmpArr = System.Text.Encoding.UTF8.GetBytes(Utility.PadR(txtOldPW.Text.Trim, 15))

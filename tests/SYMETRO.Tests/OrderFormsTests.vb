@@ -186,7 +186,6 @@ Public Class OrderFormsTests
         f.Show()
         Ctl(Of TextBox)(f, "txtOldPW").Text = "old1"
         Ctl(Of TextBox)(f, "txtNewPW").Text = "new2"
-        Ctl(Of TextBox)(f, "txtConfPW").Text = "new2"
         Dim Srv = Serve(Stream, Reply(Init.eMsgType.TCP_NSE_CHANGE_PW_RESP, "Password Changed"))
 
         Ctl(Of Button)(f, "OK").PerformClick()
