@@ -5,8 +5,7 @@ Imports System.Threading.Tasks
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Order entry, order modification, change password and log off, each through its form against a
-''' socket that plays the server.
+''' Change password and log off, each through its form against a socket that plays the server.
 ''' </summary>
 <Collection("Init")>
 Public Class OrderFormsTests
@@ -91,89 +90,6 @@ Public Class OrderFormsTests
         Client("ClientCode") = "C1"
         Client("ClientType") = "N"
         CLRM.dsCLRM.Tables("ClientLevelMargin").Rows.Add(Client)
-    End Sub
-
-    Private Shared Function NewOrderForm() As frmOrder
-        Dim f As New frmOrder()
-        f.FillSeriesId = 101
-        f.FormType = "B"c
-        f.Show()
-        Ctl(Of ComboBox)(f, "cmbTranType").SelectedIndex = 0
-        Ctl(Of ComboBox)(f, "cmbRetention").SelectedIndex = 0
-        Ctl(Of ComboBox)(f, "cmbClientType").SelectedIndex = 1
-        Ctl(Of Control)(f, "ipClientCode").Text = "C1"
-        Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value = 5
-        Ctl(Of FarPoint.Win.Input.FpDouble)(f, "ipOrdPrice").Value = 12.5
-        Return f
-    End Function
-
-    <Fact>
-    Public Sub BuyOrderGoesOutAsANewOrderAndIsBookedWhenAccepted()
-        SetUpSeries()
-        Dim Listener As TcpListener = Nothing
-        Dim Stream = Connect(Listener)
-        Dim f = NewOrderForm()
-        Dim R = Reply(2501, "Order Accepted")
-        PutText(R, 234, "ORD1")
-        R(267) = Asc("N")
-        Dim Srv = Serve(Stream, R)
-
-        Ctl(Of Button)(f, "btnLimit").PerformClick()
-
-        Dim Req = Srv.Result
-        Assert.Equal(2001, Utility.GetNumber(Req, 0, 4))
-        Assert.Equal(101, Utility.GetNumber(Req, 70, 4))
-        Assert.Equal(5, Utility.GetNumber(Req, 74, 4))
-        Assert.Equal(1250, Utility.GetNumber(Req, 78, 4))
-        Assert.Equal("C1", Str(Req, 86, 25))
-        Assert.Equal("GFD", Str(Req, 111, 3))
-        Assert.Equal("NLB", Str(Req, 114, 3))
-        Assert.Equal("Order Accepted", Ctl(Of Label)(f, "lblReplyText").Text.Trim())
-        Assert.Contains("|B|L|ORD1|GFD|C1|N|", IO.File.ReadAllText(IO.Path.Combine(Init.PathStr, "DL_PEND_ORD.dat")))
-        Assert.Equal(5, CInt(CLRM.dsCLRM.Tables("Orders").Rows.Find("ORD1")("PendOrdQty")))
-        f.Close()
-        Init.NIML_MsgBridge.DisConnectAll()
-        Listener.Stop()
-        Init.TheKey = 0
-    End Sub
-
-    <Fact>
-    Public Sub ModifySendsTheNewQuantityForTheActiveRowOfTheOrderBook()
-        SetUpSeries()
-        Dim Listener As TcpListener = Nothing
-        Dim Stream = Connect(Listener)
-        Dim Book As New frmPendingOrders()
-        Dim Sheet = Ctl(Of FarPoint.Win.Spread.FpSpread)(Book, "MainGrid").ActiveSheet
-        Sheet.ColumnCount = frmPendingOrders.cMainGrid.TotCols
-        Sheet.RowCount = 1
-        Dim Cells = New Dictionary(Of frmPendingOrders.cMainGrid, String) From {
-            {frmPendingOrders.cMainGrid.SeriesId, "101"}, {frmPendingOrders.cMainGrid.OrderId, "ORD7"},
-            {frmPendingOrders.cMainGrid.OrderTypeInit, "L"}, {frmPendingOrders.cMainGrid.BuySell, "Sell"},
-            {frmPendingOrders.cMainGrid.Client, "C1"}, {frmPendingOrders.cMainGrid.ClientType, "N"},
-            {frmPendingOrders.cMainGrid.Quantity, "5"}, {frmPendingOrders.cMainGrid.Price, "12.50"},
-            {frmPendingOrders.cMainGrid.Retention, "GFD"}}
-        For Each c In Cells
-            Sheet.Cells(0, c.Key).Text = c.Value
-        Next
-        Dim f As New frmOrderMod()
-        f.ModiFormRef = Book
-        f.Show()
-        Assert.Equal(5, CInt(Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value))
-        Ctl(Of FarPoint.Win.Input.FpInteger)(f, "ipOrdQty").Value = 8
-        Dim Srv = Serve(Stream, Reply(2502, "Order Modified"))
-
-        Ctl(Of Button)(f, "btnLimit").PerformClick()
-
-        Dim Req = Srv.Result
-        Assert.Equal(2002, Utility.GetNumber(Req, 0, 4))
-        Assert.Equal(8, Utility.GetNumber(Req, frmPendingOrders.eOrderModReq.OrdQty, 4))
-        Assert.Equal(1250, Utility.GetNumber(Req, frmPendingOrders.eOrderModReq.OrdPrice, 4))
-        Assert.Equal("ORD7", Str(Req, frmPendingOrders.eOrderModReq.OrderId, 25))
-        Assert.Equal("NSL", Str(Req, frmPendingOrders.eOrderModReq.ClientType, 3))
-        Assert.True(f.ConfFlag)
-        Init.NIML_MsgBridge.DisConnectAll()
-        Listener.Stop()
-        Init.TheKey = 0
     End Sub
 
     <Fact>

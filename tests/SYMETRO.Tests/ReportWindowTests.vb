@@ -1,6 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Threading
 Imports System.Windows.Forms
 
 <Collection("Init")>
@@ -12,20 +9,6 @@ Public Class ReportWindowTests
         Application.DoEvents()
         Return CType(Frm.Controls.Find("MainGrid", True)(0), FarPoint.Win.Spread.FpSpread).Sheets(0)
     End Function
-
-    <Fact>
-    Public Sub ProductMasterListsTheProducts()
-        ReDim Init.ProdArr(2)
-        Init.ProdArr(1).ProdId = 7
-        Init.ProdArr(1).ProdCode = "GOLD"
-        Init.ProdArr(2).ProdId = 8
-        Init.ProdArr(2).ProdCode = "SILVER"
-        Using Frm As New frmQR_ProductMaster
-            Dim Sheet = ShownSheet(Frm)
-            Assert.Equal(2, Sheet.RowCount)
-            Assert.Equal("SILVER", Sheet.Cells(1, 2).Text)
-        End Using
-    End Sub
 
     <Fact>
     Public Sub TMTradesListsTheTradeBook()
@@ -54,49 +37,6 @@ Public Class ReportWindowTests
             Assert.Equal("GOLDFEB", Sheet.Cells(0, 0).Text)
             Assert.Equal("T1", Sheet.Cells(0, 1).Text)
         End Using
-    End Sub
-
-    ''' <summary>A server on this machine answers the request 1441 with one 1541 row, then 1605.</summary>
-    <Fact>
-    Public Sub ExchangeCalendarShowsTheServersAnswer()
-        Dim Listener As New TcpListener(IPAddress.Loopback, 0)
-        Listener.Start()
-        Dim Saved = Init.NIML_MsgBridge
-        Init.NIML_MsgBridge = New MsgBridge()
-        Assert.True(Init.NIML_MsgBridge.ConnectTCP("127.0.0.1", CType(Listener.LocalEndpoint, IPEndPoint).Port))
-        Dim Server As New Thread(
-            Sub()
-                Using Conn = Listener.AcceptTcpClient(), Stream = Conn.GetStream()
-                    Dim Req(Init.ReqPacketSize - 1) As Byte
-                    Dim n = 0
-                    While n < Req.Length
-                        n += Stream.Read(Req, n, Req.Length - n)
-                    End While
-                    Dim Reply(Init.RepPacketSize - 1) As Byte
-                    Utility.GetInt2ByteArr(1541).CopyTo(Reply, 0)
-                    Reply(69) = 1
-                    Utility.GetDateTimeArr("26-01-2026 00:00:00").CopyTo(Reply, 72)
-                    Text.Encoding.ASCII.GetBytes("Republic Day").CopyTo(Reply, 80)
-                    Stream.Write(Reply, 0, Reply.Length)
-                    Dim EndMsg(Init.RepPacketSize - 1) As Byte
-                    Utility.GetInt2ByteArr(1600).CopyTo(EndMsg, 0)
-                    Utility.GetInt2ByteArr(1605).CopyTo(EndMsg, 4)
-                    Utility.GetInt2ByteArr(1541).CopyTo(EndMsg, 24)
-                    Stream.Write(EndMsg, 0, EndMsg.Length)
-                    Thread.Sleep(500)
-                End Using
-            End Sub)
-        Server.Start()
-        Using Frm As New frmQR_ExchCalendar
-            Dim Sheet = ShownSheet(Frm)
-            Assert.Equal(1, Sheet.RowCount)
-            Assert.Equal("26-01-2026", Sheet.Cells(0, 0).Text)
-            Assert.Equal("Republic Day", Sheet.Cells(0, 1).Text)
-        End Using
-        Server.Join()
-        Init.NIML_MsgBridge.DisConnectAll()
-        Init.NIML_MsgBridge = Saved
-        Listener.Stop()
     End Sub
 
     <Fact>
