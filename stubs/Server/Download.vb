@@ -290,16 +290,18 @@ Public Module Download
     ''' Client-wise positions of the member's clients in the delivery (or the other) contracts from
     ''' today's trades, as eCOPReplyDet (114 bytes); values are in hundredths.
     ''' </summary>
-    Public Function Positions(ByVal D As ServerData, ByVal Member As String, ByVal ClientType As String, ByVal ClientCode As String, ByVal Delivery As Boolean) As List(Of Byte())
+    Public Function Positions(ByVal D As ServerData, ByVal Member As String, ByVal ClientType As String, ByVal ClientCode As String, ByVal Delivery As Boolean, Optional ByVal Group As Integer = -1) As List(Of Byte())
         Dim Recs As New List(Of Byte())
+        ' Only the orders of the group's traders count, unless Group is -1 (every group).
+        Dim InGroup As Func(Of Order, Boolean) = Function(O) O.MemberCode = Member And (Group = -1 OrElse D.Traders(O.TraderCode).Group = Group)
         For Each Cl As Client In MemberClients(D, Member)
             If (ClientType <> "" And Cl.ClientType <> ClientType) Or (ClientCode <> "" And Cl.Code <> ClientCode) Then Continue For
             For Each C As Contract In D.Contracts.FindAll(Function(X) X.Delivery = Delivery)
                 Dim BQ As Integer = 0, SQ As Integer = 0, BV As Long = 0, SV As Long = 0
                 For Each T As Trade In D.Trades.FindAll(Function(X) X.Con Is C)
                     Dim Val As Long = CLng(T.Qty) * T.Price * C.Prod.Multiplier * 100 \ C.Prod.PriceDenom
-                    If T.Buy.ClientCode = Cl.Code And T.Buy.ClientType = Cl.ClientType And T.Buy.MemberCode = Member Then BQ += T.Qty : BV += Val
-                    If T.Sell.ClientCode = Cl.Code And T.Sell.ClientType = Cl.ClientType And T.Sell.MemberCode = Member Then SQ += T.Qty : SV += Val
+                    If T.Buy.ClientCode = Cl.Code And T.Buy.ClientType = Cl.ClientType And InGroup(T.Buy) Then BQ += T.Qty : BV += Val
+                    If T.Sell.ClientCode = Cl.Code And T.Sell.ClientType = Cl.ClientType And InGroup(T.Sell) Then SQ += T.Qty : SV += Val
                 Next
                 If BQ = 0 And SQ = 0 Then Continue For
                 Dim R(113) As Byte

@@ -60,10 +60,13 @@ Public Module Queries
                 S.Send(R)
                 Return
             Case 1461, 3061, 5061
-                ' Group at +0 (FF FF FF FF for all), client type at +4, member at +5, client (NUL-padded) at +12.
+                ' Group at +0 (FF FF FF FF for all), client type at +4 (blank for all), member at +5, client
+                ' (NUL-padded) at +12: blank, "ALL" and "OWN" (the own account) ask for every client of the type.
+                Dim Group As Integer = GetBE(Req, Off, 4)
                 Dim ClType As String = Chr(Req(Off + 4)).ToString.Trim
                 Dim ClCode As String = GetStr(Req, Off + 12, 12)
-                Dim Pos As List(Of Byte()) = Download.Positions(D, Member, ClType, ClCode, ReqId = 5061)
+                If ClCode = "ALL" Or ClCode = "OWN" Then ClCode = ""
+                Dim Pos As List(Of Byte()) = Download.Positions(D, Member, ClType, ClCode, ReqId = 5061, Group)
                 If ReqId <> 1461 Then
                     ' eClientOpenPosReplyDet, 50 bytes: contract, total and today's sell, total and
                     ' today's buy, client, client type, blocked quantity.
@@ -79,21 +82,26 @@ Public Module Queries
                     Next
                     Packets = Pack(NewReply(ReplyId, Req, 0, "Client wise Position"), Recs, 9, 230, 232)
                 Else
-                    For Each P As Byte() In Pos
-                        Dim R(27) As Byte
-                        Array.Copy(P, 30, R, 0, 4)
-                        Array.Copy(P, 66, R, 4, 4)
-                        Array.Copy(P, 42, R, 8, 4)
-                        PutBE(R, 12, D.Traders(Trader).Group, 4)
-                        PutStr(R, 16, GetStr(P, 0, 25), 12, 0)
-                        Recs.Add(R)
+                    ' A record for each group, client and contract.
+                    For Each G As Integer In D.Traders.Values.Where(Function(T) T.MemberCode = Member And (Group = -1 Or T.Group = Group)).Select(Function(T) T.Group).Distinct
+                        For Each P As Byte() In Download.Positions(D, Member, ClType, ClCode, False, G)
+                            Dim R(27) As Byte
+                            Array.Copy(P, 30, R, 0, 4)
+                            Array.Copy(P, 66, R, 4, 4)
+                            Array.Copy(P, 42, R, 8, 4)
+                            PutBE(R, 12, G, 4)
+                            PutStr(R, 16, GetStr(P, 0, 25), 12, 0)
+                            Recs.Add(R)
+                        Next
                     Next
                     Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 15, 68, 72, 70)
                 End If
             Case 1469
+                ' The trades of the traders of the header's group (at 12; FF FF FF FF for all).
+                Dim Group As Integer = GetBE(Req, 12, 4)
                 For Each T As Trade In D.Trades
                     For Each O As Order In New Order() {T.Buy, T.Sell}
-                        If O.MemberCode <> Member Then Continue For
+                        If O.MemberCode <> Member OrElse (Group <> -1 And D.Traders(O.TraderCode).Group <> Group) Then Continue For
                         Dim R(75) As Byte
                         PutBE(R, 0, D.Traders(O.TraderCode).Group, 4)
                         PutBE(R, 4, T.Con.Id, 4)

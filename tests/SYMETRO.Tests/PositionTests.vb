@@ -29,6 +29,7 @@ Public Class PositionTests
         Init.PathStr = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "symetro-pos-" & Guid.NewGuid().ToString("N"))).FullName
         Init.MemberCd = "MEM01"
         Init.TraderCd = "TRD01"
+        Init.GroupId = 1
         Init.ProdArr = {New Init.tProd, New Init.tProd With {.ProdId = 1, .ProdCode = "GOLD", .AssetCode = "GOLD"}}
         Init.SeriesArr = {New Init.tSeries, New Init.tSeries With {.SeriesId = 101, .SeriesCode = "GOLDDEC2026", .ProdId = 1, .PriceDenom = 100, .Multiplier = 1}}
         Init.MWArr = {New Init.tMW With {.SeriesId = 101, .SeriesCode = "GOLDDEC2026", .Multiplier = 1, .ClosePrice = 650000, .LastTradePrice = 650000, .BBOArr = New Init.tBBO(4) {}}}
@@ -77,6 +78,10 @@ Public Class PositionTests
         Assert.Equal(3, CInt(Sheet.Cells(Row, frmMTM.cMainGrid.BuyQty).Value))
         Assert.Equal(1, CInt(Sheet.Cells(Row, frmMTM.cMainGrid.SellQty).Value))
         Assert.Equal(2, CInt(Sheet.Cells(Row, frmMTM.cMainGrid.NetQty).Value))
+        ' The integrated grid: the server's position of all clients (1461 "ALL") with the day's trades.
+        Sheet = f.MainGrid_Expiry.Sheets(0)
+        Row = FindRow(Sheet, frmMTM.cMainGrid_Expiry.ClientCode, "CL002")
+        Assert.Equal(2, CInt(Sheet.Cells(Row, frmMTM.cMainGrid_Expiry.NetQty).Value))
         f.Close()
         Disconnect()
     End Sub
