@@ -151,6 +151,26 @@ Public Class PositionTests
         Tbl.Rows.Add(R)
     End Sub
 
+    ''' <summary>Log off and on again in one process: the download refills the client tables (CL001 has restrictions, child rows).</summary>
+    <Fact>
+    Public Sub SecondLogOnDownloadsTheClientsAgain()
+        Dim Server = ServerStandInTests.StartServer()
+        Try
+            ServerStandInTests.LogOnAs("pass1")
+            Dim f As New frmLogOff()
+            f.Show()
+            f.btnLogOff.PerformClick()
+            ServerStandInTests.LogOnAs("pass1")
+            Assert.Equal(Init.eLogOnStatus.LOGGED_ON, Init.LogOnStatus)
+            Assert.Equal(1, CLRM.dsCLRM.Tables("TradingRestriction").Select("ClientCode = 'CL001'").Length)
+        Finally
+            Init.NIML_MsgBridge.StopMsgBridge()
+            Init.NIML_MsgBridge.DisConnectAll()
+            Init.ConnStatus = Init.eConnStatus.NO_STATUS
+            Server.Kill()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TraderMovedToAnotherGroupAndSaved()
         Dim Data = StandIn()
