@@ -3,9 +3,9 @@ Imports System.IO
 ''' <summary>
 ''' The order and trade books that no form of the program shows: the returned orders, the trade
 ''' book, the institutional, delivery and spread books and the error rectifications. One window
-''' lists the lines of the book's files, as the download and Start.4.vb keep them, a column per
-''' field (Maps: the field of each column in each file, -1 for none); the spread books list their
-''' tables of the spread-order database. Refresh reads them again.
+''' lists the lines of the book's files, as the download, Start.4.vb and Start.8.vb keep them, a
+''' column per field (Maps: the field of each column in each file, -1 for none); the spread books
+''' list their tables of the spread-order database. Refresh reads them again.
 ''' </summary>
 Public Class frmBook
     Inherits frmQR_Base
@@ -43,7 +43,7 @@ Public Class frmBook
                 Files = {RetOrdFileName, RetStockLSFileName}
                 Maps = {RetMap, New Integer() {0, 9, 1, 2, 3, 4, 5, 6, 7, 8, 11, 10, 12, 13}}
             Case eBook.TradeBook, eBook.DCTradeBook
-                Files = {IIf(DCFlag, TradeFileDCName, TradeFileName)}
+                Files = {If(DCFlag, TradeFileDCName, TradeFileName)}
                 Maps = {TradeMap}
             Case eBook.InstPending
                 Files = {PendInstOrdFileName}
@@ -113,15 +113,15 @@ Public Class frmBook
     End Sub
 
     Private Function PriceDenom(ByVal SeriesId As Integer) As Integer
-        Dim Idx As Integer = IIf(DCFlag, FindSeriesDCArrIndex(SeriesId), FindSeriesArrIndex(SeriesId))
+        Dim Idx As Integer = If(DCFlag, FindSeriesDCArrIndex(SeriesId), FindSeriesArrIndex(SeriesId))
         If Idx = -1 Then Return 1
-        Return IIf(DCFlag, SeriesDCArr(Idx).PriceDenom, SeriesArr(Idx).PriceDenom)
+        Return If(DCFlag, SeriesDCArr(Idx).PriceDenom, SeriesArr(Idx).PriceDenom)
     End Function
 
     Private Function ContractCode(ByVal SeriesId As Integer) As String
-        Dim Idx As Integer = IIf(DCFlag, FindSeriesDCArrIndex(SeriesId), FindSeriesArrIndex(SeriesId))
+        Dim Idx As Integer = If(DCFlag, FindSeriesDCArrIndex(SeriesId), FindSeriesArrIndex(SeriesId))
         If Idx = -1 Then Return SeriesId.ToString
-        Return IIf(DCFlag, SeriesDCArr(Idx).SeriesCode, SeriesArr(Idx).SeriesCode)
+        Return If(DCFlag, SeriesDCArr(Idx).SeriesCode, SeriesArr(Idx).SeriesCode)
     End Function
 
     ''' <summary>
