@@ -67,6 +67,7 @@ Partial Public Class Start
             End If
         End If
         Ord.MdiParent = Me
+        PictureBox1.SendToBack()
         Ord.Show()
         Ord.BringToFront()
     End Sub

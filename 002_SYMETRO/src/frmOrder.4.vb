@@ -15,7 +15,7 @@ Partial Public Class frmOrder
             End If
         Next
         MWIdx = GetMWArrIdx(FillSeriesId)
-        If MWIdx <> -1 Then
+        If FillSeriesId <> 0 And MWIdx <> -1 Then
             cmbAssetCode.Text = MWArr(MWIdx).AssetCode
             FillMaturity()
             cmbMaturity.Text = MWArr(MWIdx).Maturity
