@@ -81,6 +81,11 @@ Public Class LogOnTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
         Dim Main = MainWindow()
         Main.Show()
+        ' Other tests put bridges of their own in Init; the program's is Start's.
+        Init.NIML_MsgBridge = Main.MsgBridge1
+        Init.MITAREN_MsgBridge = Main.MsgBridge1
+        ' As in a program just started: the download keeps entry 0 of the series it finds.
+        Init.SeriesArr = Nothing
         Return Main
     End Function
 
