@@ -758,6 +758,8 @@ Namespace FarPoint.Win.Spread
                         Dim v = s.Cells(r, c).Value
                         s.Cells(r, c).Value = Not (v IsNot Nothing AndAlso CBool(v))
                         RaiseEvent ButtonClicked(Me, New EditorNotifyEventArgs(r, c))
+                    ElseIf e.Button = MouseButtons.Left AndAlso TypeOf s.CellTypeOf(c) Is FPCT.ButtonCellType Then
+                        RaiseEvent ButtonClicked(Me, New EditorNotifyEventArgs(r, c))
                     End If
             End Select
         End Sub
@@ -809,6 +811,11 @@ Namespace FarPoint.Win.Spread
                     Return Not Disabled(keyData)
             End Select
             Return MyBase.IsInputKey(keyData)
+        End Function
+
+        ''' <summary>Typed characters belong to the grid, not to the form's mnemonics.</summary>
+        Protected Overrides Function IsInputChar(charCode As Char) As Boolean
+            Return True
         End Function
 
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)

@@ -1,5 +1,5 @@
 ' Stand-in for the trading server, written for this project: its data (members, traders,
-' products, contracts, clients, news, calendar, session timings, resting orders), read from ServerData.xml, and the
+' products, contracts, clients, institutional clients, news, calendar, session timings, resting orders), read from ServerData.xml, and the
 ' market state that orders and trades change.
 
 Imports System.Xml.Linq
@@ -13,6 +13,10 @@ End Class
 
 Public Class Member
     Public Code, ClrCode, Name, MemberType, Status As String
+    ' Trading limits (hundredths): the member's and each trader group's; collateral deposited {type, hundredths}.
+    Public TradingLimit As Long
+    Public GroupLimits As New Dictionary(Of Integer, Long)
+    Public Collaterals As New List(Of String())
 End Class
 
 Public Class Product
@@ -74,6 +78,8 @@ Public Class ServerData
     ' Exchange calendar {date dd-MM-yyyy, description} and today's sessions {id, HH:mm, HH:mm}.
     Public Holidays As New List(Of String())
     Public SessionTimes As New List(Of String())
+    ' Institutional clients {name, code, id, type, clearing member name, clearing member code, group}.
+    Public InstClients As New List(Of String())
     ' Every order the server has taken today: pending, stop-loss and returned.
     Public Orders As New List(Of Order)
     Public Trades As New List(Of Trade)
@@ -95,8 +101,14 @@ Public Class ServerData
         D.LatestVersionNo = Num(Root, "LatestVersionNo")
         D.MaxGTDDays = Num(Root, "MaxGTDDays")
         For Each E As XElement In Root.Elements("Member")
-            Dim M As New Member With {.Code = Att(E, "Code"), .ClrCode = Att(E, "ClrCode"), .Name = Att(E, "Name"), .MemberType = Att(E, "Type"), .Status = Att(E, "Status")}
+            Dim M As New Member With {.Code = Att(E, "Code"), .ClrCode = Att(E, "ClrCode"), .Name = Att(E, "Name"), .MemberType = Att(E, "Type"), .Status = Att(E, "Status"), .TradingLimit = Num(E, "TradingLimit")}
             D.Members(M.Code) = M
+            For Each G As XElement In E.Elements("Group")
+                M.GroupLimits(Num(G, "Id")) = Num(G, "TradingLimit")
+            Next
+            For Each C As XElement In E.Elements("Collateral")
+                M.Collaterals.Add(New String() {Att(C, "Type"), Att(C, "Deposited")})
+            Next
             For Each T As XElement In E.Elements("Trader")
                 D.Traders(Att(T, "Code")) = New Trader With {.Code = Att(T, "Code"), .Name = Att(T, "Name"), .Password = Att(T, "Password"), .Otp = Att(T, "Otp"),
                     .MemberCode = M.Code, .Group = Num(T, "Group"), .DealerType = Num(T, "DealerType"), .Admin = Att(T, "Admin") = "Y", .PasswordExpired = Att(T, "PasswordExpired") = "Y"}
@@ -128,6 +140,9 @@ Public Class ServerData
         Next
         For Each E As XElement In Root.Elements("Holiday")
             D.Holidays.Add(New String() {Att(E, "Date"), Att(E, "Description")})
+        Next
+        For Each E As XElement In Root.Elements("InstClient")
+            D.InstClients.Add(New String() {Att(E, "Name"), Att(E, "Code"), Att(E, "Id"), Att(E, "Type"), Att(E, "ClrMemberName"), Att(E, "ClrMemberCode"), Att(E, "Group")})
         Next
         For Each E As XElement In Root.Elements("SessionTiming")
             D.SessionTimes.Add(New String() {Att(E, "Session"), Att(E, "Start"), Att(E, "End")})
