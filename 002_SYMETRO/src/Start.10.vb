@@ -127,11 +127,14 @@ Partial Public Class Start
     End Sub
 
     ''' <summary>
-    ''' Position transfers, like their entries in the Futures menu, and order batches are kept by
-    ''' nothing here.
+    ''' Position transfers, like their entries in the Futures menu, are kept by nothing here.
     ''' </summary>
-    Private Sub MnuRepPositionTransfer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRepPositionTransfer.Click, BatchEntryToolStripMenuItem.Click
+    Private Sub MnuRepPositionTransfer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRepPositionTransfer.Click
         OpenMyMsgBox(CType(sender, ToolStripMenuItem).Text.Replace("&", ""), "Not available in this workstation.")
+    End Sub
+
+    Private Sub BatchEntryToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BatchEntryToolStripMenuItem.Click
+        OpenBook(frmBook.eBook.Batch)
     End Sub
 
     ''' <summary>

@@ -21,6 +21,7 @@ Public Class frmBook
         ErrorRect
         SpreadPending
         SpreadTrades
+        Batch
     End Enum
 
     Const RetCols As String = "Contract|C,Buy/Sell|S,Order Quantity|I,Pending Quantity|I,Price|R,Trigger Price|R,Reason|I,Retention|S,Days|I,Order Type|S,Order Id|S,Client Type|S,Client Code|S,Time|S"
@@ -33,6 +34,7 @@ Public Class frmBook
     Dim Maps()() As Integer
     Dim SelStr As String = ""
     Dim DCFlag As Boolean
+    Dim WithEvents btnSubmit As Button
 
     Public Sub New(ByVal PassBook As eBook)
         MyBase.New(BookCaption(PassBook), BookCols(PassBook).Split(","c))
@@ -64,6 +66,11 @@ Public Class frmBook
                 SelStr = "SELECT * FROM SpreadOrders WHERE RemQty > 0 AND NOT DelFlag"
             Case eBook.SpreadTrades
                 SelStr = "SELECT * FROM OrderLog WHERE TradeQty > 0"
+            Case eBook.Batch
+                Files = {BatchFileName()}
+                Maps = {New Integer() {0, 1, 2, 3, 4, 5, 6, 7}}
+                btnSubmit = New Button With {.Text = "Su&bmit", .Location = New Point(79, 6), .Size = BtnPrint.Size}
+                Panel3.Controls.Add(btnSubmit)
         End Select
         ' Start.ReReadRetPendOrdFile refreshes the open book through its btnRefresh.
         btnQuery.Name = "btnRefresh"
@@ -72,7 +79,7 @@ Public Class frmBook
 
     Private Shared Function BookCaption(ByVal PassBook As eBook) As String
         Return New String() {"Returned Orders", "Trade Book", "Inst. Orders (Pending)", "Inst. Orders (Returned)", "Order Book (Pending) (DC)", _
-            "Order Book (Returned) (DC)", "Trade Book (DC)", "Submitted Error Rectifications", "Spread Order Book (Pending)", "Spread Trade Book"}(PassBook)
+            "Order Book (Returned) (DC)", "Trade Book (DC)", "Submitted Error Rectifications", "Spread Order Book (Pending)", "Spread Trade Book", "Batch Order Entry"}(PassBook)
     End Function
 
     Private Shared Function BookCols(ByVal PassBook As eBook) As String
@@ -82,6 +89,7 @@ Public Class frmBook
             Case eBook.InstPending : Return "Contract|C,Buy/Sell|S,Quantity|I,Price|R,Trigger Price|R,Days|I,Order Type|S,Order Id|S,Client Type|S,Client Code|S,Time|S,Date|S"
             Case eBook.InstReturned : Return "Contract|C,Buy/Sell|S,Quantity|I,Price|R,Trigger Price|R,Reason|I,Days|I,Order Type|S,Order Id|S,Client Code|S,Time|S"
             Case eBook.DCPending : Return "Contract|C,Buy/Sell|S,Order Quantity|I,Pending Quantity|I,Price|R,Days|I,Order Type|S,Order Id|S,Retention|S,Client Code|S,Client Type|S,Time|S"
+            Case eBook.Batch : Return "Contract|C,Buy/Sell|S,Quantity|I,Price|R,Retention|S,Days|I,Client Type|S,Client Code|S"
             Case eBook.ErrorRect : Return "Contract|C,Trade Id|S,Quantity|I,Price|R,Client Code|S,New Client Code|S,Time|S,Client Type|S,Status|S"
         End Select
         Return "Order Id|S"
@@ -110,6 +118,35 @@ Public Class frmBook
                 tmpTable.Rows.Add(NewRow)
             Next
         Next
+    End Sub
+
+    ''' <summary>The day's batch of orders (frmOrder's Submit to Batch); log-on empties it.</summary>
+    Public Shared Function BatchFileName() As String
+        Return "BatchERT_Daily_" & Now.Day & "_" & Now.Month & "_" & Now.Year & ".txt"
+    End Function
+
+    ''' <summary>
+    ''' Each order of the batch goes out through an order entry filled with it; the orders the
+    ''' server refuses stay in the batch.
+    ''' </summary>
+    Private Sub btnSubmit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSubmit.Click
+        Dim Kept As String = ""
+        If Not File.Exists(PathStr & "\" & Files(0)) Then Exit Sub
+        For Each Line As String In File.ReadAllLines(PathStr & "\" & Files(0))
+            Dim F() As String = Line.Split("|"c)
+            If F.Length < 8 Then Continue For
+            Dim Ord As New frmOrder With {.FillSeriesId = Val(F(0)), .FormType = F(1), .FillQty = Val(F(2)), .FillPrice = Val(F(3)) / PriceDenom(Val(F(0))), .MdiParent = MdiParent}
+            Ord.Show()
+            Ord.cmbRetention.Text = F(4)
+            If Val(F(5)) > 0 Then Ord.ipNoDays.Value = Val(F(5))
+            Ord.cmbClientType.Text = F(6)
+            Ord.ipClientCode.Text = F(7)
+            Ord.btnLimit.PerformClick()
+            If Ord.lblReplyText.ForeColor <> Color.Green Then Kept &= Line & vbNewLine
+            Ord.Close()
+        Next
+        File.WriteAllText(PathStr & "\" & Files(0), Kept)
+        btnQuery.PerformClick()
     End Sub
 
     Private Function PriceDenom(ByVal SeriesId As Integer) As Integer

@@ -36,6 +36,14 @@ Partial Public Class frmOrder
         End If
         Days = IIf(cmbRetention.SelectedIndex = eRetentionType.GTD, CInt(ipNoDays.Value), 0)
 
+        ' Submit to Batch (limit orders only) keeps the order in the day's batch file for Batch Order Entry.
+        If chkSubmit2Batch.Checked Then
+            My.Computer.FileSystem.WriteAllText(PathStr & "\" & frmBook.BatchFileName(), FillSeriesId & "|" & FormType & "|" & CInt(ipOrdQty.Value) & "|" _
+                & CInt(Math.Round(CDec(ipOrdPrice.Value) * PriceDenom)) & "|" & cmbRetention.Text & "|" & Days & "|" & ClientType & "|" & ClientCd & vbNewLine, True)
+            Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Success, "Order Added to Batch !")
+            Exit Sub
+        End If
+
         SendArr = GetOrderReqArr(ReqId, SLFlag, FillSeriesId, CInt(ipOrdQty.Value), CInt(Math.Round(CDec(ipOrdPrice.Value) * PriceDenom)), _
             CInt(Math.Round(CDec(ipProtPrice.Value) * PriceDenom)), Days, ClientCd, cmbRetention.Text, ClientType, OrdType, FormType)
 
