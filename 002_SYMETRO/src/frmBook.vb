@@ -34,7 +34,7 @@ Public Class frmBook
     Dim Maps()() As Integer
     Dim SelStr As String = ""
     Dim DCFlag As Boolean
-    Dim WithEvents btnSubmit As Button
+    Friend WithEvents btnSubmit As Button
 
     Public Sub New(ByVal PassBook As eBook)
         MyBase.New(BookCaption(PassBook), BookCols(PassBook).Split(","c))

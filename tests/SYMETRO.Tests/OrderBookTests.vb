@@ -115,6 +115,37 @@ Public Class OrderBookTests
     End Sub
 
     <Fact>
+    Public Sub OrderSubmittedToTheBatchIsSentFromBatchOrderEntry()
+        Dim Data = SetUp()
+        Dim Count = Data.Orders.Count
+        Dim f As New frmOrder With {.FillSeriesId = 101, .FormType = "B"c}
+        f.Show()
+        f.chkSubmit2Batch.Checked = True
+        f.cmbClientType.SelectedIndex = 1
+        f.ipClientCode.Text = "CL001"
+        f.ipOrdQty.Value = 2
+        f.ipOrdPrice.Value = 6400D
+        f.btnLimit.PerformClick()
+        f.Close()
+        Dim BatchFile = Path.Combine(Init.PathStr, frmBook.BatchFileName())
+        Assert.Equal("101|B|2|640000|GFD|0|N|CL001", File.ReadAllText(BatchFile).Trim())
+        Assert.Equal(Count, Data.Orders.Count)
+
+        Dim Book As New frmBook(frmBook.eBook.Batch)
+        Book.Show()
+        Assert.Equal(1, Book.MainGrid.ActiveSheet.RowCount)
+        Book.btnSubmit.PerformClick()
+        Assert.Equal(Count + 1, Data.Orders.Count)
+        Assert.Equal("CL001", Data.Orders.Last().ClientCode)
+        Assert.Equal(2, Data.Orders.Last().PendQty)
+        Assert.Equal("", File.ReadAllText(BatchFile))
+        Assert.Equal(0, Book.MainGrid.ActiveSheet.RowCount)
+        Assert.Contains("|2|2|640000|", PendingFile())
+        Book.Close()
+        PositionTests.Disconnect()
+    End Sub
+
+    <Fact>
     Public Sub OrderWithZeroQuantityOrBlankClientCodeIsRefused()
         Dim Data = SetUp()
         Dim Count = Data.Orders.Count
