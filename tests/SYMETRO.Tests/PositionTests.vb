@@ -29,6 +29,7 @@ Public Class PositionTests
         Init.PathStr = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "symetro-pos-" & Guid.NewGuid().ToString("N"))).FullName
         Init.MemberCd = "MEM01"
         Init.TraderCd = "TRD01"
+        Init.GroupId = 1
         Init.ProdArr = {New Init.tProd, New Init.tProd With {.ProdId = 1, .ProdCode = "GOLD", .AssetCode = "GOLD"}}
         Init.SeriesArr = {New Init.tSeries, New Init.tSeries With {.SeriesId = 101, .SeriesCode = "GOLDDEC2026", .ProdId = 1, .PriceDenom = 100, .Multiplier = 1}}
         Init.MWArr = {New Init.tMW With {.SeriesId = 101, .SeriesCode = "GOLDDEC2026", .Multiplier = 1, .ClosePrice = 650000, .LastTradePrice = 650000, .BBOArr = New Init.tBBO(4) {}}}
@@ -77,6 +78,10 @@ Public Class PositionTests
         Assert.Equal(3, CInt(Sheet.Cells(Row, frmMTM.cMainGrid.BuyQty).Value))
         Assert.Equal(1, CInt(Sheet.Cells(Row, frmMTM.cMainGrid.SellQty).Value))
         Assert.Equal(2, CInt(Sheet.Cells(Row, frmMTM.cMainGrid.NetQty).Value))
+        ' The integrated grid: the server's position of all clients (1461 "ALL") with the day's trades.
+        Sheet = f.MainGrid_Expiry.Sheets(0)
+        Row = FindRow(Sheet, frmMTM.cMainGrid_Expiry.ClientCode, "CL002")
+        Assert.Equal(2, CInt(Sheet.Cells(Row, frmMTM.cMainGrid_Expiry.NetQty).Value))
         f.Close()
         Disconnect()
     End Sub
@@ -144,6 +149,26 @@ Public Class PositionTests
             R(CStr(Values(i))) = Values(i + 1)
         Next
         Tbl.Rows.Add(R)
+    End Sub
+
+    ''' <summary>Log off and on again in one process: the download refills the client tables (CL001 has restrictions, child rows).</summary>
+    <Fact>
+    Public Sub SecondLogOnDownloadsTheClientsAgain()
+        Dim Server = ServerStandInTests.StartServer()
+        Try
+            ServerStandInTests.LogOnAs("pass1")
+            Dim f As New frmLogOff()
+            f.Show()
+            f.btnLogOff.PerformClick()
+            ServerStandInTests.LogOnAs("pass1")
+            Assert.Equal(Init.eLogOnStatus.LOGGED_ON, Init.LogOnStatus)
+            Assert.Equal(1, CLRM.dsCLRM.Tables("TradingRestriction").Select("ClientCode = 'CL001'").Length)
+        Finally
+            Init.NIML_MsgBridge.StopMsgBridge()
+            Init.NIML_MsgBridge.DisConnectAll()
+            Init.ConnStatus = Init.eConnStatus.NO_STATUS
+            Server.Kill()
+        End Try
     End Sub
 
     <Fact>
