@@ -136,12 +136,14 @@ Partial Public Class Start
     End Function
 
     ''' <summary>
-    ''' Best-bid-offer windows of the series show its new depth from MWArr.
+    ''' Best-bid-offer windows of the series show its new depth from MWArr (delivery: MWDCArr).
     ''' </summary>
     Public Sub UpdateBBOWnd(ByVal SeriesId As Integer)
         For Each BBOWnd As Form In Application.OpenForms
             If TypeOf BBOWnd Is frmMWBBO AndAlso DirectCast(BBOWnd, frmMWBBO).SeriesId = SeriesId Then
                 DirectCast(BBOWnd, frmMWBBO).QueryMWBBO_New()
+            ElseIf TypeOf BBOWnd Is frmMWDCBBO AndAlso DirectCast(BBOWnd, frmMWDCBBO).SeriesId = SeriesId Then
+                DirectCast(BBOWnd, frmMWDCBBO).QueryMWBBO_New()
             End If
         Next
     End Sub
