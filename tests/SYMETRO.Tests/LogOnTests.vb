@@ -85,7 +85,7 @@ Public Class LogOnTests
         Init.NIML_MsgBridge = Main.MsgBridge1
         Init.MITAREN_MsgBridge = Main.MsgBridge1
         ' As in a program just started: the download keeps entry 0 of the series it finds.
-        Init.SeriesArr = Nothing
+        Init.SeriesArr = New Init.tSeries() {}
         Return Main
     End Function
 
@@ -183,9 +183,54 @@ Public Class LogOnTests
         End Try
     End Sub
 
+    Private Shared Sub PutText(Arr As Byte(), Offset As Integer, Text As String)
+        System.Text.Encoding.ASCII.GetBytes(Text).CopyTo(Arr, Offset)
+    End Sub
+
+    Private Shared Function ReadReply(S As IO.Stream, Size As Integer) As Byte()
+        Dim Arr(Size - 1) As Byte, n = 0
+        While n < Size
+            n += S.Read(Arr, n, Size - n)
+        End While
+        Return Arr
+    End Function
+
     ''' <summary>
-    ''' An order that trades at once: the server's trade message takes it out of the pending file
-    ''' and CLRM's pending orders, into the trade file and CLRM's trade book.
+    ''' Another workstation (trader TRD21 of member MEM02) logs on to the stand-in and enters one
+    ''' order for its client MM001, in the protocol's request layout.
+    ''' </summary>
+    Private Shared Sub OrderFromAnotherWorkstation(Contract As Integer, Side As Char, Qty As Integer, Price As Integer)
+        Dim Port = CInt(New Utility.DefaultSettings().GetElementByName("TCPPORT").DefVal_ProdServer)
+        Using Client As New Net.Sockets.TcpClient("127.0.0.1", Port), S = Client.GetStream()
+            Dim KeyPkt = ReadReply(S, Init.RepPacketSize)
+            Dim Key = KeyPkt(12 + Utility.GetNumber(KeyPkt, 8, 2)) Xor CByte(1)
+            For Each MsgType In {1001, 2001}
+                Dim Req = Enumerable.Repeat(CByte(32), Init.ReqPacketSize).ToArray()
+                Utility.GetInt2ByteArr(MsgType).CopyTo(Req, 0)
+                PutText(Req, 8, "CLR01") : PutText(Req, 18, "MEM02") : PutText(Req, 28, "TRD21")
+                If MsgType = 1001 Then
+                    PutText(Req, 70, "pass21") : PutText(Req, 85, Init.VersionId)
+                    Req(95) = Asc("L")
+                    Utility.GetInt2ByteArr(Init.VersionNo).CopyTo(Req, 96)
+                Else
+                    Utility.GetInt2ByteArr(Contract).CopyTo(Req, 70)
+                    Utility.GetInt2ByteArr(Qty).CopyTo(Req, 74)
+                    Utility.GetInt2ByteArr(Price).CopyTo(Req, 78)
+                    Array.Clear(Req, 82, 4)
+                    PutText(Req, 86, "MM001") : PutText(Req, 111, "GFD")
+                    Req(114) = Asc("N") : Req(115) = Asc("L") : Req(116) = Asc(Side)
+                    Req = Req.Select(Function(b) b Xor Key).ToArray()
+                End If
+                S.Write(Req, 0, Req.Length)
+                Assert.Equal(0, Utility.GetNumber(ReadReply(S, Init.RepPacketSize_New), 59, 4))
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The trader's order resting in the book (1000006: sell 2 COTTONJAN2027 for CL001) trades
+    ''' with another workstation's buy: the server's trade message takes it out of the pending
+    ''' order file and CLRM's pending orders, into the trade file and CLRM's trade book.
     ''' </summary>
     <Fact>
     Public Sub ATradeOfTheTradersOrderReachesTheFilesAndCLRM()
@@ -193,30 +238,19 @@ Public Class LogOnTests
         Try
             Dim Main = Fresh()
             Use(Main.LogOnToolStripMenuItem, LogOn("TRD01", "pass1"), ContinueAfterDownload())
-            Dim Order As New frmOrder With {.FillSeriesId = 101, .FormType = "S"c}
-            Order.Show()
-            Ctl(Of ComboBox)(Order, "cmbTranType").SelectedIndex = 0
-            Ctl(Of ComboBox)(Order, "cmbRetention").SelectedIndex = 0
-            Ctl(Of ComboBox)(Order, "cmbClientType").SelectedIndex = 0
-            Ctl(Of Control)(Order, "ipClientCode").Text = "OWN"
-            Ctl(Of FarPoint.Win.Input.FpInteger)(Order, "ipOrdQty").Value = 2
-            Ctl(Of FarPoint.Win.Input.FpDouble)(Order, "ipOrdPrice").Value = 6495
-            Ctl(Of Button)(Order, "btnLimit").PerformClick()
+            Assert.NotNull(CLRM.dsCLRM.Tables("Orders").Rows.Find("1000006"))
+            OrderFromAnotherWorkstation(201, "B"c, 2, 2155000)
             Dim Trades = Path.Combine(Init.PathStr, Init.TradeFileName)
             Dim Deadline = Now.AddSeconds(20)
-            While Now < Deadline And Not File.ReadAllText(Trades).Contains("|OWN|O|S|L|F|")
+            While Now < Deadline And Not (File.ReadAllText(Trades).Contains("|1000006|") And CLRM.dsCLRM.Tables("TradeBook").Select("OrderId='1000006'").Length > 0)
                 Application.DoEvents()
             End While
-            Order.Close()
 
-            Dim Line = File.ReadAllLines(Trades).Single(Function(l) l.Contains("|OWN|O|S|"))
-            Assert.StartsWith("101|", Line)
-            Assert.Contains("|2|649500|0|", Line)
-            Dim Id = Line.Split("|"c)(5)
-            Assert.DoesNotContain("|" & Id & "|", File.ReadAllText(Path.Combine(Init.PathStr, "DL_PEND_ORD.dat")))
-            Assert.Null(CLRM.dsCLRM.Tables("Orders").Rows.Find(Id))
-            Assert.Equal(1, CLRM.dsCLRM.Tables("TradeBook").Select("OrderId='" & Id & "' AND Quantity=2").Length)
-            Assert.Contains("Sold 2 GOLDDEC2026 @ 6495.00, Order " & Id, Main.txtEventLog.Text)
+            Assert.Matches("^201\|T\d+\|2\|2155000\|0\|1000006\|.*\|CL001\|N\|S\|L\|F\|", File.ReadAllLines(Trades).Single(Function(l) l.Contains("|1000006|")))
+            Assert.DoesNotContain("|1000006|", File.ReadAllText(Path.Combine(Init.PathStr, "DL_PEND_ORD.dat")))
+            Assert.Null(CLRM.dsCLRM.Tables("Orders").Rows.Find("1000006"))
+            Assert.Equal(2, CInt(CLRM.dsCLRM.Tables("TradeBook").Select("OrderId='1000006'").Single()("Quantity")))
+            Assert.Contains("Sold 2 COTTONJAN2027 @ 21550.00, Order 1000006", Main.txtEventLog.Text)
         Finally
             EndSession(Server)
         End Try
