@@ -99,7 +99,7 @@ Public Class frmLockWS
                         Me.Close()
 
                         ' This dialog closes first, then the main Start form.
-                        Start.Close()
+                        Start.BeginInvoke(New MethodInvoker(AddressOf Start.Close))
                     End If
                 End If
 
