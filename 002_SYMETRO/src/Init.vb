@@ -36,7 +36,7 @@ Public Module Init
         TCP_NSE_LOGON_RESP = 1501
         TCP_SELDAREX_OTP_Authenticate_REQ = 1004
         TCP_NSE_OTP_Authenticate_Resp = 1504
-        TCP_SELDAREX_CHANGE_PW_REQ = 1002
+        TCP_CHANGE_PW_REQ = 1002
         TCP_NSE_CHANGE_PW_RESP = 1502
     End Enum
 

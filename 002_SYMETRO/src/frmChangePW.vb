@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Change password through the server: old and new password (15 bytes each) in the log-on request
-''' pattern (TCP_SELDAREX_CHANGE_PW_REQ, reply TCP_NSE_CHANGE_PW_RESP). MenuFlag is True when the
+''' pattern (TCP_CHANGE_PW_REQ, reply TCP_NSE_CHANGE_PW_RESP). MenuFlag is True when the
 ''' Access menu opens it; frmLogon sets it False when the log-on reply says the password has
 ''' expired, and then the dialog cannot be left before the password is changed.
 ''' </summary>
@@ -33,7 +33,7 @@ Public Class frmChangePW
         Dim tmpArr() As Byte
         Dim ReturnVal As Integer
 
-        SendArr = Utility.GetSendArr_New(CInt(Init.eMsgType.TCP_SELDAREX_CHANGE_PW_REQ))
+        SendArr = Utility.GetSendArr_New(CInt(Init.eMsgType.TCP_CHANGE_PW_REQ))
         tmpArr = System.Text.Encoding.UTF8.GetBytes(Utility.PadR(txtOldPW.Text.Trim, 15))
         Array.Copy(tmpArr, 0, SendArr, Init.cSendArrOffset_New + 0, 15)
         tmpArr = System.Text.Encoding.UTF8.GetBytes(Utility.PadR(txtNewPW.Text.Trim, 15))
@@ -42,7 +42,7 @@ Public Class frmChangePW
         Me.Tag = New Button
         lblReplyImage.Image = My.Resources.FBWarning.ToBitmap
         lblReplyText.ForeColor = Color.Blue
-        ReturnVal = Init.NIML_MsgBridge.DispatchMsg(SendArr, CInt(Init.eMsgType.TCP_SELDAREX_CHANGE_PW_REQ), CInt(Init.eMsgType.TCP_NSE_CHANGE_PW_RESP), Me, True, True)
+        ReturnVal = Init.NIML_MsgBridge.DispatchMsg(SendArr, CInt(Init.eMsgType.TCP_CHANGE_PW_REQ), CInt(Init.eMsgType.TCP_NSE_CHANGE_PW_RESP), Me, True, True)
 
         If ReturnVal = SendArr.Length Then
             OK.Enabled = False

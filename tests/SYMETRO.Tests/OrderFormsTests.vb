@@ -107,7 +107,7 @@ Public Class OrderFormsTests
         Ctl(Of Button)(f, "OK").PerformClick()
 
         Dim Req = Srv.Result
-        Assert.Equal(CInt(Init.eMsgType.TCP_SELDAREX_CHANGE_PW_REQ), Utility.GetNumber(Req, 0, 4))
+        Assert.Equal(CInt(Init.eMsgType.TCP_CHANGE_PW_REQ), Utility.GetNumber(Req, 0, 4))
         Assert.Equal("old1", Str(Req, 70, 15))
         Assert.Equal("new2", Str(Req, 85, 15))
         Assert.Equal("new2", Init.PWStr)
