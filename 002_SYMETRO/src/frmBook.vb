@@ -134,7 +134,6 @@ Public Class frmBook
         If Not File.Exists(PathStr & "\" & Files(0)) Then Exit Sub
         For Each Line As String In File.ReadAllLines(PathStr & "\" & Files(0))
             Dim F() As String = Line.Split("|"c)
-            If F.Length < 8 Then Continue For
             Dim Ord As New frmOrder With {.FillSeriesId = Val(F(0)), .FormType = F(1), .FillQty = Val(F(2)), .FillPrice = Val(F(3)) / PriceDenom(Val(F(0))), .MdiParent = MdiParent}
             Ord.Show()
             Ord.cmbRetention.Text = F(4)

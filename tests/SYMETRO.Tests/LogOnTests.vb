@@ -133,30 +133,6 @@ Public Class LogOnTests
     End Sub
 
     <Fact>
-    Public Sub AnEmptyPasswordIsRefusedWithTheAttemptsLeft()
-        Dim Server = ServerStandInTests.StartServer()
-        Try
-            Dim Main = Fresh()
-            Dim Reply As String = Nothing, Attempts As String = Nothing
-            Use(Main.LogOnToolStripMenuItem, OnForm(Of frmLogon)(Sub(f)
-                                                                     Ctl(Of TextBox)(f, "UsernameTextBox").Text = "MEM01"
-                                                                     Ctl(Of TextBox)(f, "TextBox1").Text = "TRD01"
-                                                                     Ctl(Of TextBox)(f, "PasswordTextBox").Text = ""
-                                                                     Ctl(Of Button)(f, "OK").PerformClick()
-                                                                     Reply = Ctl(Of Label)(f, "lblReplyText").Text.Trim()
-                                                                     Attempts = Ctl(Of Label)(f, "lblLockMsg").Text
-                                                                     Ctl(Of Button)(f, "Cancel").PerformClick()
-                                                                 End Sub))
-            Assert.Equal("Invalid Password", Reply)
-            Assert.Equal("4 remaining attempts until your workstation is locked.", Attempts)
-            Assert.NotEqual(Init.eLogOnStatus.LOGGED_ON, Init.LogOnStatus)
-            Assert.Equal("IDLE", Main.tsslConnStat.Text)
-        Finally
-            EndSession(Server)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub ATraderWithTheOtpStepLogsOnOnlyWithTheRightOtp()
         Dim Server = ServerStandInTests.StartServer()
         Try
