@@ -83,7 +83,7 @@ Partial Module Utility
             Next
         Else
             CreateIsDefDCXMLFile()
-            AddMenuItemDC()
+            If File.Exists(PathStr & "\MWDCConfig.xml") Then AddMenuItemDC()
         End If
     End Function
 
