@@ -56,6 +56,9 @@ Public Class frmBook
             Case eBook.DCPending
                 Files = {PendOrdDCFileName}
                 Maps = {New Integer() {0, 5, 1, 2, 3, 4, 6, 7, 8, 9, 10, 12}}
+                btnChange = New Button With {.Text = "&Change", .Location = New Point(79, 6), .Size = BtnPrint.Size}
+                btnRemove = New Button With {.Text = "&Remove", .Location = New Point(149, 6), .Size = BtnPrint.Size}
+                Panel3.Controls.AddRange({btnChange, btnRemove})
             Case eBook.DCReturned
                 Files = {RetOrdFileDCName}
                 Maps = {RetMap}

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Modifies the pending order on the active row of ModiFormRef's grid: quantity, price, trigger
-''' price (SL), retention and days. The caller sets ModiFormRef and shows the default instance
+''' price (SL), retention and days. The caller sets ModiFormRef (or the order's fields) and shows the default instance
 ''' with ShowDialog; ConfFlag is True afterwards when the server accepted the change, and the
 ''' controls then hold the new values that frmPendingOrders.UpdateCLRM_Order_Update reads.
 ''' </summary>
@@ -10,10 +10,12 @@ Public Class frmOrderMod
     Public ConfFlag As Boolean
     Public SeriesId As Integer
     Public OrderId As String
-    Dim OrdType As String
-    Dim BSFlag As String
-    Dim ClientCd As String
-    Dim ClientType As String
+    ''' <summary>A delivery order (frmBook's DC pending book sets the fields above): 4002/4502.</summary>
+    Public DCFlag As Boolean
+    Public OrdType As String
+    Public BSFlag As String
+    Public ClientCd As String
+    Public ClientType As String
     Dim SLFlag As Boolean
 
     ''' <summary>
@@ -29,8 +31,9 @@ Public Class frmOrderMod
     ''' the form becomes visible rather than in Load.
     ''' </summary>
     Private Sub frmOrderMod_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
-        If Not Me.Visible Or ModiFormRef Is Nothing Then Exit Sub
+        If Not Me.Visible Then Exit Sub
         ConfFlag = False
+        If ModiFormRef IsNot Nothing Then
         With ModiFormRef.MainGrid.ActiveSheet
             Dim RowIdx As Integer = .ActiveRowIndex
             SeriesId = CInt(Val(.Cells(RowIdx, frmPendingOrders.cMainGrid.SeriesId).Text))
@@ -46,6 +49,7 @@ Public Class frmOrderMod
             ipNoDays.Value = Math.Max(1, CInt(Val(.Cells(RowIdx, frmPendingOrders.cMainGrid.RetentionDays).Text)))
             lblSeriesName.Text = .Cells(RowIdx, frmPendingOrders.cMainGrid.BuySell).Text & "  " & .Cells(RowIdx, frmPendingOrders.cMainGrid.Symbol).Text & "  [" & OrderId & "]"
         End With
+        End If
         SLFlag = Not (OrdType = "L" Or OrdType = "S")
         ipProtPrice.Enabled = SLFlag
         Me.BackColor = IIf(BSFlag = "S", Color.Crimson, Color.MediumBlue)
@@ -68,7 +72,7 @@ Public Class frmOrderMod
         Dim ReqId, ReplyId, RetVal, PriceDenom, Days As Integer
         Dim oDays, oOrderId, oRet, oClient, oClType, oBS, oOrdType, oTick As Integer
 
-        PriceDenom = SeriesArr(Utility.FindSeriesArrIndex(SeriesId)).PriceDenom
+        PriceDenom = If(DCFlag, SeriesDCArr(Utility.FindSeriesDCArrIndex(SeriesId)).PriceDenom, SeriesArr(Utility.FindSeriesArrIndex(SeriesId)).PriceDenom)
         Days = IIf(cmbRetention.SelectedIndex = frmOrder.eRetentionType.GTD, CInt(ipNoDays.Value), 0)
         If SLFlag Then
             ReqId = PendOrdModiSLPackRqstId
@@ -77,6 +81,7 @@ Public Class frmOrderMod
             ReqId = PendOrdModiPackRqstId
             ReplyId = PendOrdModiPackRplyId
         End If
+        If DCFlag Then ReqId = 4002 : ReplyId = 4502
 
         SendArr = Utility.GetSendArr_New(ReqId)
         Array.Copy(Utility.GetInt2ByteArr(SeriesId), 0, SendArr, frmPendingOrders.eOrderModReq.ContractId, frmPendingOrders.eOrderModReq.ContractId_Len)

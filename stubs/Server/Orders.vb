@@ -1,5 +1,6 @@
 ' Stand-in for the trading server, written for this project: new orders (2001, stop-loss 2030,
-' delivery 4001), modifications (2002, 2031) and cancellations (2003, 2032). The reply (request +
+' delivery 4001), modifications (2002, 2031, delivery 4002) and cancellations (2003, 2032, delivery
+' 4003). The reply (request +
 ' 500) goes first; then each trader concerned gets server messages 1600:
 '   1602 a trade of his order (CLRM.TradeExecuted layout: contract 24, pending quantity left 28,
 '        quantity 32, price LE 36, order quantity 40, client 56, time 68, side 76, order type 77,
@@ -20,7 +21,7 @@ Public Module Orders
         Dim Trades As New List(Of Trade)
         Dim R() As Byte
 
-        If ReqId = 2003 Or ReqId = 2032 Then
+        If ReqId = 2003 Or ReqId = 2032 Or ReqId = 4003 Then
             O = Market.FindOrder(D, GetStr(Req, 74, 25))
             If O Is Nothing OrElse O.MemberCode <> S.Trader.MemberCode Then
                 Status = 1 : Text = "Order not found"
@@ -39,7 +40,7 @@ Public Module Orders
 
         ' New orders: eOrderReq (eSLOrderReq from the trigger price on: 2 bytes later).
         ' Modifications: eOrderModReq (eSLOrderModReq: 4 bytes later from the days on).
-        Dim Modify As Boolean = (ReqId = 2002 Or ReqId = 2031)
+        Dim Modify As Boolean = (ReqId = 2002 Or ReqId = 2031 Or ReqId = 4002)
         Dim Sh As Integer = If(SL, If(Modify, 4, 2), 0)
         Dim Qty As Integer = GetBE(Req, 74, 4), Price As Integer = GetBE(Req, 78, 4)
         Dim Trigger As Integer = If(SL, GetBE(Req, 82, 4), 0)
@@ -57,7 +58,7 @@ Public Module Orders
         Dim Cl As Client = D.FindClient(ClientCd, ClientType)
 
         If Modify Then O = Market.FindOrder(D, OrderId)
-        If C Is Nothing OrElse C.Delivery <> (ReqId = 4001) Then
+        If C Is Nothing OrElse C.Delivery <> (ReqId = 4001 Or ReqId = 4002) Then
             Status = 1 : Text = "Invalid Contract"
         ElseIf Cl Is Nothing OrElse Cl.MemberCode <> S.Trader.MemberCode OrElse Cl.Status <> "A" Then
             Status = 2 : Text = "Invalid Client"

@@ -113,7 +113,7 @@ Public Class Session
                 Download.Send(Me, D, MsgType, Req)
             Case 2402, 1452, 1461, 1469, 3061, 5061, 1487, 1214, 1215, 1441, 1442, 1443, 1444, 1445, 1446
                 Queries.Send(Me, D, MsgType, Req)
-            Case 2001, 2030, 4001, 2002, 2031, 2003, 2032
+            Case 2001, 2030, 4001, 2002, 2031, 2003, 2032, 4002, 4003
                 Orders.Handle(Me, D, MsgType, Req)
             Case Else
                 Console.WriteLine("Request " & MsgType & " not served by the stand-in")
