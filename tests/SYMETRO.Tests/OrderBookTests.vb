@@ -84,6 +84,50 @@ Public Class OrderBookTests
     ''' same price trades with it. The server's 1602 messages reach Start's queues (as its own
     ''' route does), which write the trade file and take the trade to CLRM.
     ''' </summary>
+    ''' <summary>A delivery buy of CL001 rests below the stand-in's offer in 901; the DC pending book changes and removes it.</summary>
+    <Fact>
+    Public Sub DeliveryOrderIsModifiedAndCancelledFromTheDeliveryPendingBook()
+        Dim Data = SetUp()
+        Init.SeriesDCArr = {New Init.tSeries, New Init.tSeries With {.SeriesId = 901, .SeriesCode = "COTTONDEC2026", .ProdId = 2, .PriceDenom = 100, .Multiplier = 1}}
+        Dim f As New frmOrderDC With {.FillSeriesId = 901, .FormType = "B"c}
+        f.Show()
+        f.cmbClientType.SelectedIndex = 1
+        f.ipClientCode.Text = "CL001"
+        f.ipOrdQty.Value = 2
+        f.ipOrdPrice.Value = 21350D
+        f.btnLimit.PerformClick()
+        f.Close()
+        Dim Placed = Data.Orders.Last()
+        Assert.Equal(901, Placed.Con.Id)
+
+        Dim Book As New frmBook(frmBook.eBook.DCPending)
+        Book.Show()
+        Dim Sheet = Book.MainGrid.ActiveSheet
+        Assert.Equal(1, Sheet.RowCount)
+        Dim Drive As New Timer With {.Interval = 100}
+        AddHandler Drive.Tick, Sub()
+                                   Dim Md = Application.OpenForms.OfType(Of frmOrderMod)().FirstOrDefault()
+                                   If Md Is Nothing OrElse Not Md.Visible Then Exit Sub
+                                   Drive.Stop()
+                                   Md.ipOrdQty.Value = 4
+                                   Md.btnLimit.PerformClick()
+                               End Sub
+        Drive.Start()
+        Sheet.ActiveRowIndex = 0
+        Book.btnChange.PerformClick()
+        Assert.Equal(4, Placed.OrgQty)
+        Assert.Equal(4, CInt(Book.MainGrid.ActiveSheet.Cells(0, 3).Value))
+        Assert.StartsWith("901|4|4|2135000|", File.ReadAllText(Path.Combine(Init.PathStr, Init.PendOrdDCFileName)))
+
+        Book.MainGrid.ActiveSheet.ActiveRowIndex = 0
+        Book.btnRemove.PerformClick()
+        Assert.Equal(1, Placed.ReasonId)
+        Assert.Equal(0, Book.MainGrid.ActiveSheet.RowCount)
+        Assert.Equal("", File.ReadAllText(Path.Combine(Init.PathStr, Init.PendOrdDCFileName)))
+        Book.Close()
+        PositionTests.Disconnect()
+    End Sub
+
     <Fact>
     Public Sub CrossingBuyAndSellMakeATradeInTheTradeBookAndTheCLRMPosition()
         Dim Data = SetUp()
