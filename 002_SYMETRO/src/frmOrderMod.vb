@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Modifies the pending order on the active row of ModiFormRef's grid: quantity, price, trigger
-''' price (SL), retention and days. The caller sets ModiFormRef (or the order's fields) and shows the default instance
-''' with ShowDialog; ConfFlag is True afterwards when the server accepted the change, and the
+''' price (SL), retention and days. The caller sets ModiFormRef (or, for a delivery order, the
+''' order's fields and DCFlag) and shows the default instance with ShowDialog; ConfFlag is True afterwards when the server accepted the change, and the
 ''' controls then hold the new values that frmPendingOrders.UpdateCLRM_Order_Update reads.
 ''' </summary>
 Public Class frmOrderMod
