@@ -18,14 +18,21 @@ Partial Public Class frmWMConfig
     ''' </summary>
     Function ConfSeriesGrid()
         Dim MWRec As MWClass = EditedMW()
-        Dim Hidden() As String = Split(If(MWRec Is Nothing, "", MWRec.SEL_SERIES), ",")
+        FillSeriesGrid(SeriesGrid, SeriesArr, If(MWRec Is Nothing, "", MWRec.SEL_SERIES))
+    End Function
+
+    ''' <summary>
+    ''' The contract list of either configuration form, from its contract array (entry 0 is empty).
+    ''' </summary>
+    Friend Shared Sub FillSeriesGrid(ByVal SeriesGrid As FpSpread, ByVal Series() As Init.tSeries, ByVal SelSeries As String)
+        Dim Hidden() As String = Split(SelSeries, ",")
         Dim tbl As New DataTable
         tbl.Columns.Add(" ", GetType(Boolean))
         tbl.Columns.Add("ContractCode", GetType(String))
         tbl.Columns.Add("ContractName", GetType(String))
         tbl.Columns.Add("ContractId", GetType(Integer))
-        For i As Integer = 1 To SeriesArr.Length - 1
-            tbl.Rows.Add(Array.IndexOf(Hidden, SeriesArr(i).SeriesCode) = -1, SeriesArr(i).SeriesCode, SeriesArr(i).SeriesName, SeriesArr(i).SeriesId)
+        For i As Integer = 1 To Series.Length - 1
+            tbl.Rows.Add(Array.IndexOf(Hidden, Series(i).SeriesCode) = -1, Series(i).SeriesCode, Series(i).SeriesName, Series(i).SeriesId)
         Next
         With SeriesGrid.Sheets(0)
             .DataSource = tbl
@@ -46,7 +53,7 @@ Partial Public Class frmWMConfig
             .Columns(0).Locked = False
             .Columns(0).CellType = New CheckBoxCellType
         End With
-    End Function
+    End Sub
 
     ''' <summary>
     ''' One row per market watch column (in MWColArr order, as ColorArr), showing its colour setting:
@@ -55,10 +62,18 @@ Partial Public Class frmWMConfig
     ''' </summary>
     Function ConfColorGrid()
         If MWColArr(0).ColName Is Nothing Then MakeMWColArr()
+        FillColorGrid(ColorGrid, MWColArr, If(tmpfrmMW Is Nothing, Nothing, tmpfrmMW.ColorArr))
+    End Function
+
+    ''' <summary>
+    ''' The colour grid of either configuration form: ColArr is its column array, Saved the open
+    ''' market watch's colour settings in that order (Nothing for a new layout).
+    ''' </summary>
+    Friend Shared Sub FillColorGrid(ByVal ColorGrid As FpSpread, ByVal ColArr() As Init.eMWColumn, ByVal Saved() As String)
         Dim Heads() As String = {"Column", "Color On", "Compare With", "Same F/G", "Same B/G", "Up F/G", "Up B/G", "Down F/G", "Down B/G", "ColName", "Width", "Visible"}
         With ColorGrid.Sheets(0)
             .ColumnCount = Heads.Length
-            .RowCount = MWColArr.Length
+            .RowCount = ColArr.Length
             .ColumnHeader.RowCount = 1
             For c As Integer = 0 To Heads.Length - 1
                 .ColumnHeader.Cells(0, c).Text = Heads(c)
@@ -66,25 +81,25 @@ Partial Public Class frmWMConfig
                 .Columns(c).Width = IIf(c = 0, 120, IIf(c < 3, 110, 60))
                 .Columns(c).Visible = c < 9
             Next
-            For r As Integer = 0 To MWColArr.Length - 1
-                Dim Sett As String = frmMarketwatch.DefColorStr(MWColArr(r))
-                If tmpfrmMW IsNot Nothing AndAlso tmpfrmMW.ColorArr(r) <> "" Then Sett = tmpfrmMW.ColorArr(r)
+            For r As Integer = 0 To ColArr.Length - 1
+                Dim Sett As String = frmMarketwatch.DefColorStr(ColArr(r))
+                If Saved IsNot Nothing AndAlso Saved(r) <> "" Then Sett = Saved(r)
                 Dim a() As String = Split(Sett, ",")
                 Dim cc As frmMarketwatch.tColColor = frmMarketwatch.GetColColor(Sett)
                 Dim Colors() As Color = {cc.SameFG, cc.SameBG, cc.UpFG, cc.UpBG, cc.DownFG, cc.DownBG}
-                .Cells(r, 0).Text = MWColArr(r).ColDesc
+                .Cells(r, 0).Text = ColArr(r).ColDesc
                 .Cells(r, 1).Text = cc.Mode
                 .Cells(r, 2).Text = cc.Base
                 For k As Integer = 0 To 5
                     .Cells(r, 3 + k).BackColor = Colors(k)
                 Next
-                .Cells(r, 9).Text = MWColArr(r).ColName
+                .Cells(r, 9).Text = ColArr(r).ColName
                 .Cells(r, 10).Text = a(a.Length - 2)
                 .Cells(r, 11).Text = a(a.Length - 1)
             Next
         End With
         SetGridRow(ColorGrid, 0)
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Colours of the form, and the swatches of the General tab from the edited layout (header,
@@ -113,7 +128,7 @@ Partial Public Class frmWMConfig
     ''' <summary>
     ''' A swatch pair from "R,G,B,R,G,B" (F/G then B/G), the defaults when the string has fewer parts.
     ''' </summary>
-    Private Sub SetSwatch(ByVal FG As Label, ByVal BG As Label, ByVal Sett As String, ByVal DefFG As Color, ByVal DefBG As Color)
+    Friend Shared Sub SetSwatch(ByVal FG As Label, ByVal BG As Label, ByVal Sett As String, ByVal DefFG As Color, ByVal DefBG As Color)
         Dim a() As String = Split(Sett & "", ",")
         FG.BackColor = If(a.Length >= 6, frmMarketwatch.RGBColor(a, 0), DefFG)
         BG.BackColor = If(a.Length >= 6, frmMarketwatch.RGBColor(a, 3), DefBG)

@@ -13,77 +13,20 @@ Partial Public Class frmWMDCConfig
     End Function
 
     ''' <summary>
-    ''' Lists every contract with a tick, ticked unless the layout's SEL_SERIES hides it. Columns:
-    ''' tick, contract code, contract name, hidden contract id.
+    ''' The delivery contracts, through frmWMConfig's contract list.
     ''' </summary>
     Function ConfSeriesGrid()
         Dim MWRec As MWDCClass = EditedMW()
-        Dim Hidden() As String = Split(If(MWRec Is Nothing, "", MWRec.SEL_SERIES), ",")
-        Dim tbl As New DataTable
-        tbl.Columns.Add(" ", GetType(Boolean))
-        tbl.Columns.Add("ContractCode", GetType(String))
-        tbl.Columns.Add("ContractName", GetType(String))
-        tbl.Columns.Add("ContractId", GetType(Integer))
-        For i As Integer = 1 To SeriesDCArr.Length - 1
-            tbl.Rows.Add(Array.IndexOf(Hidden, SeriesDCArr(i).SeriesCode) = -1, SeriesDCArr(i).SeriesCode, SeriesDCArr(i).SeriesName, SeriesDCArr(i).SeriesId)
-        Next
-        With SeriesGrid.Sheets(0)
-            .DataSource = tbl
-            .ColumnHeader.RowCount = 1
-            Dim Heads() As String = {" ", "Contract Code", "Contract Name", "Contract Id"}
-            Dim Widths() As Integer = {30, 150, 250, 70}
-            For c As Integer = 0 To Heads.Length - 1
-                .ColumnHeader.Cells(0, c).Text = Heads(c)
-                .ColumnHeader.Cells(0, c).HorizontalAlignment = IIf(c = 0, CellHorizontalAlignment.Center, CellHorizontalAlignment.Left)
-                .ColumnHeader.Cells(0, c).VerticalAlignment = CellVerticalAlignment.Center
-                .Columns(c).Width = Widths(c)
-                .Columns(c).VerticalAlignment = CellVerticalAlignment.Center
-            Next
-            .Columns(3).Visible = False
-        End With
-        SetGridRow(SeriesGrid, 0)
-        With SeriesGrid.Sheets(0)
-            .Columns(0).Locked = False
-            .Columns(0).CellType = New CheckBoxCellType
-        End With
+        frmWMConfig.FillSeriesGrid(SeriesGrid, SeriesDCArr, If(MWRec Is Nothing, "", MWRec.SEL_SERIES))
     End Function
 
     ''' <summary>
-    ''' One row per market watch column (in MWDCColArr order, as DCColorArr), showing its colour setting:
-    ''' colour mode, compare base, same, up and down F/G and B/G as cell colours, and hidden the
-    ''' column name, width and visible flag.
+    ''' The delivery columns' colour settings (MWDCColArr order, as DCColorArr), through
+    ''' frmWMConfig's colour grid.
     ''' </summary>
     Function ConfColorGrid()
         If MWDCColArr(0).ColName Is Nothing Then MakeMWDCColArr()
-        Dim Heads() As String = {"Column", "Color On", "Compare With", "Same F/G", "Same B/G", "Up F/G", "Up B/G", "Down F/G", "Down B/G", "ColName", "Width", "Visible"}
-        With ColorGrid.Sheets(0)
-            .ColumnCount = Heads.Length
-            .RowCount = MWDCColArr.Length
-            .ColumnHeader.RowCount = 1
-            For c As Integer = 0 To Heads.Length - 1
-                .ColumnHeader.Cells(0, c).Text = Heads(c)
-                .ColumnHeader.Cells(0, c).VerticalAlignment = CellVerticalAlignment.Center
-                .Columns(c).Width = IIf(c = 0, 120, IIf(c < 3, 110, 60))
-                .Columns(c).Visible = c < 9
-            Next
-            For r As Integer = 0 To MWDCColArr.Length - 1
-                Dim Sett As String = frmMarketwatch.DefColorStr(MWDCColArr(r))
-                If tmpfrmMW IsNot Nothing AndAlso tmpfrmMW.DCColorArr(r) <> "" Then Sett = tmpfrmMW.DCColorArr(r)
-                Dim a() As String = Split(Sett, ",")
-                Dim cc As frmMarketwatch.tColColor = frmMarketwatch.GetColColor(Sett)
-                Dim Colors() As Color = {cc.SameFG, cc.SameBG, cc.UpFG, cc.UpBG, cc.DownFG, cc.DownBG}
-                .Cells(r, 0).Text = MWDCColArr(r).ColDesc
-                .Cells(r, 1).Text = cc.Mode
-                .Cells(r, 2).Text = cc.Base
-                For k As Integer = 0 To 5
-                    .Cells(r, 3 + k).BackColor = Colors(k)
-                Next
-                .Cells(r, 9).Text = MWDCColArr(r).ColName
-                .Cells(r, 10).Text = a(a.Length - 2)
-                .Cells(r, 11).Text = a(a.Length - 1)
-            Next
-        End With
-        SetGridRow(ColorGrid, 0)
+        frmWMConfig.FillColorGrid(ColorGrid, MWDCColArr, If(tmpfrmMW Is Nothing, Nothing, tmpfrmMW.DCColorArr))
     End Function
 
     ''' <summary>
@@ -99,25 +42,16 @@ Partial Public Class frmWMDCConfig
 
         Dim MWRec As MWDCClass = EditedMW()
         If MWRec Is Nothing Then MWRec = New MWDCClass
-        SetSwatch(lblHDFG, lblHBG, MWRec.HEAD_ROW_FG_BG, mwHeaderRowFG, mwHeaderRowBG)
-        SetSwatch(lblForeColor, lblBackColor, MWRec.NOR_ROW_FG_BG_ODD, mwNormalOddFG, mwNormalOddBG)
-        SetSwatch(lblERowFG, lblERBG, MWRec.NOR_ROW_FG_BG_EVEN, mwNormalEvenFG, mwNormalEvenBG)
-        SetSwatch(lblSRowFG, lblSRowBG, MWRec.SEL_ROW_FG_BG, mwSelectedRFG, mwSelectedRBG)
+        frmWMConfig.SetSwatch(lblHDFG, lblHBG, MWRec.HEAD_ROW_FG_BG, mwHeaderRowFG, mwHeaderRowBG)
+        frmWMConfig.SetSwatch(lblForeColor, lblBackColor, MWRec.NOR_ROW_FG_BG_ODD, mwNormalOddFG, mwNormalOddBG)
+        frmWMConfig.SetSwatch(lblERowFG, lblERBG, MWRec.NOR_ROW_FG_BG_EVEN, mwNormalEvenFG, mwNormalEvenBG)
+        frmWMConfig.SetSwatch(lblSRowFG, lblSRowBG, MWRec.SEL_ROW_FG_BG, mwSelectedRFG, mwSelectedRBG)
         Dim f() As String = Split(MWRec.FONT, ",")
         TmpFont = If(f.Length >= 2, New Font(f(0), CSng(Val(f(f.Length - 1)))), mwDefaultFont)
         lblFont.Font = TmpFont
         lblFont.Text = TmpFont.Name & ", " & TmpFont.SizeInPoints
         Return True
     End Function
-
-    ''' <summary>
-    ''' A swatch pair from "R,G,B,R,G,B" (F/G then B/G), the defaults when the string has fewer parts.
-    ''' </summary>
-    Private Sub SetSwatch(ByVal FG As Label, ByVal BG As Label, ByVal Sett As String, ByVal DefFG As Color, ByVal DefBG As Color)
-        Dim a() As String = Split(Sett & "", ",")
-        FG.BackColor = If(a.Length >= 6, frmMarketwatch.RGBColor(a, 0), DefFG)
-        BG.BackColor = If(a.Length >= 6, frmMarketwatch.RGBColor(a, 3), DefBG)
-    End Sub
 
     ''' <summary>
     ''' Choices of the colour mode column of ColorGrid.
