@@ -5,7 +5,7 @@ Partial Public Class Start
     ''' The CLRM tables exist from the start, empty until the download fills them, so the windows
     ''' that show them open before log-on as well.
     ''' </summary>
-    Private Sub Start_CLRMLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Start_CLRMLoad()
         If CLRM.dsCLRM.Tables.Count = 0 Then CLRM.CreateCLRMTables()
     End Sub
 

@@ -20,7 +20,7 @@ Partial Public Class Start
     ''' </summary>
     Public Shared FiredAlertList As New ArrayList
 
-    Private Sub Start_Load_BCast(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Start_Load_BCast()
         ' Colours 1, 2 and 3 of the tickers' \cf codes: price down, up and unchanged.
         RtfMain = "{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}{\colortbl ;\red255\green0\blue0;\red0\green128\blue0;\red0\green0\blue255;}\f0\fs20 "
         RtfFooter = "}"

@@ -12,7 +12,9 @@ Partial Public Class Start
     Private CurrSpotIndx As Integer
 
     ''' <summary>
-    ''' MsgBridge1 is the program's bridge to the trading server, for both names of it.
+    ''' MsgBridge1 is the program's bridge to the trading server, for both names of it. The other
+    ''' parts of the start follow in this order: the CLRM tables, the server's messages, the
+    ''' broadcasts.
     ''' </summary>
     Private Sub Start_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Init.NIML_MsgBridge = MsgBridge1
@@ -22,6 +24,9 @@ Partial Public Class Start
         PostBCastFetchArr = New CirQueue(40000)
         AddMenuItem()
         AddMenuItemDC()
+        Start_CLRMLoad()
+        Start_LogOnLoad()
+        Start_Load_BCast()
     End Sub
 
     ''' <summary>

@@ -16,7 +16,7 @@ Partial Public Class Start
     ''' the timers that read its queues run. ALOTIME in DefSet.xml gives the idle minutes before
     ''' the workstation locks itself (none or 0: never).
     ''' </summary>
-    Private Sub Start_LogOnLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Start_LogOnLoad()
         Dim ALOSet As Def_Setting = New DefaultSettings().GetElementByName("ALOTIME")
 
         UMSRouteObj = New UMSRoute
