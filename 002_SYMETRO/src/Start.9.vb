@@ -143,9 +143,11 @@ Partial Public Class Start
 
     ''' <summary>
     ''' Market Watch Query (and its hidden old item): one contract's details, for the contract of
-    ''' the active market watch or market picture when there is one.
+    ''' the active market watch or market picture when there is one. The contracts come with the
+    ''' log-on download; before it nothing opens.
     ''' </summary>
     Private Sub TouchlineQueryToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TouchlineQueryToolStripMenuItem.Click, MarketWatchQueryToolStripMenuItem.Click
+        If SeriesArr Is Nothing Then Exit Sub
         If frmMarketWatchQuery.Visible Then
             frmMarketWatchQuery.BringToFront()
             Exit Sub

@@ -20,12 +20,14 @@ Partial Module Utility
 
     ''' <summary>
     ''' The spread order database (Data.SELDAREX beside the program); ConnStr takes its path.
-    ''' Made on first use: Mono has no OleDb.
+    ''' Made on first use. Mono has no OleDb: its connection throws when made, and again from its
+    ''' finalizer, which ends the program; so under Mono none is made.
     ''' </summary>
     Public Const ConnStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source={0}"
     Private CnObj As OleDbConnection
     Public ReadOnly Property Cn() As OleDbConnection
         Get
+            If CnObj Is Nothing And Type.GetType("Mono.Runtime") IsNot Nothing Then Throw New NotImplementedException("OleDb is not implemented.")
             If CnObj Is Nothing Then CnObj = New OleDbConnection(String.Format(ConnStr, Application.StartupPath & "\Data.SELDAREX"))
             Return CnObj
         End Get
@@ -95,13 +97,16 @@ Partial Module Utility
     End Sub
 
     ''' <summary>
-    ''' LogOnFlag True offers Log On (not logged on); False offers Log Off.
+    ''' LogOnFlag True offers Log On (not logged on); False offers Log Off and the items that need a
+    ''' session (Lock Workstation, Change Password).
     ''' </summary>
     Public Sub ChangeLogOnStat(ByVal LogOnFlag As Boolean)
         With Start
             .LogOnToolStripMenuItem.Enabled = LogOnFlag
             .tsbLogon.Enabled = LogOnFlag
             .LogOffToolStripMenuItem.Enabled = Not LogOnFlag
+            .LockWorkstatipnToolStripMenuItem.Enabled = Not LogOnFlag
+            .ChangePasswordToolStripMenuItem.Enabled = Not LogOnFlag
             .tsbLogOff.Enabled = Not LogOnFlag
         End With
     End Sub

@@ -91,12 +91,12 @@ Public Module Download
                 Next
                 PerPacket = If(ReqId = 3001, 4, 3)
             Case 3002, 5002
-                For Each O As Order In D.Orders.FindAll(Function(X) X.MemberCode = Member And X.ReasonId <> 0 And Not X.Stoploss And X.Con.Delivery = (ReqId = 5002))
+                For Each O As Order In D.Orders.FindAll(Function(X) X.MemberCode = Member And X.ReasonId > 0 And Not X.Stoploss And X.Con.Delivery = (ReqId = 5002))
                     Recs.Add(OrderRec(O, ReqId = 5002, True))
                 Next
                 PerPacket = If(ReqId = 3002, 4, 3)
             Case 3010
-                For Each O As Order In D.Orders.FindAll(Function(X) X.MemberCode = Member And X.ReasonId <> 0 And X.Stoploss)
+                For Each O As Order In D.Orders.FindAll(Function(X) X.MemberCode = Member And X.ReasonId > 0 And X.Stoploss)
                     Recs.Add(ReturnedStoplossRec(O))
                 Next
                 PerPacket = 3

@@ -9,7 +9,8 @@ Public Module Market
 
     ''' <summary>
     ''' Takes a new order: numbers it, books a stop-loss order aside, or matches it and rests what
-    ''' is left (a "P" order, partial fill rest kill, returns its rest). Returns the trades made.
+    ''' is left (a "P" order, partial fill rest kill, closes its rest: ReasonId -1, not returned).
+    ''' Returns the trades made.
     ''' </summary>
     Public Function Enter(ByVal D As ServerData, ByVal O As Order, ByVal Trades As List(Of Trade)) As List(Of Trade)
         If Trades Is Nothing Then Trades = New List(Of Trade)
@@ -31,6 +32,12 @@ Public Module Market
             Dim R As Order = Opp(0)
             ' A price of 0 (market order) crosses any price.
             If O.Price <> 0 AndAlso If(O.Side = "B", O.Price < R.Price, O.Price > R.Price) Then Exit While
+            ' Self match trade prevention: an order that would trade with a resting order of the same
+            ' member and client is returned (13 fully, 14 after part of it traded).
+            If R.MemberCode = O.MemberCode And R.ClientCode = O.ClientCode And R.ClientType = O.ClientType Then
+                O.ReasonId = If(O.PendQty = O.OrgQty, 13, 14)
+                Return
+            End If
             Dim Qty As Integer = Math.Min(O.PendQty, R.PendQty)
             Dim T As New Trade With {.TradeId = "T" & (D.Trades.Count + 1).ToString("0000000"), .Con = O.Con, .Qty = Qty, .Price = R.Price, .Time = Now,
                 .Buy = If(O.Side = "B", O, R), .Sell = If(O.Side = "B", R, O)}
@@ -53,7 +60,7 @@ Public Module Market
         End While
         If O.PendQty > 0 Then
             If O.OrdType = "P" Then
-                O.ReasonId = 3
+                O.ReasonId = -1
             Else
                 Rest(O)
             End If
@@ -99,12 +106,12 @@ Public Module Market
     End Function
 
     ''' <summary>
-    ''' Cancels a pending order: it leaves the book and is returned with reason 1 (by the trader).
+    ''' Cancels a pending order: it leaves the book, closed (-1) but not returned.
     ''' </summary>
     Public Sub Cancel(ByVal O As Order)
         O.Con.Bids.Remove(O)
         O.Con.Offers.Remove(O)
-        O.ReasonId = 1
+        O.ReasonId = -1
     End Sub
 
     ''' <summary>

@@ -105,7 +105,7 @@ Public Module Orders
 
     ''' <summary>
     ''' Triggers the stop-loss orders the new prices reach and tells their traders first, then the
-    ''' traders of each trade; returns the rest of a killed order and broadcasts the changed
+    ''' traders of each trade; returns a returned order (not a cancelled or killed one) and broadcasts the changed
     ''' contracts.
     ''' </summary>
     Private Sub AfterOrder(ByVal D As ServerData, ByVal O As Order, ByVal Trades As List(Of Trade))
@@ -125,7 +125,7 @@ Public Module Orders
             Broadcast.SendLastTrade(T)
         Next
         For Each X As Order In New List(Of Order)(Fired) From {O}
-            If X.ReasonId <> 0 Then
+            If X.ReasonId > 0 Then
                 Dim Msg(Init.RepPacketSize - 1) As Byte
                 PutBE(Msg, 0, 1600, 4)
                 PutBE(Msg, 4, 1603, 4)

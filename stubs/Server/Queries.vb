@@ -97,9 +97,9 @@ Public Module Queries
                     Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 15, 68, 72, 70)
                 End If
             Case 1469
-                ' The trades of the traders of the header's group (at 12; FF FF FF FF for all).
+                ' The futures trades of the traders of the header's group (at 12; FF FF FF FF for all).
                 Dim Group As Integer = GetBE(Req, 12, 4)
-                For Each T As Trade In D.Trades
+                For Each T As Trade In D.Trades.FindAll(Function(X) Not X.Con.Delivery)
                     For Each O As Order In New Order() {T.Buy, T.Sell}
                         If O.MemberCode <> Member OrElse (Group <> -1 And D.Traders(O.TraderCode).Group <> Group) Then Continue For
                         Dim R(75) As Byte

@@ -71,7 +71,7 @@ Public Class OrderBookTests
         Assert.Equal(5, CInt(CLRM.dsCLRM.Tables("Orders").Rows.Find(Placed.OrderId)("PendOrdQty")))
 
         Book.btnRemove.PerformClick()
-        Assert.Equal(1, Placed.ReasonId)
+        Assert.Equal(-1, Placed.ReasonId)
         Assert.Equal(0, Sheet.RowCount)
         Assert.Equal("", PendingFile())
         Assert.Null(CLRM.dsCLRM.Tables("Orders").Rows.Find(Placed.OrderId))
@@ -121,7 +121,7 @@ Public Class OrderBookTests
 
         Book.MainGrid.ActiveSheet.ActiveRowIndex = 0
         Book.btnRemove.PerformClick()
-        Assert.Equal(1, Placed.ReasonId)
+        Assert.Equal(-1, Placed.ReasonId)
         Assert.Equal(0, Book.MainGrid.ActiveSheet.RowCount)
         Assert.Equal("", File.ReadAllText(Path.Combine(Init.PathStr, Init.PendOrdDCFileName)))
         Book.Close()
@@ -154,6 +154,29 @@ Public Class OrderBookTests
         Next
         Assert.Equal(3, CInt(CLRM.dsCLRM.Tables("ClientOpenPosMargin").Rows(0)("NetQty")))
         Assert.Equal("", PendingFile())
+        Book.Close()
+        PositionTests.Disconnect()
+    End Sub
+
+    ''' <summary>A buy of CL001 that would cross CL001's own resting sell is returned (self match prevention), not traded.</summary>
+    <Fact>
+    Public Sub CrossingOrderOfTheSameClientIsReturnedWithTheSelfMatchReason()
+        Dim Data = SetUp()
+        Init.NIML_MsgBridge.UMSRouteRegister.Add(GetType(Start).GetProperty("UMSRouteObj", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(OrderFormsTests.MainWindow()))
+        PlaceOrder("S"c, "CL001", 3, 6500D).Close()
+        PlaceOrder("B"c, "CL001", 3, 6500D).Close()
+        Dim Bought = Data.Orders.Last()
+        PositionTests.WaitUntil(Function() File.Exists(Path.Combine(Init.PathStr, "DL_RET_ORD.dat")) AndAlso File.ReadAllText(Path.Combine(Init.PathStr, "DL_RET_ORD.dat")).Contains(Bought.OrderId))
+
+        Dim Book As New frmBook(frmBook.eBook.Returned)
+        Book.Show()
+        Dim Sheet = Book.MainGrid.ActiveSheet
+        Assert.Equal(1, Sheet.RowCount)
+        Assert.Equal(Bought.OrderId, Sheet.Cells(0, 10).Text)
+        Assert.Equal(13, CInt(Sheet.Cells(0, 6).Value))
+        Assert.Empty(Data.Trades)
+        Assert.False(File.Exists(Path.Combine(Init.PathStr, Init.TradeFileName)))
+        Assert.Equal(1, PendingFile().Split({vbNewLine}, StringSplitOptions.RemoveEmptyEntries).Length)
         Book.Close()
         PositionTests.Disconnect()
     End Sub

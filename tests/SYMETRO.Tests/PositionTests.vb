@@ -45,10 +45,10 @@ Public Class PositionTests
         Assert.True(Done())
     End Sub
 
-    Friend Shared Sub StandInTrade(Data As ServerData, Client As String, Side As String, Qty As Integer, Price As Integer)
+    Friend Shared Sub StandInTrade(Data As ServerData, Client As String, Side As String, Qty As Integer, Price As Integer, Optional Contract As Integer = 101)
         SyncLock Market.Lock
             Market.Enter(Data, New Order With {.TraderCode = "TRD01", .MemberCode = "MEM01", .ClientCode = Client, .ClientType = "N",
-                                               .Side = Side, .OrdType = "L", .Retention = "GFD", .Con = Data.FindContract(101), .OrgQty = Qty, .Price = Price}, Nothing)
+                                               .Side = Side, .OrdType = "L", .Retention = "GFD", .Con = Data.FindContract(Contract), .OrgQty = Qty, .Price = Price}, Nothing)
         End SyncLock
     End Sub
 
@@ -64,11 +64,14 @@ Public Class PositionTests
         Init.TheKey = 0
     End Sub
 
+    ''' <summary>A delivery trade of the day (contract 901) stays out of the futures net positions and group trades.</summary>
     <Fact>
     Public Sub NetPositionOfAClientAfterTwoTrades()
         Dim Data = StandIn()
         StandInTrade(Data, "CL002", "B", 3, 650500)
         StandInTrade(Data, "CL002", "S", 1, 649500)
+        StandInTrade(Data, "CL002", "B", 1, 2141000, 901)
+        Assert.Equal(3, Data.Trades.Count)
         Dim f As New frmMTM()
         f.Show()
         WaitUntil(Function() Not f.SplitContainer1.Panel2Collapsed)
