@@ -394,6 +394,10 @@ Partial Public Class Start
         ShowChild(frmImportantLinks)
     End Sub
 
+    Private Sub AboutIXTAVELTraderWrokstationToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutIXTAVELTraderWrokstationToolStripMenuItem.Click
+        OpenMyMsgBox(AboutIXTAVELTraderWrokstationToolStripMenuItem.Text, "Trader Workstation (CLRM) ver. " & Init.VersionId & Init.BetaStr)
+    End Sub
+
     ''' <summary>
     ''' The broadcast counters; Form1's Refresh reads them.
     ''' </summary>
