@@ -303,6 +303,7 @@ Partial Class frmTraderGroupNew
         'lbTraders
         '
         Me.lbTraders.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbTraders.ContextMenuStrip = Me.ContextMenuStrip1
         Me.lbTraders.Font = New System.Drawing.Font("Arial", 9.75!)
         Me.lbTraders.FormattingEnabled = True
         Me.lbTraders.HorizontalScrollbar = True

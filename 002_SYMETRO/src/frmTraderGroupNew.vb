@@ -290,7 +290,7 @@ nextNode:
                 Drow("GroupId") = 0
                 Drow("Changed") = "T"
 
-                tvGroup.Nodes.Remove(tvGroup.SelectedNode)
+                tvGroup.SelectedNode.Remove()
 
 
                 ' The node's Tag row may belong to the table discarded in FillGrid, so the same
