@@ -275,7 +275,7 @@ Partial Public Class frmMTM
         End With
     End Sub
 
-    Private Sub MainGrid_Expiry_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub MainGrid_Expiry_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MainGrid_Expiry.KeyPress
         Dim RowIdx As Int32
         Dim ColIdx As Int32
         Dim FindRow() As DataRow
@@ -341,7 +341,7 @@ Partial Public Class frmMTM
 
 #Region "Grid_Menu"
 
-    Private Sub llGrouping_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub llGrouping_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llGrouping.LinkClicked
         ' While btnDaily offers "&Expiry", MainGrid is the grid in use. Otherwise MainGrid_Expiry
         ' is. The grid is reconfigured after grouping is changed.
         If btnDaily.Text = "&Expiry" Then
@@ -353,7 +353,7 @@ Partial Public Class frmMTM
         End If
     End Sub
 
-    Private Sub cbGroupingPolicy_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbGroupingPolicy_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbGroupingPolicy.SelectedIndexChanged
         If btnDaily.Text = "&Expiry" Then
             ApplyGroupingPolicy(MainGrid, cbGroupingPolicy)
         Else

@@ -60,4 +60,46 @@ Partial Public Class frmMTM
         Utility.getFormPosition(Me)
     End Sub
 
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
+    Private Sub BtnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnPrint.Click
+        With Module1.pi
+            .ColStart = MainGrid.ActiveSheet.Models.Selection.AnchorColumn
+            .ColEnd = MainGrid.ActiveSheet.Models.Selection.LeadColumn
+            .RowStart = MainGrid.ActiveSheet.Models.Selection.AnchorRow
+            .RowEnd = MainGrid.ActiveSheet.Models.Selection.LeadRow
+        End With
+        If My.Forms.printopts.IsDisposed Then My.Forms.printopts = New printopts()
+        My.Forms.printopts.printingfrm = Me
+        My.Forms.printopts.StartPage(Me)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the day's grid or the integrated one alone; the caption names the other.
+    ''' </summary>
+    Private Sub btnDaily_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDaily.Click
+        btnDaily.Text = IIf(btnDaily.Text = "&Expiry", "&Daily", "&Expiry")
+        SplitContainer1.Panel1Collapsed = (btnDaily.Text = "&Daily")
+        SplitContainer1.Panel2Collapsed = Not SplitContainer1.Panel1Collapsed
+    End Sub
+
+    ''' <summary>
+    ''' Exports the grid whose context menu was opened.
+    ''' </summary>
+    Private Sub MnuMark_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMark.Click, MnuExpToxlswithHD.Click, ExportToXmlToolStripMenuItem.Click, ExportToCSVToolStripMenuItem.Click, ExportToPDFToolStripMenuItem.Click, ExportToHTMLToolStripMenuItem.Click
+        If ContextMenuStrip1.SourceControl Is MainGrid_Expiry Then
+            frmQR_ClientwisePosition.ExportGrid(sender, FormName, MainGrid_Expiry, tmpTable_Exp)
+        Else
+            frmQR_ClientwisePosition.ExportGrid(sender, FormName, MainGrid, tmpTable_DGT)
+        End If
+    End Sub
+
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+        LinkLabel1.Text = IIf(LinkLabel1.Text = "Apply Filter", "Remove Filter", "Apply Filter")
+        MainGrid.ActiveSheet.Columns(0, MainGrid.ActiveSheet.Columns.Count - 1).AllowAutoFilter = (LinkLabel1.Text = "Remove Filter")
+        MainGrid_Expiry.ActiveSheet.Columns(0, MainGrid_Expiry.ActiveSheet.Columns.Count - 1).AllowAutoFilter = (LinkLabel1.Text = "Remove Filter")
+    End Sub
+
 End Class
