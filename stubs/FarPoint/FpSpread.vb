@@ -1,6 +1,7 @@
 ' Stand-in for the FarPoint Spread grid control, written for this project: FpSpread paints the
 ' active sheet plainly (group bar, column headers, visible cells, sheet tabs), scrolls, and turns
-' mouse and keys into the active cell, selection, sorting, grouping and the grid's events.
+' mouse and keys into the active cell, selection, sorting, grouping, column filters and the grid's
+' events.
 ' Also the enums, skins, input maps, print range and the namespaces the files only import.
 Imports System.ComponentModel
 Imports FarPoint.Win.Spread.Model
@@ -447,7 +448,7 @@ Namespace FarPoint.Win.Spread
             g.DataTop = y
             g.DataLeft = If(s.RowHeader.Visible, RowHeaderWidth * s.RowHeader.ColumnCount, 0)
             For r = 0 To s.RowCount - 1
-                If s.Rows.IsVisible(r) Then g.VisibleRows.Add(r)
+                If s.Rows.IsVisible(r) AndAlso s.PassesFilter(r) Then g.VisibleRows.Add(r)
             Next
             Dim x = g.DataLeft
             For c = 0 To s.ColumnCount - 1
@@ -775,8 +776,28 @@ Namespace FarPoint.Win.Spread
                 Case Part.GroupBar
                     If s.AllowGroup Then s.GroupBy(col)
                 Case Part.Header
-                    If c = col AndAlso s.Columns(c).AllowAutoSort Then s.AutoSortColumn(c)
+                    If c <> col Then Return
+                    If s.Columns(c).AllowAutoFilter Then
+                        ShowFilterMenu(s, c, e.Location)
+                    ElseIf s.Columns(c).AllowAutoSort Then
+                        s.AutoSortColumn(c)
+                    End If
             End Select
+        End Sub
+
+        ''' <summary>Offers (All) and the column's values; the rows shown are those holding the one chosen.</summary>
+        Private Sub ShowFilterMenu(s As SheetView, c As Integer, p As Point)
+            Dim menu As New ContextMenuStrip()
+            menu.Items.Add("(All)")
+            For Each t In Enumerable.Range(0, s.RowCount).Where(Function(r) Not s.IsGroupRow(r)).Select(Function(r) s.Cells(r, c).Text).Distinct().OrderBy(Function(x) x)
+                menu.Items.Add(t).Tag = t
+            Next
+            AddHandler menu.ItemClicked, Sub(o, ev)
+                                             s.Columns(c).FilterText = DirectCast(ev.ClickedItem.Tag, String)
+                                             vBar.Value = 0
+                                             s.Changed()
+                                         End Sub
+            menu.Show(Me, p)
         End Sub
 
         Protected Overrides Sub OnMouseDoubleClick(e As MouseEventArgs)

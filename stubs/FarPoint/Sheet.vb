@@ -1,6 +1,6 @@
 ' Stand-in for the FarPoint Spread grid, written for this project: the sheet with its cells, rows,
-' columns, headers, binding, sorting, grouping and selection. Only what the SYMETRO files use;
-' styles, skins and grid lines are kept and only colours and fonts reach the painting.
+' columns, headers, binding, sorting, grouping, column filters and selection. Only what the SYMETRO
+' files use; styles, skins and grid lines are kept and only colours and fonts reach the painting.
 Imports System.ComponentModel
 Imports FarPoint.Win.Spread.Model
 Imports FPCT = FarPoint.Win.Spread.CellType
@@ -268,7 +268,20 @@ Namespace FarPoint.Win.Spread
         Public Property HorizontalAlignment As CellHorizontalAlignment
         Public Property VerticalAlignment As CellVerticalAlignment
         Public Property VisualStyles As FarPoint.Win.VisualStyles
+        Friend Range As List(Of Column), FilterText As String
+        Private _autoFilter As Boolean
+        ''' <summary>Set through a range, it reaches each column of it; set at all, it drops the value
+        ''' chosen in the column's header (FilterText).</summary>
         Public Property AllowAutoFilter As Boolean
+            Get
+                Return _autoFilter
+            End Get
+            Set(value As Boolean)
+                _autoFilter = value : FilterText = Nothing
+                Range?.ForEach(Sub(x) x.AllowAutoFilter = value)
+                owner?.Changed()
+            End Set
+        End Property
         Public Property AllowAutoSort As Boolean
             Get
                 Return If(_allowSort, owner IsNot Nothing AndAlso owner.AllSortable)
@@ -310,10 +323,10 @@ Namespace FarPoint.Win.Spread
                 Return list(index)
             End Get
         End Property
-        ''' <summary>A range of columns; only settings with no effect here are made through it.</summary>
+        ''' <summary>A range of columns; of the settings made through it only AllowAutoFilter has an effect.</summary>
         Default Public ReadOnly Property Item(first As Integer, last As Integer) As Column
             Get
-                Return New Column(Nothing, -1)
+                Return New Column(Nothing, -1) With {.Range = Enumerable.Range(first, Math.Max(0, last - first + 1)).Select(Function(i) Item(i)).ToList()}
             End Get
         End Property
         Public Property Count As Integer
@@ -776,6 +789,11 @@ Namespace FarPoint.Win.Spread
         Friend Function CellTypeOf(c As Integer) As FPCT.ICellType
             If c < 0 OrElse c >= ColumnCount Then Return Nothing
             Return Columns(c).CellType
+        End Function
+
+        ''' <summary>False for a row whose text differs from the value chosen in a filtered column's header.</summary>
+        Friend Function PassesFilter(r As Integer) As Boolean
+            Return IsGroupRow(r) OrElse Enumerable.Range(0, ColumnCount).All(Function(c) Not Columns(c).AllowAutoFilter OrElse Columns(c).FilterText Is Nothing OrElse Cells(r, c).Text = Columns(c).FilterText)
         End Function
 
         Friend Function IsGroupRow(r As Integer) As Boolean
