@@ -42,6 +42,8 @@ Partial Public Class frmDownload
         DL_RetOrd_New()
         DL_RetSLOrd()
         DL_News()
+        DL_Spot()
+        DL_ErrRect()
         DL_DCContractList()
         ' DC items are downloaded only on a DC day.
         If IsDCDayFlag = True Then

@@ -380,7 +380,9 @@ Partial Public Class frmMarketwatch
                             If ByteArr.Length > 240 AndAlso ByteArr(240) <> Asc("D") Then
                                 Dim tid As Integer = GetNumberLE(ByteArr, 16, 4)
 
+                                Start.Var3 += 1
                                 UpdtTmpTable(tid)
+                                Start.Var4 += 1
                                 'Red & Green Signal
                                 For i As Integer = 0 To SeriesIdArr.GetLength(0) - 1
                                     If SeriesIdArr(i, 0, 0) = tid Then

@@ -18,7 +18,7 @@ Partial Public Class frmMarketwatch
         If ByteArr Is Nothing Then Exit Sub
         If UMSType = 1707 AndAlso ByteArr.Length > 240 AndAlso ByteArr(240) <> Asc("D") Then
             Dim Idx As Integer = GetMWArrIdx(GetNumberLE(ByteArr, 16, 4))
-            If Idx <> -1 Then UpdtMWRec(MWArr(Idx), ByteArr)
+            If Idx <> -1 Then UpdtMWRec(MWArr(Idx), ByteArr) : Start.Var2 += 1
         ElseIf UMSType = 1704 Then
             UpdtClosePrice(MWArr, ByteArr)
         End If

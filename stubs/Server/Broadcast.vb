@@ -4,8 +4,12 @@
 ' 1707 market picture (contract at 16, the picture fields in eMktPicQryReply order from 16,
 ' segment 'N' or 'D' at 240), 1709 last trade (contract 12, price 16, code 20, quantity 33,
 ' segment 37), 1705 session (12), 1708 server time (12), 1703 news (id 12, pop-up flag 16,
-' times 18 and 26, text 34). Market data goes to the first port, session and time to the second,
-' news to the third.
+' times 18 and 26, text 34), 1718 spot price (count 12, from 20: price, trend 4, location 5, asset
+' 36), 1716 asset values (count 12, from 16: asset id, value 4, code 8), 1714 asset VaR and
+' volatility (count 12, from 16: asset id, VaR % 4, day high 8, day low 12, daily and annual
+' volatility 16 and 20, code 24), 1721 circuit hit (contract 8, H/L 12), 1720 circuit relaxed
+' (contract 12, band 16 and 20), 1722 suspended or active (contract 8, S/A 12), 1723 market resumed.
+' Session and time go to the second port, news to the third, the rest to the first.
 
 Imports System.Net
 Imports System.Net.Sockets
@@ -101,8 +105,81 @@ Public Module Broadcast
         Next
     End Sub
 
+    Public Sub SendSpot(ByVal Sp As SpotPrice)
+        Dim Arr() As Byte = Frame(1718, 64)
+        PutLE(Arr, 12, 1, 4)
+        PutLE(Arr, 20, Sp.Price, 4)
+        PutStr(Arr, 24, Sp.Trend, 1)
+        PutStr(Arr, 25, Sp.Location, 31, 0)
+        PutStr(Arr, 56, Sp.Asset, 8, 0)
+        Send(Arr, 0)
+    End Sub
+
     ''' <summary>
-    ''' Every second the server time; every ten seconds the session and each contract's picture.
+    ''' Each asset's value (its first spot price) and its margin: the VaR % is the highest initial
+    ''' margin of its contracts (fixed for the day), the daily volatility (hundredths of a per cent)
+    ''' the range estimate 0.601 ln(high/low) of its contracts' trades today, the annual one that
+    ''' times the square root of 365.
+    ''' </summary>
+    Public Sub SendAssets(ByVal D As ServerData)
+        Dim Assets As List(Of Product) = D.Products.GroupBy(Function(P) P.AssetId).Select(Function(G) G.First).ToList
+        Dim Value() As Byte = Frame(1716, 16 + Assets.Count * 16), VaR() As Byte = Frame(1714, 16 + Assets.Count * 32)
+        PutLE(Value, 12, Assets.Count, 4)
+        PutLE(VaR, 12, Assets.Count, 2)
+        For i As Integer = 0 To Assets.Count - 1
+            Dim A As Product = Assets(i)
+            Dim Sp As SpotPrice = D.Spots.Find(Function(X) X.Asset = A.AssetCode)
+            Dim Cons As List(Of Contract) = D.Contracts.FindAll(Function(C) C.Prod.AssetId = A.AssetId)
+            Dim Vol As Double = Cons.Max(Function(C) If(C.NoOfTrades > 0, 6010 * Math.Log(C.High / C.Low), 0))
+            PutLE(Value, 16 + i * 16, A.AssetId, 4)
+            PutLE(Value, 20 + i * 16, If(Sp Is Nothing, 0, Sp.Price), 4)
+            PutStr(Value, 24 + i * 16, A.AssetCode, 8)
+            PutLE(VaR, 16 + i * 32, A.AssetId, 4)
+            For j As Integer = 1 To 3
+                PutLE(VaR, 16 + i * 32 + j * 4, Cons.Max(Function(C) C.IM), 4)
+            Next
+            PutLE(VaR, 32 + i * 32, CInt(Vol), 4)
+            PutLE(VaR, 36 + i * 32, CInt(Vol * Math.Sqrt(365)), 4)
+            PutStr(VaR, 40 + i * 32, A.AssetCode, 8)
+        Next
+        Send(Value, 0)
+        Send(VaR, 0)
+    End Sub
+
+    ''' <summary>
+    ''' A trade at or past the price band (DPRHigh, DPRLow: hundredths of a per cent of the base
+    ''' price) hits the circuit on that side, once until it is relaxed.
+    ''' </summary>
+    Public Sub CheckCircuit(ByVal T As Trade)
+        Dim C As Contract = T.Con
+        Dim Side As String = If(T.Price >= C.BasePrice + CLng(C.BasePrice) * C.DPRHigh \ 10000, "H", If(T.Price <= C.BasePrice - CLng(C.BasePrice) * C.DPRLow \ 10000, "L", ""))
+        If Side = "" Or Side = C.Circuit Then Return
+        C.Circuit = Side
+        Dim Arr() As Byte = Frame(1721, 18)
+        PutLE(Arr, 8, C.Id, 4)
+        Arr(12) = Asc(Side)
+        Arr(13) = Asc("N")
+        Send(Arr, 0)
+    End Sub
+
+    Public Sub SendCircuitRelaxed(ByVal C As Contract)
+        Dim Arr() As Byte = Frame(1720, 24)
+        PutLE(Arr, 12, C.Id, 4)
+        PutLE(Arr, 16, C.DPRHigh, 4)
+        PutLE(Arr, 20, C.DPRLow, 4)
+        Send(Arr, 0)
+    End Sub
+
+    ''' <summary>1722 with the contract's state, or (C Nothing) 1723, the market resumed from a halt.</summary>
+    Public Sub SendContractState(ByVal C As Contract)
+        Dim Arr() As Byte = Frame(If(C Is Nothing, 1723, 1722), 13)
+        If C IsNot Nothing Then PutLE(Arr, 8, C.Id, 4) : Arr(12) = Asc(If(C.Suspended, "S", "A"))
+        Send(Arr, 0)
+    End Sub
+
+    ''' <summary>
+    ''' Every second the server time; every ten seconds the session, each contract's picture and
+    ''' the assets' values and margins.
     ''' </summary>
     Public Sub Run(ByVal D As ServerData)
         Dim Tick As Integer = 0
@@ -119,6 +196,7 @@ Public Module Broadcast
                     For Each C As Contract In D.Contracts
                         SendPicture(C)
                     Next
+                    SendAssets(D)
                 End SyncLock
             End If
             Tick += 1

@@ -8,7 +8,8 @@
 '   1603 an order returned (contract 24, quantity 28, reason 32, order id 36, side 61, type 62);
 '   1604 (700 bytes) a stop-loss order triggered: its pending-order record (ePendOrdReplyDet) at
 '        232, count 1 at 230.
-' Trades also go out as broadcasts 1709 and 1707.
+' Trades also go out as broadcasts 1709 and 1707, and 1721 when one reaches the price band. Orders of
+' a suspended contract are refused.
 
 Public Module Orders
 
@@ -60,6 +61,8 @@ Public Module Orders
         If Modify Then O = Market.FindOrder(D, OrderId)
         If C Is Nothing OrElse C.Delivery <> (ReqId = 4001 Or ReqId = 4002) Then
             Status = 1 : Text = "Invalid Contract"
+        ElseIf C.Suspended Then
+            Status = 8 : Text = "Contract Suspended"
         ElseIf Cl Is Nothing OrElse Cl.MemberCode <> S.Trader.MemberCode OrElse Cl.Status <> "A" Then
             Status = 2 : Text = "Invalid Client"
         ElseIf Qty <= 0 Then
@@ -123,6 +126,7 @@ Public Module Orders
             TradeMsg(T, T.Buy)
             TradeMsg(T, T.Sell)
             Broadcast.SendLastTrade(T)
+            Broadcast.CheckCircuit(T)
         Next
         For Each X As Order In New List(Of Order)(Fired) From {O}
             If X.ReasonId <> 0 Then

@@ -2,6 +2,7 @@
 ' workstation logs on to. It listens for workstations on TCP and broadcasts market data by UDP, at
 ' the address and ports of the workstation's DefSet.xml unless given:
 '   mono Server.exe [--ip=127.0.0.1] [--port=15000] [--udp=15001,15002,15003] [--data=ServerData.xml]
+' The operator types commands on its console (Commands.vb).
 
 Imports System.Net
 Imports System.Net.Sockets
@@ -24,6 +25,7 @@ Module Program
         Console.WriteLine("Trading server stand-in on " & Opt("ip") & ":" & Opt("port") & ", broadcasts to UDP " & Opt("udp") & ", data " & Opt("data"))
         Dim Bc As New Threading.Thread(Sub() Broadcast.Run(D)) With {.IsBackground = True}
         Bc.Start()
+        Call New Threading.Thread(Sub() Commands.Run(D)) With {.IsBackground = True}.Start()
         Do
             Dim S As New Session(Listener.AcceptSocket(), D)
             Console.WriteLine("Workstation connected")

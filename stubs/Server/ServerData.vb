@@ -1,5 +1,6 @@
 ' Stand-in for the trading server, written for this project: its data (members, traders,
-' products, contracts, clients, institutional clients, news, calendar, session timings, resting orders), read from ServerData.xml, and the
+' products, contracts, clients, institutional clients, news, calendar, session timings, resting orders,
+' spot prices, error rectifications), read from ServerData.xml, and the
 ' market state that orders and trades change.
 
 Imports System.Xml.Linq
@@ -32,6 +33,8 @@ Public Class Contract
     Public Prod As Product
     Public Code, Name, ContractType, StartDate, ExpDate, Month, SMSide As String
     Public Delivery As Boolean
+    ' Suspended by the operator; the side of the price band a trade has reached ("H", "L"), until relaxed.
+    Public Suspended As Boolean, Circuit As String = ""
     ' Market state: prices in price units, values in hundredths, set by trades.
     Public LTP, LTQ, High, Low, OpenPrice, NoOfTrades As Integer
     Public TotVol As Long, TotVal As Long
@@ -63,6 +66,11 @@ Public Class Trade
     Public Buy, Sell As Order
 End Class
 
+Public Class SpotPrice
+    Public Asset, Location As String, Trend As String = " "
+    Public Price As Integer
+End Class
+
 Public Class NewsItem
     Public Id, Priority As Integer
     Public Text As String
@@ -82,6 +90,10 @@ Public Class ServerData
     Public SessionTimes As New List(Of String())
     ' Institutional clients {name, code, id, type, clearing member name, clearing member code, group}.
     Public InstClients As New List(Of String())
+    ' Spot prices (hundredths) and submitted error rectifications {member, contract, trade id, quantity,
+    ' price, client, new client, client type, time HH:mm:ss, status}.
+    Public Spots As New List(Of SpotPrice)
+    Public ErrorRects As New List(Of String())
     ' Every order the server has taken today: pending, stop-loss and returned.
     Public Orders As New List(Of Order)
     Public Trades As New List(Of Trade)
@@ -145,6 +157,12 @@ Public Class ServerData
         Next
         For Each E As XElement In Root.Elements("InstClient")
             D.InstClients.Add(New String() {Att(E, "Name"), Att(E, "Code"), Att(E, "Id"), Att(E, "Type"), Att(E, "ClrMemberName"), Att(E, "ClrMemberCode"), Att(E, "Group")})
+        Next
+        For Each E As XElement In Root.Elements("Spot")
+            D.Spots.Add(New SpotPrice With {.Asset = Att(E, "Asset"), .Location = Att(E, "Location"), .Price = Num(E, "Price")})
+        Next
+        For Each E As XElement In Root.Elements("ErrorRectification")
+            D.ErrorRects.Add(Array.ConvertAll({"Member", "Contract", "TradeId", "Qty", "Price", "Client", "NewClient", "ClientType", "Time", "Status"}, Function(A) Att(E, A)))
         Next
         For Each E As XElement In Root.Elements("SessionTiming")
             D.SessionTimes.Add(New String() {Att(E, "Session"), Att(E, "Start"), Att(E, "End")})
