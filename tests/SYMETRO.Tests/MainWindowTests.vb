@@ -91,29 +91,41 @@ Public Class MainWindowTests
         Finish(Main)
     End Sub
 
+    ''' <summary>
+    ''' The download brings the stand-in's spot prices into the spot price window; the operator's new
+    ''' price comes as broadcast 1718.
+    ''' </summary>
     <Fact>
-    Public Sub SpotPriceBroadcastFillsTheSpotPriceWindow()
+    Public Sub AfterLogOnTheSpotPriceWindowListsTheStandInsSpotPricesAndA1718ChangesOne()
         Dim Port As Integer
-        Dim Main = ListeningStart(Port)
-        Init.SpotPriceArr = New Init.tSpotPrice(0) {}
-        Init.SpotPriceArr(0).AssetName = "GOLD"
-        Init.SpotPriceArr(0).Location = "MUMBAI"
-        MenuItem(Main, "SpotPriceToolStripMenuItem").PerformClick()
-        Dim SpotFrm = Main.MdiChildren.Single(Function(Child) TypeOf Child Is frmSpotPrice)
-        Dim Grid As Object = SpotFrm.Controls.Find("MainGrid", True)(0)
-        Dim Sheet = Grid.Sheets(0)
+        Using Probe As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
+            Port = CType(Probe.Client.LocalEndPoint, IPEndPoint).Port
+        End Using
+        Dim Server = ServerStandInTests.StartServer(Port)
+        Try
+            ' Other tests put bridges of their own in Init; the program's is the main window's.
+            Dim Main = OrderFormsTests.MainWindow()
+            Init.NIML_MsgBridge = Main.MsgBridge1
+            Init.MITAREN_MsgBridge = Main.MsgBridge1
+            ServerStandInTests.LogOnAs("pass1")
+            MenuItem(Main, "SpotPriceToolStripMenuItem").PerformClick()
+            Dim SpotFrm = Main.MdiChildren.Single(Function(Child) TypeOf Child Is frmSpotPrice)
+            Dim Sheet = CType(SpotFrm.Controls.Find("MainGrid", True)(0), Object).Sheets(0)
+            WaitFor(Function() Sheet.RowCount = 3)
+            Assert.Equal("GOLD|MUMBAI|6490", Sheet.Cells(0, 0).Text & "|" & Sheet.Cells(0, 1).Text & "|" & CDec(Sheet.Cells(0, 2).Value))
 
-        Dim Msg = Frame(1718, 64)
-        BitConverter.GetBytes(1).CopyTo(Msg, 12)
-        BitConverter.GetBytes(6250050).CopyTo(Msg, 20)
-        Msg(24) = Asc("U")
-        Text.Encoding.ASCII.GetBytes("MUMBAI").CopyTo(Msg, 25)
-        Text.Encoding.ASCII.GetBytes("GOLD").CopyTo(Msg, 56)
-        Broadcast(Port, Msg)
-
-        WaitFor(Function() Sheet.RowCount = 1 AndAlso CDec(Sheet.Cells(0, 2).Value) = 62500.5D)
-        Assert.Equal("U", Sheet.Cells(0, 3).Text)
-        Finish(Main)
+            Server.StandardInput.WriteLine("spot GOLD MUMBAI 651000")
+            WaitFor(Function() CDec(Sheet.Cells(0, 2).Value) = 6510D)
+            Assert.Equal("U", Sheet.Cells(0, 3).Text)
+            SpotFrm.Close()
+        Finally
+            Server.Kill()
+            Init.ConnStatus = Init.eConnStatus.NO_STATUS
+            Init.NIML_MsgBridge.StopMsgBridge()
+            Init.NIML_MsgBridge.ConnMITAREN_UDP.DisConnect()
+            Init.LogOnStatus = Init.eLogOnStatus.NOT_LOGGED_ON
+            Utility.ChangeLogOnStat(True)
+        End Try
     End Sub
 
     <Fact>

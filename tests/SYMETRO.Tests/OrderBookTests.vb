@@ -205,4 +205,31 @@ Public Class OrderBookTests
         PositionTests.Disconnect()
     End Sub
 
+    ''' <summary>
+    ''' A trade at the upper price band of GOLDDEC2026 (6500.00 + 5 %, where another member sells)
+    ''' hits the circuit: the stand-in's broadcast puts the notice in the main window's event log.
+    ''' </summary>
+    <Fact>
+    Public Sub ATradeAtTheBandLimitPutsTheCircuitNoticeInTheEventLog()
+        Dim Data = SetUp()
+        Dim Main = OrderFormsTests.MainWindow()
+        File.WriteAllText(Path.Combine(Init.PathStr, "Series_Filter.txt"), "")
+        Dim Port As Integer
+        Using Probe As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Loopback, 0))
+            Port = CType(Probe.Client.LocalEndPoint, Net.IPEndPoint).Port
+        End Using
+        Assert.True(Main.MsgBridge1.ConnectUDP("127.0.0.1", Port, 0, 0))
+        Main.MsgBridge1.ConnMITAREN_UDP.StartReceive()
+        Broadcast.Ports = {Port, 0, 0}
+        SyncLock Market.Lock
+            Market.Enter(Data, New Order With {.TraderCode = "TRD21", .MemberCode = "MEM02", .ClientCode = "MM001", .ClientType = "N", .Side = "S",
+                                               .OrdType = "L", .Retention = "GFD", .Con = Data.FindContract(101), .OrgQty = 1, .Price = 682500}, Nothing)
+        End SyncLock
+        ' Ten trade with the resting sell at 6505.00, the eleventh at 6825.00.
+        PlaceOrder("B"c, "CL001", 11, 6825D).Close()
+        PositionTests.WaitUntil(Function() Main.txtEventLog.Text.Contains("Upper circuit hit in GOLDDEC2026."))
+        Main.MsgBridge1.ConnMITAREN_UDP.DisConnect()
+        Broadcast.Ports = {0, 0, 0}
+    End Sub
+
 End Class

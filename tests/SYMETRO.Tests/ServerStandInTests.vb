@@ -14,9 +14,10 @@ Public Class ServerStandInTests
     End Function
 
     ''' <summary>
-    ''' Starts the stand-in on a free port and points DefSet.xml of a fresh PathStr at it (no UDP).
+    ''' Starts the stand-in on a free port and points DefSet.xml of a fresh PathStr at it (broadcasts
+    ''' to the UDP port Udp only, none when 0); its console is the process's standard input.
     ''' </summary>
-    Friend Shared Function StartServer() As Process
+    Friend Shared Function StartServer(Optional Udp As Integer = 0) As Process
         Dim Bin = AppDomain.CurrentDomain.BaseDirectory
         Dim L As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         L.Start()
@@ -27,10 +28,10 @@ Public Class ServerStandInTests
             File.Copy(Path.Combine(Bin, FileName), Path.Combine(Init.PathStr, FileName))
         Next
         File.WriteAllText(Path.Combine(Init.PathStr, "DefSet.xml"),
-            File.ReadAllText(Path.Combine(Bin, "DefSet.xml")).Replace(">15000<", ">" & Port & "<").Replace(">15001<", ">0<").Replace(">15002<", ">0<").Replace(">15003<", ">0<"))
+            File.ReadAllText(Path.Combine(Bin, "DefSet.xml")).Replace(">15000<", ">" & Port & "<").Replace(">15001<", ">" & Udp & "<").Replace(">15002<", ">0<").Replace(">15003<", ">0<"))
         Init.IXTAVEL_Central_Trading_Server_IP = "127.0.0.1"
         Init.ServerType = Init.eCurrEvnt.PRODUCTION_SERVER
-        Dim Server = Process.Start(New ProcessStartInfo("mono", "Server.exe --port=" & Port & " --udp=0,0,0") With {.WorkingDirectory = Bin, .UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim Server = Process.Start(New ProcessStartInfo("mono", "Server.exe --port=" & Port & " --udp=" & Udp & ",0,0") With {.WorkingDirectory = Bin, .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True})
         Server.StandardOutput.ReadLine()
         Return Server
     End Function
