@@ -31,6 +31,13 @@ Public Class frmOrderDC
         Utility.getFormPosition(Me)
     End Sub
 
+    ''' <summary>As frmOrder: own account ("O") trades under the client code OWN; a client ("N") needs its code typed.</summary>
+    Private Sub cmbClientType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbClientType.SelectedIndexChanged
+        If Init.LPTM_ClientCode <> "" Then Exit Sub
+        ipClientCode.Enabled = (cmbClientType.Text <> "O")
+        ipClientCode.Text = IIf(ipClientCode.Enabled, IIf(ipClientCode.Text = "OWN", "", ipClientCode.Text), "OWN")
+    End Sub
+
     Private Sub cmbRetention_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbRetention.SelectedIndexChanged
         ipNoDays.Enabled = (cmbRetention.SelectedIndex = frmOrder.eRetentionType.GTD)
     End Sub
