@@ -185,7 +185,7 @@ Partial Public Class Start
 
     ''' <summary>
     ''' A server order message in the order files (Start.4.vb) and the trade file. Delivery
-    ''' contracts (not in SeriesArr) use the delivery pending file.
+    ''' contracts (not in SeriesArr) use the delivery pending and trade files.
     ''' </summary>
     Private Sub UpdateOrdFiles(ByVal MsgArr() As Byte)
         Dim ContractId, PendQty, ReasonId As Integer
@@ -199,15 +199,13 @@ Partial Public Class Start
                 OrderId = Encoding.UTF8.GetString(MsgArr, 104, 25).Trim
                 PendQty = GetNumber(MsgArr, 28, 4)
                 UpdatePendOrdTrade(IIf(DCFlag, PendOrdDCFileName, "DL_PEND_ORD.dat"), OrderId, PendQty)
-                If Not DCFlag Then
-                    ' The trade file line as the trade download writes it (frmDownload DL_Trades_New).
-                    newText = ContractId.ToString & "|" & Encoding.UTF8.GetString(MsgArr, 79, 25).Trim & "|" & GetNumber(MsgArr, 32, 4).ToString & "|" _
-                        & BitConverter.ToInt32(MsgArr, 36).ToString & "|0|" & OrderId & "|" _
-                        & Mid(GetTimeStr(Encoding.UTF8.GetString(MsgArr, 68, 8), False), 12, 8) & "|" & Mid(GetTimeStr(Encoding.UTF8.GetString(MsgArr, 68, 8), False), 12, 8) & "|" _
-                        & IIf(Chr(MsgArr(78)) = "O", "OWN", GetZTString(Encoding.UTF8.GetString(MsgArr, 56, 12))) & "|" & Chr(MsgArr(78)) & "|" & Chr(MsgArr(76)) & "|" _
-                        & Chr(MsgArr(77)) & "|" & IIf(PendQty = 0, "F", "P") & "|" & Mid(GetTimeStr(Encoding.UTF8.GetString(MsgArr, 68, 8), False), 1, 10) & vbCrLf
-                    My.Computer.FileSystem.WriteAllText(PathStr & "\" & TradeFileName, newText, True)
-                End If
+                ' The trade file line as the trade download writes it (frmDownload DL_Trades_New).
+                newText = ContractId.ToString & "|" & Encoding.UTF8.GetString(MsgArr, 79, 25).Trim & "|" & GetNumber(MsgArr, 32, 4).ToString & "|" _
+                    & BitConverter.ToInt32(MsgArr, 36).ToString & "|0|" & OrderId & "|" _
+                    & Mid(GetTimeStr(Encoding.UTF8.GetString(MsgArr, 68, 8), False), 12, 8) & "|" & Mid(GetTimeStr(Encoding.UTF8.GetString(MsgArr, 68, 8), False), 12, 8) & "|" _
+                    & IIf(Chr(MsgArr(78)) = "O", "OWN", GetZTString(Encoding.UTF8.GetString(MsgArr, 56, 12))) & "|" & Chr(MsgArr(78)) & "|" & Chr(MsgArr(76)) & "|" _
+                    & Chr(MsgArr(77)) & "|" & IIf(PendQty = 0, "F", "P") & "|" & Mid(GetTimeStr(Encoding.UTF8.GetString(MsgArr, 68, 8), False), 1, 10) & vbCrLf
+                My.Computer.FileSystem.WriteAllText(PathStr & "\" & IIf(DCFlag, TradeFileDCName, TradeFileName), newText, True)
                 newText = "Trade " & Encoding.UTF8.GetString(MsgArr, 79, 25).Trim & ": " & IIf(Chr(MsgArr(76)) = "B", "Bought ", "Sold ") & GetNumber(MsgArr, 32, 4).ToString _
                     & " " & If(DCFlag, SeriesDCArr(FindSeriesDCArrIndex(ContractId)), SeriesArr(FindSeriesArrIndex(ContractId))).SeriesCode & " @ " _
                     & Format(BitConverter.ToInt32(MsgArr, 36) / If(DCFlag, SeriesDCArr(FindSeriesDCArrIndex(ContractId)), SeriesArr(FindSeriesArrIndex(ContractId))).PriceDenom, "#0.00##") & ", Order " & OrderId

@@ -128,6 +128,27 @@ Public Class OrderBookTests
         PositionTests.Disconnect()
     End Sub
 
+    ''' <summary>A delivery buy of CL001 at the stand-in's offer in 901 trades; its 1602 message reaches the delivery trade file.</summary>
+    <Fact>
+    Public Sub DeliveryTradeReachesTheDeliveryTradeFile()
+        SetUp()
+        Init.NIML_MsgBridge.UMSRouteRegister.Add(GetType(Start).GetProperty("UMSRouteObj", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(OrderFormsTests.MainWindow()))
+        Init.SeriesDCArr = {New Init.tSeries, New Init.tSeries With {.SeriesId = 901, .SeriesCode = "COTTONDEC2026", .ProdId = 2, .PriceDenom = 100, .Multiplier = 1}}
+        Dim f As New frmOrderDC With {.FillSeriesId = 901, .FormType = "B"c}
+        f.Show()
+        f.cmbClientType.SelectedIndex = 1
+        f.ipClientCode.Text = "CL001"
+        f.ipOrdQty.Value = 4
+        f.ipOrdPrice.Value = 21410D
+        f.btnLimit.PerformClick()
+        f.Close()
+        Dim TradeFile = Path.Combine(Init.PathStr, Init.TradeFileDCName)
+        PositionTests.WaitUntil(Function() File.Exists(TradeFile))
+        Assert.StartsWith("901|", File.ReadAllText(TradeFile))
+        Assert.Contains("|4|2141000|0|", File.ReadAllText(TradeFile))
+        PositionTests.Disconnect()
+    End Sub
+
     <Fact>
     Public Sub CrossingBuyAndSellMakeATradeInTheTradeBookAndTheCLRMPosition()
         Dim Data = SetUp()
