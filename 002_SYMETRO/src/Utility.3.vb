@@ -52,8 +52,9 @@ Partial Module Utility
                 End With
             Next
         Else
-            ' With no saved settings, a settings file is created instead of adding menu items.
+            ' With no saved settings, the default layout is written and then listed.
             CreateIsDefXMLFile()
+            If File.Exists(PathStr & "\MWConfig.xml") Then AddMenuItem()
         End If
     End Function
 
