@@ -36,8 +36,11 @@ Partial Public Class frmWMDCConfig
         Return ""
     End Function
 
+    ''' <summary>
+    ''' Mono checks the name on the way to Cancel and on its Close (Escape too): Cancel closes whatever it holds.
+    ''' </summary>
     Private Sub txtMWName_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtMWName.Validating
-        If NameError() <> "" Then
+        If NameError() <> "" And ActiveControl IsNot btnCancel And DialogResult <> DialogResult.Cancel Then
             MsgBox(NameError(), MsgBoxStyle.Exclamation, Me.Text)
             e.Cancel = True
         End If
