@@ -144,6 +144,7 @@ Partial Public Class frmOrder
             tmpRow.Item("ClientCd") = ClientCd
             tmpRow.Item("ClientType") = ClientType
             tmpRow.Item("RRFlag") = RRFlag
+            tmpRow.Item(IIf(SLFlag, "TimeStamp_Ent", "TimeStamp")) = Date.ParseExact(Utility.GetTimeStr(System.Text.Encoding.UTF8.GetString(ReplyArr, eOrderReply.TimeStamp, eOrderReply.TimeStamp_Len), False), "dd-MM-yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
             tmpRow.Table.Rows.Add(tmpRow)
             tmpRow.Table.AcceptChanges()
             If SLFlag Then
