@@ -131,12 +131,13 @@ Public Module Broadcast
             Dim Sp As SpotPrice = D.Spots.Find(Function(X) X.Asset = A.AssetCode)
             Dim Cons As List(Of Contract) = D.Contracts.FindAll(Function(C) C.Prod.AssetId = A.AssetId)
             Dim Vol As Double = Cons.Max(Function(C) If(C.NoOfTrades > 0, 6010 * Math.Log(C.High / C.Low), 0))
+            Dim IM As Integer = Cons.Max(Function(C) C.IM)
             PutLE(Value, 16 + i * 16, A.AssetId, 4)
             PutLE(Value, 20 + i * 16, If(Sp Is Nothing, 0, Sp.Price), 4)
             PutStr(Value, 24 + i * 16, A.AssetCode, 8)
             PutLE(VaR, 16 + i * 32, A.AssetId, 4)
             For j As Integer = 1 To 3
-                PutLE(VaR, 16 + i * 32 + j * 4, Cons.Max(Function(C) C.IM), 4)
+                PutLE(VaR, 16 + i * 32 + j * 4, IM, 4)
             Next
             PutLE(VaR, 32 + i * 32, CInt(Vol), 4)
             PutLE(VaR, 36 + i * 32, CInt(Vol * Math.Sqrt(365)), 4)

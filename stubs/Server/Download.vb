@@ -1,12 +1,11 @@
 ' Stand-in for the trading server, written for this project: the download steps that frmDownload
 ' sends after log-on. Each reply (request id + 500) has the new header, its records packed as the
-' client's save routines read them, and is followed by the 1605 end message. The spot prices (1425)
-' and error rectifications (1420) are answered (+100) with the old header.
+' client's save routines read them, and is followed by the 1605 end message.
 
 Public Module Download
 
     Public Sub Send(ByVal S As Session, ByVal D As ServerData, ByVal ReqId As Integer, ByVal Req() As Byte)
-        Dim ReplyId As Integer = ReqId + If(ReqId < 2000, 100, 500)
+        Dim ReplyId As Integer = ReqId + 500
         Dim Member As String = S.Trader.MemberCode
         Dim Recs As New List(Of Byte())
         Dim PerPacket As Integer = 1
@@ -119,35 +118,6 @@ Public Module Download
                     Recs.Add(R)
                 Next
                 PerPacket = 3
-            Case 1425
-                ' saveSpot's 56 bytes: price 4, trend 8, date 12 (century, year, month, day), asset 17, location 25.
-                For Each Sp As SpotPrice In D.Spots
-                    Dim R(55) As Byte
-                    PutBE(R, 4, Sp.Price, 4)
-                    PutStr(R, 8, Sp.Trend, 1)
-                    Array.Copy(New Byte() {Today.Year \ 100, Today.Year Mod 100, Today.Month, Today.Day}, 0, R, 12, 4)
-                    PutStr(R, 17, Sp.Asset, 8)
-                    PutStr(R, 25, Sp.Location, 31)
-                    Recs.Add(R)
-                Next
-                PerPacket = 7
-            Case 1420
-                ' saveErrRect's 68 bytes: contract, quantity, price, trade id 12, client 28, new client 40,
-                ' time 52, client type 60, status 62.
-                For Each E As String() In D.ErrorRects.FindAll(Function(X) X(0) = Member)
-                    Dim R(67) As Byte
-                    PutBE(R, 0, CInt(E(1)), 4)
-                    PutBE(R, 4, CInt(E(3)), 4)
-                    PutBE(R, 8, CInt(E(4)), 4)
-                    PutStr(R, 12, E(2), 16)
-                    PutStr(R, 28, E(5), 12)
-                    PutStr(R, 40, E(6), 12)
-                    PutTime(R, 52, Today.Add(TimeSpan.Parse(E(8))))
-                    PutStr(R, 60, E(7), 1)
-                    PutStr(R, 62, E(9), 1)
-                    Recs.Add(R)
-                Next
-                PerPacket = 6
             Case 3055, 5055
                 ' One market picture per packet, its 4-byte count at 230; no records, no packets.
                 For Each C As Contract In D.Contracts.FindAll(Function(X) X.Delivery = (ReqId = 5055))
@@ -159,8 +129,7 @@ Public Module Download
                 S.Send(EndOfQuery(ReplyId))
                 Return
         End Select
-        Dim Old As Boolean = ReqId < 2000
-        For Each Pkt As Byte() In Pack(If(Old, OldReply(ReplyId, Req, 0, "", Member, S.Trader.Code), NewReply(ReplyId, Req, 0, "Download Successful")), Recs, PerPacket, If(Old, 68, 230), If(Old, 72, 232), If(Old, 70, -1))
+        For Each Pkt As Byte() In Pack(NewReply(ReplyId, Req, 0, "Download Successful"), Recs, PerPacket, 230, 232)
             S.Send(Pkt)
         Next
         S.Send(EndOfQuery(ReplyId))

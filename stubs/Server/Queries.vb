@@ -2,7 +2,8 @@
 ' windows (market watch query 2402, DC best prices 1452, positions 1461, 3061 and 5061, group trades
 ' 1469, client list 1487, trader groups 1214 and 1215, exchange calendar 1441, pending session
 ' timings 1442, group and member limits 1443 and 1444, collateral status 1445, member turnover
-' 1446), answered from the data and today's trades.
+' 1446) and the download's spot prices 1425 and error rectifications 1420, answered from the data
+' and today's trades.
 
 Public Module Queries
 
@@ -176,6 +177,35 @@ Public Module Queries
                     Recs.Add(R)
                 Next
                 Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 21, 68, 72, 70)
+            Case 1425
+                ' saveSpot's 56 bytes: price 4, trend 8, date 12 (century, year, month, day), asset 17, location 25.
+                For Each Sp As SpotPrice In D.Spots
+                    Dim R(55) As Byte
+                    PutBE(R, 4, Sp.Price, 4)
+                    PutStr(R, 8, Sp.Trend, 1)
+                    Array.Copy(New Byte() {Today.Year \ 100, Today.Year Mod 100, Today.Month, Today.Day}, 0, R, 12, 4)
+                    PutStr(R, 17, Sp.Asset, 8)
+                    PutStr(R, 25, Sp.Location, 31)
+                    Recs.Add(R)
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 7, 68, 72, 70)
+            Case 1420
+                ' saveErrRect's 68 bytes: contract, quantity, price, trade id 12, client 28, new client 40,
+                ' time 52, client type 60, status 62.
+                For Each E As String() In D.ErrorRects.FindAll(Function(X) X(0) = Member)
+                    Dim R(67) As Byte
+                    PutBE(R, 0, CInt(E(1)), 4)
+                    PutBE(R, 4, CInt(E(3)), 4)
+                    PutBE(R, 8, CInt(E(4)), 4)
+                    PutStr(R, 12, E(2), 16)
+                    PutStr(R, 28, E(5), 12)
+                    PutStr(R, 40, E(6), 12)
+                    PutTime(R, 52, Today.Add(TimeSpan.Parse(E(8))))
+                    PutStr(R, 60, E(7), 1)
+                    PutStr(R, 62, E(9), 1)
+                    Recs.Add(R)
+                Next
+                Packets = Pack(OldReply(ReplyId, Req, 0, "", Member, Trader), Recs, 6, 68, 72, 70)
             Case 1446
                 For Each P As Product In D.Products
                     Dim Sum() As Long = Traded(D, Member, Function(O, T) T.Con.Prod Is P)

@@ -109,9 +109,9 @@ Public Class Session
                 Send(NewReply(CInt(Init.eMsgType.TCP_NSE_OTP_Authenticate_Resp), Req, If(Ok, 0, 1), If(Ok, "OTP Verified", "Invalid OTP")))
             Case CInt(Init.eMsgType.TCP_CHANGE_PW_REQ)
                 ChangePassword(Req)
-            Case 1425, 1420, 3097, 3098, 3099, 5099, 3081, 3082, 3083, 3084, 3085, 3001, 3009, 3006, 3055, 3002, 3010, 3007, 5001, 5006, 5055, 5002
+            Case 3097, 3098, 3099, 5099, 3081, 3082, 3083, 3084, 3085, 3001, 3009, 3006, 3055, 3002, 3010, 3007, 5001, 5006, 5055, 5002
                 Download.Send(Me, D, MsgType, Req)
-            Case 2402, 1452, 1461, 1469, 3061, 5061, 1487, 1214, 1215, 1441, 1442, 1443, 1444, 1445, 1446
+            Case 2402, 1452, 1461, 1469, 3061, 5061, 1487, 1214, 1215, 1441, 1442, 1443, 1444, 1445, 1446, 1425, 1420
                 Queries.Send(Me, D, MsgType, Req)
             Case 2001, 2030, 4001, 2002, 2031, 2003, 2032, 4002, 4003
                 Orders.Handle(Me, D, MsgType, Req)
