@@ -153,6 +153,7 @@ Partial Public Class Start
     End Sub
 
     Private Sub TouchlineToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TouchlineToolStripMenuItem.Click
+        If SeriesArr Is Nothing Then Exit Sub
         Dim mws As New Utility.MarketWatchSettings()
         Dim dname As Utility.MWClass = mws.GetDefElement
         ' The name is trimmed, so "  Default " gives the caption "Market Watch [ Default ]".

@@ -20,8 +20,10 @@ Partial Public Class Start
     ''' <summary>
     ''' Brings up the saved market watch of that name, "Market Watch [ name ]" (delivery: "Market
     ''' Watch DC [ name ]"), focusing it when it is open already, and ticks its drop-down entry.
+    ''' Before the log-on download has filled the contracts nothing opens, and Nothing is returned.
     ''' </summary>
     Public Function OpenMarketWatch(ByVal MWName As String, ByVal DC As Boolean) As Form
+        If IIf(DC, SeriesDCArr, SeriesArr) Is Nothing Then Return Nothing
         Dim Caption As String = IIf(DC, "Market Watch DC [ ", "Market Watch [ ") & Trim(MWName) & " ]"
         For Each Child As Form In Me.MdiChildren
             If Child.Text = Caption Then
@@ -109,6 +111,7 @@ Partial Public Class Start
     End Sub
 
     Private Sub CreateTouchlineToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CreateTouchlineToolStripMenuItem.Click
+        If SeriesArr Is Nothing Then Exit Sub
         Dim Cfg As New frmWMConfig With {.isNewMW = True}
         If Cfg.ShowDialog(Me) = DialogResult.OK Then OpenMarketWatch(Cfg.txtMWName.Text, False)
     End Sub

@@ -8,6 +8,7 @@ Public Class frmQR_MarketSummary
     End Sub
 
     Protected Overrides Sub FillData()
+        If Init.MWArr Is Nothing Then Exit Sub
         For i As Integer = 1 To Init.MWArr.GetLength(0) - 1
             Dim Denom As Double = Init.SeriesArr(i).PriceDenom
             With Init.MWArr(i)

@@ -9,6 +9,7 @@ Public Class frmQR_ProductMaster
     End Sub
 
     Protected Overrides Sub FillData()
+        If Init.ProdArr Is Nothing Then Exit Sub
         For i As Integer = 1 To Init.ProdArr.GetLength(0) - 1
             With Init.ProdArr(i)
                 AddRow(.ProdId, .ProdType, .ProdCode, .AssetId, .AssetCode, .AssetType, .Multiplier, .MarketLot, .SettleType, _

@@ -10,6 +10,7 @@ Public Class frmQR_SeriesMaster
     End Sub
 
     Protected Overrides Sub FillData()
+        If Init.SeriesArr Is Nothing Then Exit Sub
         For i As Integer = 1 To Init.SeriesArr.GetLength(0) - 1
             With Init.SeriesArr(i)
                 AddRow(.SeriesId, .SeriesCode, .SeriesName, .SeriesType, .ProdId, .ProdCode, .ProdType, .AssetId, .Multiplier, _
