@@ -130,15 +130,7 @@ Partial Public Class frmPendingOrders
     End Sub
 
     Private Sub BtnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnPrint.Click
-        With Module1.pi
-            .ColStart = MainGrid.ActiveSheet.Models.Selection.AnchorColumn
-            .ColEnd = MainGrid.ActiveSheet.Models.Selection.LeadColumn
-            .RowStart = MainGrid.ActiveSheet.Models.Selection.AnchorRow
-            .RowEnd = MainGrid.ActiveSheet.Models.Selection.LeadRow
-        End With
-        If My.Forms.printopts.IsDisposed Then My.Forms.printopts = New printopts()
-        My.Forms.printopts.printingfrm = Me
-        My.Forms.printopts.StartPage(Me)
+        printopts.PrintSelection(Me, MainGrid)
     End Sub
 
     Private Sub MnuMark_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMark.Click, MnuExpToxlswithHD.Click, ExportToXmlToolStripMenuItem.Click, ExportToCSVToolStripMenuItem.Click, ExportToPDFToolStripMenuItem.Click, ExportToHTMLToolStripMenuItem.Click

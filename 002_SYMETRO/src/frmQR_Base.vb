@@ -226,15 +226,7 @@ Partial Public MustInherit Class frmQR_Base
     End Sub
 
     Private Sub BtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPrint.Click
-        With Module1.pi
-            .ColStart = MainGrid.ActiveSheet.Models.Selection.AnchorColumn
-            .ColEnd = MainGrid.ActiveSheet.Models.Selection.LeadColumn
-            .RowStart = MainGrid.ActiveSheet.Models.Selection.AnchorRow
-            .RowEnd = MainGrid.ActiveSheet.Models.Selection.LeadRow
-        End With
-        If My.Forms.printopts.IsDisposed Then My.Forms.printopts = New printopts()
-        My.Forms.printopts.printingfrm = Me
-        My.Forms.printopts.StartPage(Me)
+        printopts.PrintSelection(Me, MainGrid)
     End Sub
 
     Private Sub frmQR_Base_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

@@ -24,6 +24,21 @@ Public Class printopts
     End Sub
 
     ''' <summary>
+    ''' Prints frm's grid, offering its current selection (from the anchor to the lead cell) as the
+    ''' range. A closed options form is disposed, so a fresh one is made.
+    ''' </summary>
+    Public Shared Sub PrintSelection(ByVal frm As Form, ByVal Grid As FpSpread)
+        With Module1.pi
+            .ColStart = Grid.ActiveSheet.Models.Selection.AnchorColumn
+            .ColEnd = Grid.ActiveSheet.Models.Selection.LeadColumn
+            .RowStart = Grid.ActiveSheet.Models.Selection.AnchorRow
+            .RowEnd = Grid.ActiveSheet.Models.Selection.LeadRow
+        End With
+        If My.Forms.printopts.IsDisposed Then My.Forms.printopts = New printopts()
+        My.Forms.printopts.StartPage(frm)
+    End Sub
+
+    ''' <summary>
     ''' Puts the chosen range into pi (a start of -1 means the whole width or length), then lists the
     ''' visible rows and columns in it.
     ''' </summary>
