@@ -33,6 +33,19 @@ Public Class OrderBookTests
         Return f
     End Function
 
+    ''' <summary>A delivery buy of CL001 in COTTONDEC2026 (901) from the delivery order entry.</summary>
+    Private Shared Sub PlaceDCBuy(Qty As Integer, Price As Decimal)
+        Init.SeriesDCArr = {New Init.tSeries, New Init.tSeries With {.SeriesId = 901, .SeriesCode = "COTTONDEC2026", .ProdId = 2, .PriceDenom = 100, .Multiplier = 1}}
+        Dim f As New frmOrderDC With {.FillSeriesId = 901, .FormType = "B"c}
+        f.Show()
+        f.cmbClientType.SelectedIndex = 1
+        f.ipClientCode.Text = "CL001"
+        f.ipOrdQty.Value = Qty
+        f.ipOrdPrice.Value = Price
+        f.btnLimit.PerformClick()
+        f.Close()
+    End Sub
+
     Private Shared Function PendingFile() As String
         Return File.ReadAllText(Path.Combine(Init.PathStr, "DL_PEND_ORD.dat"))
     End Function
@@ -79,24 +92,11 @@ Public Class OrderBookTests
         PositionTests.Disconnect()
     End Sub
 
-    ''' <summary>
-    ''' A sell of CL002 at 6500.00 rests between the stand-in's bid and offer; a buy of CL001 at the
-    ''' same price trades with it. The server's 1602 messages reach Start's queues (as its own
-    ''' route does), which write the trade file and take the trade to CLRM.
-    ''' </summary>
     ''' <summary>A delivery buy of CL001 rests below the stand-in's offer in 901; the DC pending book changes and removes it.</summary>
     <Fact>
     Public Sub DeliveryOrderIsModifiedAndCancelledFromTheDeliveryPendingBook()
         Dim Data = SetUp()
-        Init.SeriesDCArr = {New Init.tSeries, New Init.tSeries With {.SeriesId = 901, .SeriesCode = "COTTONDEC2026", .ProdId = 2, .PriceDenom = 100, .Multiplier = 1}}
-        Dim f As New frmOrderDC With {.FillSeriesId = 901, .FormType = "B"c}
-        f.Show()
-        f.cmbClientType.SelectedIndex = 1
-        f.ipClientCode.Text = "CL001"
-        f.ipOrdQty.Value = 2
-        f.ipOrdPrice.Value = 21350D
-        f.btnLimit.PerformClick()
-        f.Close()
+        PlaceDCBuy(2, 21350D)
         Dim Placed = Data.Orders.Last()
         Assert.Equal(901, Placed.Con.Id)
 
@@ -133,15 +133,7 @@ Public Class OrderBookTests
     Public Sub DeliveryTradeReachesTheDeliveryTradeFile()
         SetUp()
         Init.NIML_MsgBridge.UMSRouteRegister.Add(GetType(Start).GetProperty("UMSRouteObj", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(OrderFormsTests.MainWindow()))
-        Init.SeriesDCArr = {New Init.tSeries, New Init.tSeries With {.SeriesId = 901, .SeriesCode = "COTTONDEC2026", .ProdId = 2, .PriceDenom = 100, .Multiplier = 1}}
-        Dim f As New frmOrderDC With {.FillSeriesId = 901, .FormType = "B"c}
-        f.Show()
-        f.cmbClientType.SelectedIndex = 1
-        f.ipClientCode.Text = "CL001"
-        f.ipOrdQty.Value = 4
-        f.ipOrdPrice.Value = 21410D
-        f.btnLimit.PerformClick()
-        f.Close()
+        PlaceDCBuy(4, 21410D)
         Dim TradeFile = Path.Combine(Init.PathStr, Init.TradeFileDCName)
         PositionTests.WaitUntil(Function() File.Exists(TradeFile))
         Assert.StartsWith("901|", File.ReadAllText(TradeFile))
@@ -149,6 +141,11 @@ Public Class OrderBookTests
         PositionTests.Disconnect()
     End Sub
 
+    ''' <summary>
+    ''' A sell of CL002 at 6500.00 rests between the stand-in's bid and offer; a buy of CL001 at the
+    ''' same price trades with it. The server's 1602 messages reach Start's queues (as its own
+    ''' route does), which write the trade file and take the trade to CLRM.
+    ''' </summary>
     <Fact>
     Public Sub CrossingBuyAndSellMakeATradeInTheTradeBookAndTheCLRMPosition()
         Dim Data = SetUp()
