@@ -37,8 +37,15 @@ namespace AppUpdater
 
                         Console.WriteLine("Copying " + Path.GetFileName(path) + "...");
                         // Overwrite is enabled, so an existing file of the same name is replaced;
-                        // a locked target throws and stops the remaining copies.
-                        File.Copy(NewFile, CopyPath, true);
+                        // a locked target is reported and skipped so the remaining copies go on.
+                        try
+                        {
+                            File.Copy(NewFile, CopyPath, true);
+                        }
+                        catch (IOException copyEx)
+                        {
+                            Console.WriteLine(copyEx.Message);
+                        }
                         System.Threading.Thread.Sleep(1000);
                     }
 

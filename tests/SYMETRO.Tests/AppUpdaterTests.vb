@@ -26,6 +26,29 @@ Public Class AppUpdaterTests
         Assert.Equal("new", File.ReadAllText(Path.Combine(dir, "SYMETRO.dat")))
     End Sub
 
+    ''' <summary>A target that the running program still holds is passed over; the files after it are copied all the same.</summary>
+    <Fact>
+    Public Sub GoesOnPastALockedFile()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim unzip = Directory.CreateDirectory(Path.Combine(dir, "Update\Unzip")).FullName
+        For Each name In {"SYMETRO.dat", "SYMETRO.cfg"}
+            File.WriteAllText(Path.Combine(unzip, name), "new")
+            File.WriteAllText(Path.Combine(dir, name), "old")
+        Next
+        Dim order = Directory.GetFiles(unzip).Select(AddressOf Path.GetFileName).ToArray()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppUpdater.exe"), Path.Combine(dir, "AppUpdater.exe"))
+        ' File sharing is enforced within one process under Mono, so the updater runs here, in a domain based in dir.
+        Dim cwd = Environment.CurrentDirectory
+        Environment.CurrentDirectory = dir
+        Using held As New FileStream(Path.Combine(dir, order(0)), FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Dim domain = AppDomain.CreateDomain("updater", Nothing, New AppDomainSetup With {.ApplicationBase = dir & Path.DirectorySeparatorChar})
+            domain.ExecuteAssembly(Path.Combine(dir, "AppUpdater.exe"))
+            AppDomain.Unload(domain)
+        End Using
+        Environment.CurrentDirectory = cwd
+        Assert.Equal("new", File.ReadAllText(Path.Combine(dir, order(1))))
+    End Sub
+
     <Fact>
     Public Sub SaysPathNotFoundWithoutAnUpdate()
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
