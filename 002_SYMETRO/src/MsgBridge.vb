@@ -58,7 +58,7 @@ Public Class MsgBridge
 
     Public MsgQueue As New ArrayList
     Public UMSRouteRegister As New ArrayList
-    Public BCastRouteRegister As New ArrayList   ' 20150618
+    Public BCastRouteRegister As New ArrayList
 
     Structure tMsgNode
         Dim MsgId As Integer
@@ -69,7 +69,7 @@ Public Class MsgBridge
 
     Public MsgNode As tMsgNode
     Public PostFetchArr As New CirQueue(20000)
-    Public UDP_PostFetchArr As New CirQueue(20000)  ' 20150618
+    Public UDP_PostFetchArr As New CirQueue(20000)
     Public FirstPacketFlag As Boolean = True
 
     Private MsgThrdCnt As Integer
@@ -162,7 +162,7 @@ Public Class MsgBridge
                 Else
 
                     RcvMsgType = GetNumber(RcvMsg, 0, 4)
-                    '' Interactive Data SMTP extension 20170511
+                    '' Interactive Data SMTP extension
                     If RcvMsgType = 1600 Then
                         If GetNumber(RcvMsg, 4, 4) = 1640 Then
                             SMTPRetQty = GetNumber(RcvMsg, 24, 4)
@@ -194,7 +194,7 @@ Public Class MsgBridge
 
                                     If TmpMsgNode.AutoRemoveFlag = True Then MsgQueue.RemoveAt(Route)
                                     SpreadMon.OrdReplyArr.CQ_Append(RcvMsg, RcvMsg.GetLength(0))
-                                    ' 20100310 added  to empty the buffer b4 waiting for ack
+                                    ' to empty the buffer before waiting for the ack
                                     Exit For
                                 End If
                             End If
@@ -321,7 +321,7 @@ Public Class MsgBridge
             MsgNode.MsgReplyId = MsgReplyId
             MsgNode.MsgFormObj = MsgFormObj
             MsgNode.AutoRemoveFlag = ARFlag
-            MsgQueue.Add(MsgNode)     '20170810
+            MsgQueue.Add(MsgNode)
         End If
 
         If EncryptFlag Then

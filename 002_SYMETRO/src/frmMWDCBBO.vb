@@ -65,7 +65,6 @@ Public Class frmMWDCBBO
         BBOGrid.Focus()
     End Sub
 
-    'FO20012012
     Public Sub QueryMWBBO_New()
         Dim objctrl As Control
         Dim lblinvisible As New Label
@@ -221,7 +220,7 @@ Public Class frmMWDCBBO
                 With BBOGrid.Sheets(0)
                     .Cells.Item(I, cBBOGrid.BidPrice).Text = IIf(utility.GetNumberBoth(ReplyArr, Ofst + 0, 4) = 0, "", Format(utility.GetNumberBoth(ReplyArr, Ofst + 0, 4) / (SeriesArr(IdxSeriesArr).PriceDenom), "##,##,##0.0000"))
                     .Cells.Item(I, cBBOGrid.BidQty).Text = IIf(utility.GetNumber(ReplyArr, Ofst + 4, 4) = 0, "", utility.GetNumber(ReplyArr, Ofst + 4, 4))
-                    .Cells.Item(I, cBBOGrid.OfferPrice).Text = IIf(utility.GetNumberBoth(ReplyArr, Ofst + 8, 4) = 0, "", Format(utility.GetNumberBoth(ReplyArr, Ofst + 8, 4) / (SeriesArr(IdxSeriesArr).PriceDenom), "##,##,##0.0000")) 'FO20122011 pricefmt
+                    .Cells.Item(I, cBBOGrid.OfferPrice).Text = IIf(utility.GetNumberBoth(ReplyArr, Ofst + 8, 4) = 0, "", Format(utility.GetNumberBoth(ReplyArr, Ofst + 8, 4) / (SeriesArr(IdxSeriesArr).PriceDenom), "##,##,##0.0000"))
                     .Cells.Item(I, cBBOGrid.OfferQty).Text = IIf(utility.GetNumber(ReplyArr, Ofst + 12, 4) = 0, "", utility.GetNumber(ReplyArr, Ofst + 12, 4))
                 End With
 
@@ -318,7 +317,6 @@ Public Class frmMWDCBBO
     End Function
 
     Public Function UpdateMWDataTable(ByVal SeriesId As Integer) As Boolean
-        'FO3012012
         MWFormRef.UpdtTmpTable(SeriesId)
         Return True
     End Function
@@ -344,7 +342,7 @@ Public Class frmMWDCBBO
 
         ' Quantity columns have no decimals and a maximum of 999999; price columns show four
         ' decimals.
-        ctype0.DecimalPlaces = 0 'FO20122011  pricefmt
+        ctype0.DecimalPlaces = 0
         ctype0.MaximumValue = 999999
         ctype2.DecimalPlaces = 0
         ctype2.MaximumValue = 999999
@@ -357,28 +355,28 @@ Public Class frmMWDCBBO
             .ColumnHeader.Cells(0, cBBOGrid.BidQty).Text = "Bid Qty"
             .ColumnHeader.Cells(0, cBBOGrid.BidQty).HorizontalAlignment = CellHorizontalAlignment.Right
             .ColumnHeader.Cells(0, cBBOGrid.BidQty).VerticalAlignment = CellVerticalAlignment.Center
-            .Columns(cBBOGrid.BidQty).Width = 85 ' changes for quantity limit change FO02022012
+            .Columns(cBBOGrid.BidQty).Width = 85
             .Columns(cBBOGrid.BidQty).VerticalAlignment = CellVerticalAlignment.Center
             .Columns(cBBOGrid.BidQty).CellType = ctype0
 
             .ColumnHeader.Cells(0, cBBOGrid.BidPrice).Text = "Bid Price"
             .ColumnHeader.Cells(0, cBBOGrid.BidPrice).HorizontalAlignment = CellHorizontalAlignment.Right
             .ColumnHeader.Cells(0, cBBOGrid.BidPrice).VerticalAlignment = CellVerticalAlignment.Center
-            .Columns(cBBOGrid.BidPrice).Width = 110 ' changes for quantity limit change FO02022012
+            .Columns(cBBOGrid.BidPrice).Width = 110
             .Columns(cBBOGrid.BidPrice).VerticalAlignment = CellVerticalAlignment.Center
             .Columns(cBBOGrid.BidPrice).CellType = ctype1
 
             .ColumnHeader.Cells(0, cBBOGrid.OfferPrice).Text = "Offer Price"
             .ColumnHeader.Cells(0, cBBOGrid.OfferPrice).HorizontalAlignment = CellHorizontalAlignment.Right
             .ColumnHeader.Cells(0, cBBOGrid.OfferPrice).VerticalAlignment = CellVerticalAlignment.Center
-            .Columns(cBBOGrid.OfferPrice).Width = 110 ' changes for quantity limit change FO02022012
+            .Columns(cBBOGrid.OfferPrice).Width = 110
             .Columns(cBBOGrid.OfferPrice).VerticalAlignment = CellVerticalAlignment.Center
             .Columns(cBBOGrid.OfferPrice).CellType = ctype3
 
             .ColumnHeader.Cells(0, cBBOGrid.OfferQty).Text = "Offer Qty"
             .ColumnHeader.Cells(0, cBBOGrid.OfferQty).HorizontalAlignment = CellHorizontalAlignment.Right
             .ColumnHeader.Cells(0, cBBOGrid.OfferQty).VerticalAlignment = CellVerticalAlignment.Center
-            .Columns(cBBOGrid.OfferQty).Width = 85 ' changes for quantity limit change FO02022012
+            .Columns(cBBOGrid.OfferQty).Width = 85
             .Columns(cBBOGrid.OfferQty).VerticalAlignment = CellVerticalAlignment.Center
             .Columns(cBBOGrid.OfferQty).CellType = ctype2
         End With
@@ -421,7 +419,7 @@ Public Class frmMWDCBBO
             If frmOrd.FormType = "B" Then
                 frmOrd.ipOrdQty.Value = .Cells(RowIdx, cBBOGrid.OfferQty).Value
                 frmOrd.ipOrdPrice.Value = .Cells(RowIdx, cBBOGrid.OfferPrice).Value
-            Else                   'FO2822012
+            Else
                 frmOrd.ipOrdQty.Value = .Cells(RowIdx, cBBOGrid.BidQty).Value
                 frmOrd.ipOrdPrice.Value = .Cells(RowIdx, cBBOGrid.BidPrice).Value
             End If

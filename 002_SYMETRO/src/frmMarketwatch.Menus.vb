@@ -268,11 +268,11 @@ Partial Public Class frmMarketwatch
             For i As Integer = 0 To .Rows.Count - 1
                 If .Cells(i, MWColArr(cMainGrid.ContractId).ColCurrIdx).Value = SeriesId Then
                     If .Cells(i, MWColArr(cMainGrid.SellQty).ColCurrIdx).Text.Length > 0 Then
-                        SQty = IIf(Microsoft.VisualBasic.Right(.Cells(i, MWColArr(cMainGrid.SellQty).ColCurrIdx).Text, 1) = "#", Val(Mid(.Cells(i, MWColArr(cMainGrid.SellQty).ColCurrIdx).Text, 1, .Cells(i, MWColArr(cMainGrid.SellQty).ColCurrIdx).Text.Length - 1)), .Cells(i, MWColArr(cMainGrid.SellQty).ColCurrIdx).Value)   'handel#48626
+                        SQty = IIf(Microsoft.VisualBasic.Right(.Cells(i, MWColArr(cMainGrid.SellQty).ColCurrIdx).Text, 1) = "#", Val(Mid(.Cells(i, MWColArr(cMainGrid.SellQty).ColCurrIdx).Text, 1, .Cells(i, MWColArr(cMainGrid.SellQty).ColCurrIdx).Text.Length - 1)), .Cells(i, MWColArr(cMainGrid.SellQty).ColCurrIdx).Value)
                         SPrice = .Cells(i, MWColArr(cMainGrid.SellPrice).ColCurrIdx).Value
                     End If
                     If .Cells(i, MWColArr(cMainGrid.BuyQty).ColCurrIdx).Text.Length > 0 Then
-                        BQty = IIf(Microsoft.VisualBasic.Right(.Cells(i, MWColArr(cMainGrid.BuyQty).ColCurrIdx).Text, 1) = "#", Val(Mid(.Cells(i, MWColArr(cMainGrid.BuyQty).ColCurrIdx).Text, 1, .Cells(i, MWColArr(cMainGrid.BuyQty).ColCurrIdx).Text.Length - 1)), .Cells(i, MWColArr(cMainGrid.BuyQty).ColCurrIdx).Value)   'handel#48626
+                        BQty = IIf(Microsoft.VisualBasic.Right(.Cells(i, MWColArr(cMainGrid.BuyQty).ColCurrIdx).Text, 1) = "#", Val(Mid(.Cells(i, MWColArr(cMainGrid.BuyQty).ColCurrIdx).Text, 1, .Cells(i, MWColArr(cMainGrid.BuyQty).ColCurrIdx).Text.Length - 1)), .Cells(i, MWColArr(cMainGrid.BuyQty).ColCurrIdx).Value)
                         BPrice = .Cells(i, MWColArr(cMainGrid.BuyPrice).ColCurrIdx).Value
                     End If
                     Exit For

@@ -380,7 +380,6 @@ Partial Public Class frmMarketwatchDC
             workRow("VolTraded") = 0
             workRow("ValTraded") = 0
 
-            'Change for TP:
             'Last Traded Price,High Price,Low Price,Avg Traded Price 
             'wont be shown if Number of Trades = 0 for a day.
             If MWDCArr(MDCrIdx).LastTradePrice <> 0 Then
