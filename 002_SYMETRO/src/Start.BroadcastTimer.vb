@@ -85,7 +85,7 @@ Partial Public Class Start
         Dim seriesMatchStr As String
         Dim SeriesArrIndex As Integer
         Dim msgStr As String = ""
-        Dim LhsRtf As String = ""
+        Dim ColorRtf As String = ""
         Dim SeriesMatchStr1 As String
 
         newText = ""
@@ -266,7 +266,7 @@ Partial Public Class Start
                             SeriesCode = MWDCArr(MWIndx).SeriesCode.Trim
                             SeriesMatchStr1 = SeriesCode + "     " + Now.TimeOfDay.ToString & ControlChars.CrLf
 
-                            LhsRtf = "\cf0 "
+                            ColorRtf = "\cf0 "
                             Dispstr = Encoding.UTF8.GetString(ByteArr, 12 + 8, 11).Trim
 
                             Dispstr = MWDCArr(MWIndx).SeriesCode.Trim
@@ -274,15 +274,15 @@ Partial Public Class Start
                             If LastTrdPrice < ClosePrice Then
                                 Dispstr += " \u9660? "
                                 PColor = Color.Red
-                                LhsRtf = "\cf1 "
+                                ColorRtf = "\cf1 "
                             ElseIf LastTrdPrice > ClosePrice Then
                                 Dispstr += "\u9650? "
                                 PColor = Color.Green
-                                LhsRtf = "\cf2 "
+                                ColorRtf = "\cf2 "
                             Else
                                 Dispstr += "\u9668?\u9658? "
                                 PColor = Color.Blue
-                                LhsRtf = "\cf3 "
+                                ColorRtf = "\cf3 "
                             End If
 
 
@@ -290,13 +290,13 @@ Partial Public Class Start
 
                             Dispstr += Format$(CDbl(BitConverter.ToInt32(ByteArr, 16)) / SeriesDCArr(SeriesArrIndx).PriceDenom, "#0.0000")
 
-                            RtfDetail_DI += LhsRtf & Dispstr & "    "
-                            Dim afds() As String
+                            RtfDetail_DI += ColorRtf & Dispstr & "    "
+                            Dim TickerEntries() As String
                             Dim LastIndx As Integer
 
-                            afds = RtfDetail_DI.Split("@".ToCharArray)
+                            TickerEntries = RtfDetail_DI.Split("@".ToCharArray)
 
-                            If afds.Length > 30 Then
+                            If TickerEntries.Length > 30 Then
                                 LastIndx = RtfDetail_DI.Length
                                 For I = 1 To 10
                                     LastIndx = InStrRev(RtfDetail_DI, "    ", LastIndx) - 1
@@ -331,7 +331,7 @@ Partial Public Class Start
                                 End If
                             End If
 
-                            LhsRtf = "\cf0 "
+                            ColorRtf = "\cf0 "
                             Dispstr = Encoding.UTF8.GetString(ByteArr, 12 + 8, 11).Trim
 
                             Dispstr = MWArr(MWIndx).SeriesCode.Trim
@@ -339,15 +339,15 @@ Partial Public Class Start
                             If LastTrdPrice < ClosePrice Then
                                 Dispstr += " \u9660? "
                                 PColor = Color.Red
-                                LhsRtf = "\cf1 "
+                                ColorRtf = "\cf1 "
                             ElseIf LastTrdPrice > ClosePrice Then
                                 Dispstr += "\u9650? "
                                 PColor = Color.Green
-                                LhsRtf = "\cf2 "
+                                ColorRtf = "\cf2 "
                             Else
                                 Dispstr += "\u9668?\u9658? "
                                 PColor = Color.Blue
-                                LhsRtf = "\cf3 "
+                                ColorRtf = "\cf3 "
                             End If
 
 
@@ -356,13 +356,13 @@ Partial Public Class Start
                             Dispstr += Format$(CDbl(GetNumberLE(ByteArr, 16, 4)) / SeriesArr(SeriesArrIndx).PriceDenom, "#0.0000")
 
 
-                            RtfDetail += LhsRtf & Dispstr & "    "
-                            Dim afds() As String
+                            RtfDetail += ColorRtf & Dispstr & "    "
+                            Dim TickerEntries() As String
                             Dim LastIndx As Integer
 
-                            afds = RtfDetail.Split("@".ToCharArray)
+                            TickerEntries = RtfDetail.Split("@".ToCharArray)
 
-                            If afds.Length > 30 Then
+                            If TickerEntries.Length > 30 Then
                                 LastIndx = RtfDetail.Length
                                 For I = 1 To 10
                                     LastIndx = InStrRev(RtfDetail, "    ", LastIndx) - 1
@@ -393,36 +393,36 @@ Partial Public Class Start
                             End If
                         End If
 
-                        LhsRtf = "\cf0 "
+                        ColorRtf = "\cf0 "
                         Dispstr = Encoding.UTF8.GetString(ByteArr, 8, 13).Trim
 
 
                         If Encoding.UTF8.GetString(ByteArr, 21, 1).Trim = "D" Then
                             Dispstr += " \u9660? "
                             PColor = Color.Red
-                            LhsRtf = "\cf1 "
+                            ColorRtf = "\cf1 "
                         ElseIf Encoding.UTF8.GetString(ByteArr, 21, 1).Trim = "U" Then
                             Dispstr += "\u9650? "
                             PColor = Color.Green
-                            LhsRtf = "\cf2 "
+                            ColorRtf = "\cf2 "
                         Else
                             Dispstr += "\u9668?\u9658? "
                             PColor = Color.Blue
-                            LhsRtf = "\cf3 "
+                            ColorRtf = "\cf3 "
                         End If
 
                         Dispstr = Dispstr + GetNumberLE(ByteArr, 26, 3).ToString.Trim & " @"
 
                         Dispstr += Format$(CDbl(GetNumberLE(ByteArr, 22, 3)) / 100, "#0.00")
 
-                        RtfDetail += LhsRtf & Dispstr & "    "
+                        RtfDetail += ColorRtf & Dispstr & "    "
 
-                        Dim afds() As String
+                        Dim TickerEntries() As String
                         Dim LastIndx As Integer
 
-                        afds = RtfDetail.Split("@".ToCharArray)
+                        TickerEntries = RtfDetail.Split("@".ToCharArray)
 
-                        If afds.Length > 30 Then
+                        If TickerEntries.Length > 30 Then
                             LastIndx = RtfDetail.Length
                             For I = 1 To 10
                                 LastIndx = InStrRev(RtfDetail, "    ", LastIndx) - 1

@@ -144,7 +144,7 @@ Partial Module Utility
             ' Comments in the file are skipped so that they are not taken as layout nodes.
             settings.IgnoreComments = True
 
-            Dim temprot As MWDCClass
+            Dim lclMWDCClass As MWDCClass
 
             If File.Exists(FileNameStr) Then
                 reader = XmlReader.Create(FileNameStr, settings)
@@ -159,56 +159,56 @@ Partial Module Utility
                         ' The layout is listed before its fields are read, so it stays in the list
                         ' even if it has none.
                         If reader.NodeType = XmlNodeType.Element And Left(reader.LocalName, 2) = "MW" Then
-                            temprot = New MWDCClass()
-                            MWDCDet.Add(temprot)
+                            lclMWDCClass = New MWDCClass()
+                            MWDCDet.Add(lclMWDCClass)
                         End If
                         ' Fields that come before the first "MW" element have no layout to go into
                         ' and are skipped.
-                        If Not temprot Is Nothing Then
+                        If Not lclMWDCClass Is Nothing Then
                             Select Case reader.LocalName
                                 ' Element names are matched exactly, including case. An unknown
                                 ' name leaves the layout unchanged.
-                                Case "Name" : temprot.Name = reader.ReadElementString()
-                                Case "FROZENCOLS" : temprot.FROZENCOLS = reader.ReadElementString()
-                                Case "ZOOMLEVEL" : temprot.ZOOMLEVEL = reader.ReadElementString()
-                                Case "HEAD_ROW_FG_BG" : temprot.HEAD_ROW_FG_BG = reader.ReadElementString()
-                                Case "NOR_ROW_FG_BG_ODD" : temprot.NOR_ROW_FG_BG_ODD = reader.ReadElementString()
-                                Case "NOR_ROW_FG_BG_EVEN" : temprot.NOR_ROW_FG_BG_EVEN = reader.ReadElementString()
-                                Case "SEL_ROW_FG_BG" : temprot.SEL_ROW_FG_BG = reader.ReadElementString()
-                                Case "FONT" : temprot.FONT = reader.ReadElementString()
-                                Case "IS_DEFAULT" : temprot.IS_DEFAULT = reader.ReadElementString()
-                                Case "BLANK_LINE_PRODUCT" : temprot.BLANK_LINE_PRODUCT = reader.ReadElementString()
-                                Case "SEL_SERIES" : temprot.SEL_SERIES = reader.ReadElementString()
-                                Case "SEL_COLUMNS" : temprot.SEL_COLUMNS = reader.ReadElementString()
+                                Case "Name" : lclMWDCClass.Name = reader.ReadElementString()
+                                Case "FROZENCOLS" : lclMWDCClass.FROZENCOLS = reader.ReadElementString()
+                                Case "ZOOMLEVEL" : lclMWDCClass.ZOOMLEVEL = reader.ReadElementString()
+                                Case "HEAD_ROW_FG_BG" : lclMWDCClass.HEAD_ROW_FG_BG = reader.ReadElementString()
+                                Case "NOR_ROW_FG_BG_ODD" : lclMWDCClass.NOR_ROW_FG_BG_ODD = reader.ReadElementString()
+                                Case "NOR_ROW_FG_BG_EVEN" : lclMWDCClass.NOR_ROW_FG_BG_EVEN = reader.ReadElementString()
+                                Case "SEL_ROW_FG_BG" : lclMWDCClass.SEL_ROW_FG_BG = reader.ReadElementString()
+                                Case "FONT" : lclMWDCClass.FONT = reader.ReadElementString()
+                                Case "IS_DEFAULT" : lclMWDCClass.IS_DEFAULT = reader.ReadElementString()
+                                Case "BLANK_LINE_PRODUCT" : lclMWDCClass.BLANK_LINE_PRODUCT = reader.ReadElementString()
+                                Case "SEL_SERIES" : lclMWDCClass.SEL_SERIES = reader.ReadElementString()
+                                Case "SEL_COLUMNS" : lclMWDCClass.SEL_COLUMNS = reader.ReadElementString()
 
-                                Case "ContractId" : temprot.ContractId = reader.ReadElementString()
-                                Case "ContractCode" : temprot.ContractCode = reader.ReadElementString()
-                                Case "FContractId" : temprot.FContractId = reader.ReadElementString()
-                                Case "FContractCode" : temprot.FContractCode = reader.ReadElementString()
-                                Case "ContractName" : temprot.ContractName = reader.ReadElementString()
-                                Case "ProductCode" : temprot.ProductCode = reader.ReadElementString()
+                                Case "ContractId" : lclMWDCClass.ContractId = reader.ReadElementString()
+                                Case "ContractCode" : lclMWDCClass.ContractCode = reader.ReadElementString()
+                                Case "FContractId" : lclMWDCClass.FContractId = reader.ReadElementString()
+                                Case "FContractCode" : lclMWDCClass.FContractCode = reader.ReadElementString()
+                                Case "ContractName" : lclMWDCClass.ContractName = reader.ReadElementString()
+                                Case "ProductCode" : lclMWDCClass.ProductCode = reader.ReadElementString()
 
-                                Case "BuyPrice" : temprot.BuyPrice = reader.ReadElementString()
-                                Case "BuyQty" : temprot.BuyQty = reader.ReadElementString()
-                                Case "SellPrice" : temprot.SellPrice = reader.ReadElementString()
-                                Case "SellQty" : temprot.SellQty = reader.ReadElementString()
+                                Case "BuyPrice" : lclMWDCClass.BuyPrice = reader.ReadElementString()
+                                Case "BuyQty" : lclMWDCClass.BuyQty = reader.ReadElementString()
+                                Case "SellPrice" : lclMWDCClass.SellPrice = reader.ReadElementString()
+                                Case "SellQty" : lclMWDCClass.SellQty = reader.ReadElementString()
 
-                                Case "LastTrdPrice" : temprot.LastTrdPrice = reader.ReadElementString()
-                                Case "HighPrice" : temprot.HighPrice = reader.ReadElementString()
-                                Case "LowPrice" : temprot.LowPrice = reader.ReadElementString()
-                                Case "VolTraded" : temprot.VolTraded = reader.ReadElementString()
-                                Case "ValTraded" : temprot.ValTraded = reader.ReadElementString()
+                                Case "LastTrdPrice" : lclMWDCClass.LastTrdPrice = reader.ReadElementString()
+                                Case "HighPrice" : lclMWDCClass.HighPrice = reader.ReadElementString()
+                                Case "LowPrice" : lclMWDCClass.LowPrice = reader.ReadElementString()
+                                Case "VolTraded" : lclMWDCClass.VolTraded = reader.ReadElementString()
+                                Case "ValTraded" : lclMWDCClass.ValTraded = reader.ReadElementString()
 
-                                Case "AvgTrdPrice" : temprot.AvgTrdPrice = reader.ReadElementString()
-                                Case "MarketLot" : temprot.MarketLot = reader.ReadElementString()
-                                Case "PQF" : temprot.PQF = reader.ReadElementString()
-                                Case "TradingUnit" : temprot.TradingUnit = reader.ReadElementString()
-                                Case "Multiplier" : temprot.Multiplier = reader.ReadElementString()
+                                Case "AvgTrdPrice" : lclMWDCClass.AvgTrdPrice = reader.ReadElementString()
+                                Case "MarketLot" : lclMWDCClass.MarketLot = reader.ReadElementString()
+                                Case "PQF" : lclMWDCClass.PQF = reader.ReadElementString()
+                                Case "TradingUnit" : lclMWDCClass.TradingUnit = reader.ReadElementString()
+                                Case "Multiplier" : lclMWDCClass.Multiplier = reader.ReadElementString()
 
-                                Case "SortStr1" : temprot.SortStr1 = reader.ReadElementString()
-                                Case "SortStr2" : temprot.SortStr2 = reader.ReadElementString()
-                                Case "SortStr3" : temprot.SortStr3 = reader.ReadElementString()
-                                Case "SortStr4" : temprot.SortStr4 = reader.ReadElementString()
+                                Case "SortStr1" : lclMWDCClass.SortStr1 = reader.ReadElementString()
+                                Case "SortStr2" : lclMWDCClass.SortStr2 = reader.ReadElementString()
+                                Case "SortStr3" : lclMWDCClass.SortStr3 = reader.ReadElementString()
+                                Case "SortStr4" : lclMWDCClass.SortStr4 = reader.ReadElementString()
                             End Select
                         End If
                     End If

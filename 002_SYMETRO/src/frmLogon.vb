@@ -448,23 +448,23 @@ Public Class frmLogon
 
         ' The returned member and trader codes become the defaults for both production and test
         ' servers.
-        Dim FVF As New DefaultSettings
-        Dim FN As Def_Setting
-        FVF.ReadSettings()
+        Dim DefSettings As New DefaultSettings
+        Dim DefSetting As Def_Setting
+        DefSettings.ReadSettings()
 
-        For Each FN In FVF.DefDet
-            If FN.ParameterTag = "TMID" Then
-                FN.DefVal_ProdServer = Init.MemberCd
-                FN.DefVal_TestServer = Init.MemberCd
+        For Each DefSetting In DefSettings.DefDet
+            If DefSetting.ParameterTag = "TMID" Then
+                DefSetting.DefVal_ProdServer = Init.MemberCd
+                DefSetting.DefVal_TestServer = Init.MemberCd
             End If
 
-            If FN.ParameterTag = "TRADERID" Then
-                FN.DefVal_ProdServer = Init.TraderCd
-                FN.DefVal_TestServer = Init.TraderCd
+            If DefSetting.ParameterTag = "TRADERID" Then
+                DefSetting.DefVal_ProdServer = Init.TraderCd
+                DefSetting.DefVal_TestServer = Init.TraderCd
             End If
         Next
 
-        FVF.WriteSettings()
+        DefSettings.WriteSettings()
         My.Forms.Start.PostUMSFetchArr.CQ_Append(ReplyArr, ReplyArr.GetLength(0))
         OK.Enabled = True
 
@@ -922,23 +922,23 @@ Public Class frmLogon
                         MsgBox(ex.Message, MsgBoxStyle.Critical, "Error Downloading System Parameters...")
                     End Try
 
-                    Dim FVF As New DefaultSettings
-                    Dim FN As Def_Setting
-                    FVF.ReadSettings()
+                    Dim DefSettings As New DefaultSettings
+                    Dim DefSetting As Def_Setting
+                    DefSettings.ReadSettings()
 
-                    For Each FN In FVF.DefDet
-                        If FN.ParameterTag = "TMID" Then
-                            FN.DefVal_ProdServer = Init.MemberCd
-                            FN.DefVal_TestServer = Init.MemberCd
+                    For Each DefSetting In DefSettings.DefDet
+                        If DefSetting.ParameterTag = "TMID" Then
+                            DefSetting.DefVal_ProdServer = Init.MemberCd
+                            DefSetting.DefVal_TestServer = Init.MemberCd
                         End If
 
-                        If FN.ParameterTag = "TRADERID" Then
-                            FN.DefVal_ProdServer = Init.TraderCd
-                            FN.DefVal_TestServer = Init.TraderCd
+                        If DefSetting.ParameterTag = "TRADERID" Then
+                            DefSetting.DefVal_ProdServer = Init.TraderCd
+                            DefSetting.DefVal_TestServer = Init.TraderCd
                         End If
                     Next
 
-                    FVF.WriteSettings()
+                    DefSettings.WriteSettings()
                     My.Forms.Start.PostUMSFetchArr.CQ_Append(ReplyArr, ReplyArr.GetLength(0))
                     OK.Enabled = True
 

@@ -60,7 +60,7 @@ Public Class frmMWDCDel
             mw.SetElement(mwConfig)
         End If
 
-        Dim intf As Integer
+        Dim ItemIdx As Integer
         Dim cntr As Integer
 
         For Each frm As Form In Start.MdiChildren
@@ -82,8 +82,8 @@ Public Class frmMWDCDel
 
         ' Disposes every item except the last four fixed entries, walking downward because each
         ' disposal removes the item and shifts later indices.
-        For intf = Start.ToolStripDropDownButtonDC.DropDownItems.Count - 5 To 0 Step -1
-            mi = Start.ToolStripDropDownButtonDC.DropDownItems.Item(intf)
+        For ItemIdx = Start.ToolStripDropDownButtonDC.DropDownItems.Count - 5 To 0 Step -1
+            mi = Start.ToolStripDropDownButtonDC.DropDownItems.Item(ItemIdx)
             mi.Dispose()
         Next
 
@@ -100,12 +100,12 @@ Public Class frmMWDCDel
 
                 With Start
                     ' Bold marks the current default layout in the menu.
-                    For intf = 0 To .ToolStripDropDownButtonDC.DropDownItems.Count - 5
+                    For ItemIdx = 0 To .ToolStripDropDownButtonDC.DropDownItems.Count - 5
 
-                        cmi = .ToolStripDropDownButtonDC.DropDownItems.Item(intf)
+                        cmi = .ToolStripDropDownButtonDC.DropDownItems.Item(ItemIdx)
                         If Trim(CType(mw.MWDCDet.Item(cntr), Utility.MWDCClass).Name) = cmi.Text Then
                             tFont = New Font(cmi.Font.FontFamily, cmi.Font.Size, FontStyle.Bold, GraphicsUnit.Point)
-                            .ToolStripDropDownButtonDC.DropDownItems.Item(intf).Font = tFont
+                            .ToolStripDropDownButtonDC.DropDownItems.Item(ItemIdx).Font = tFont
                         End If
                     Next
                 End With

@@ -54,8 +54,8 @@ Public Class frmMWDel
         Next
 
         ' The drop-down lists the saved layouts above its last four fixed entries, the default in bold.
-        For intf As Integer = Start.ToolStripDropDownButton1.DropDownItems.Count - 5 To 0 Step -1
-            Start.ToolStripDropDownButton1.DropDownItems.Item(intf).Dispose()
+        For ItemIdx As Integer = Start.ToolStripDropDownButton1.DropDownItems.Count - 5 To 0 Step -1
+            Start.ToolStripDropDownButton1.DropDownItems.Item(ItemIdx).Dispose()
         Next
         mw.ReadSettings()
         For cntr As Integer = 0 To mw.MWDet.Count - 1

@@ -86,8 +86,8 @@ Partial Public Class frmMarketwatchDC
 
                 Next
 
-                Dim xy As FarPoint.Win.Spread.SheetView
-                xy = MainGrid.Sheets(0)
+                Dim MainSheet As FarPoint.Win.Spread.SheetView
+                MainSheet = MainGrid.Sheets(0)
 
                 CArr1 = .ContractId.Split(",")
                 ' The second-to-last comma field of each column's setting string is its width;
@@ -195,7 +195,7 @@ Partial Public Class frmMarketwatchDC
 
                 tmpZoomLevel = Val(.ZOOMLEVEL)
 
-                xy = Nothing
+                MainSheet = Nothing
                 For I = 0 To MWDCColArr.Length - 1
 
                     K = MWDCArrFindByCurrIdx(I)
@@ -426,50 +426,50 @@ Partial Public Class frmMarketwatchDC
 
         Dim MWIdx As Integer
         Dim OnIdx As Integer
-        Dim xy As FarPoint.Win.Spread.SheetView
+        Dim MainSheet As FarPoint.Win.Spread.SheetView
         Dim MDCrIdx As Integer, MaxIScrIdx As Integer
         Dim McastIdx As Integer, M01MDCrowIdx As Integer
 
         Dim iMWIdx As Int32
 
-        xy = MainGrid.Sheets(0)
-        xy.ColumnHeader.RowCount = 1
+        MainSheet = MainGrid.Sheets(0)
+        MainSheet.ColumnHeader.RowCount = 1
         ' The header position j and the column found by display index must agree with the table
         ' order built in Load.
         For j = 0 To MWDCColArr.Length - 1
             iMWIdx = MWDCArrFindByCurrIdx(j)
             If iMWIdx <> -1 Then
 
-                xy.ColumnHeader.Cells(0, j).Text = MWDCColArr(iMWIdx).ColDesc
+                MainSheet.ColumnHeader.Cells(0, j).Text = MWDCColArr(iMWIdx).ColDesc
 
-                xy.ColumnHeader.Cells(0, j).HorizontalAlignment =
+                MainSheet.ColumnHeader.Cells(0, j).HorizontalAlignment =
                     IIf(MWDCColArr(iMWIdx).ColType = Init.eMWColType.NUMERIC,
                         FarPoint.Win.Spread.CellHorizontalAlignment.Right,
                         FarPoint.Win.Spread.CellHorizontalAlignment.Left)
 
-                xy.ColumnHeader.Cells(0, j).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+                MainSheet.ColumnHeader.Cells(0, j).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
 
-                xy.Columns(j).Width = MWDCColArr(iMWIdx).ColWidth
+                MainSheet.Columns(j).Width = MWDCColArr(iMWIdx).ColWidth
 
-                xy.Columns(j).HorizontalAlignment =
+                MainSheet.Columns(j).HorizontalAlignment =
                     IIf(MWDCColArr(iMWIdx).ColType = Init.eMWColType.NUMERIC,
                         FarPoint.Win.Spread.CellHorizontalAlignment.Right,
                         FarPoint.Win.Spread.CellHorizontalAlignment.Left)
 
-                xy.Columns(j).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+                MainSheet.Columns(j).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
 
-                xy.Columns(j).Visible = MWDCColArr(iMWIdx).ColVisible
+                MainSheet.Columns(j).Visible = MWDCColArr(iMWIdx).ColVisible
 
-                xy.Columns(j).Tag = MWDCColArr(iMWIdx).ColName
+                MainSheet.Columns(j).Tag = MWDCColArr(iMWIdx).ColName
 
                 Select Case MWDCColArr(iMWIdx).ColScale
-                    Case 4 : xy.Columns(j).CellType = Deci_4_NoTypeWOSep
+                    Case 4 : MainSheet.Columns(j).CellType = Deci_4_NoTypeWOSep
 
                 End Select
 
             End If
         Next
-        xy = Nothing
+        MainSheet = Nothing
 
         SetGridRow(MainGrid, 0)
         SetGridSkin(MainGrid)

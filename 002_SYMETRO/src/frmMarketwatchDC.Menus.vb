@@ -37,9 +37,9 @@ Partial Public Class frmMarketwatchDC
         ' The market watch name is the title after its first 18 characters, trimmed, with the last
         ' two characters dropped. A title of 18 characters or fewer leaves the layout unchanged.
         If Len(varMarketWatchName) > 18 Then
-            Dim tmp18r As String = Trim(Microsoft.VisualBasic.Right(varMarketWatchName, Len(varMarketWatchName) - 18))
-            Dim tmpBeforeOpBraces As String = Trim(Microsoft.VisualBasic.Left(tmp18r, Len(tmp18r) - 2)) 'To trim ': '
-            Dim tmpMarketWatchObj As Utility.MWDCClass = tmpObj.GetElementByName(tmpBeforeOpBraces)
+            Dim TitleTail As String = Trim(Microsoft.VisualBasic.Right(varMarketWatchName, Len(varMarketWatchName) - 18))
+            Dim MWName As String = Trim(Microsoft.VisualBasic.Left(TitleTail, Len(TitleTail) - 2)) 'To trim ': '
+            Dim tmpMarketWatchObj As Utility.MWDCClass = tmpObj.GetElementByName(MWName)
             If tmpMarketWatchObj IsNot Nothing Then
                 With MainGrid.Sheets(0)
 
