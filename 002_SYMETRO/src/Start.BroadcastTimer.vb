@@ -152,12 +152,12 @@ Partial Public Class Start
                         ChkALOTimeOut()
 
                     Case 1714   'Asset Collateral
-                        UpdateAssetViewArr(ByteArr, 1714)
+                        UpdateAssetViewArr(ByteArr, eResponseCode.Risk_MARGIN_VIEW)
                         ChkALOTimeOut()
 
 
                     Case 1716   'Deposit Collateral
-                        UpdateAssetViewArr(ByteArr, 1716)
+                        UpdateAssetViewArr(ByteArr, eResponseCode.Risk_SOD_MARGIN_VIEW)
                         ChkALOTimeOut()
 
 

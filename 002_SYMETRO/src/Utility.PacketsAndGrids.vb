@@ -7,11 +7,11 @@ Partial Module Utility
 
     Public Function GetSendArr_New(Optional ByVal MsgType As Integer = 0) As Byte()
 
-        Dim SendArr(299) As Byte
+        Dim SendArr(ReqPacketSize - 1) As Byte
         Dim ByteArr() As Byte
         Dim cntr As Integer
 
-        For cntr = 0 To 299
+        For cntr = 0 To ReqPacketSize - 1
             SendArr(cntr) = &H20
         Next cntr
 
@@ -46,11 +46,11 @@ Partial Module Utility
 
     Public Function GetSendArr(Optional ByVal MsgType As Integer = 0) As Byte()
 
-        Dim SendArr(299) As Byte
+        Dim SendArr(ReqPacketSize - 1) As Byte
         Dim ByteArr() As Byte
         Dim cntr As Integer
 
-        For cntr = 1 To 299
+        For cntr = 1 To ReqPacketSize - 1
             SendArr(cntr) = &H20
         Next
 

@@ -109,7 +109,7 @@ Partial Public Class frmDownload
         UMSRouteObj = New UMSRoute
         CurrReq = 1314
         Label15.ForeColor = Color.Gold
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
         lblGroups.BackColor = Color.Yellow
         lblGroups.Refresh()
@@ -258,7 +258,7 @@ Partial Public Class frmDownload
     Private Sub DL_News()
         UMSRouteObj = New UMSRoute
         CurrReq = 3507
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
         Label9.ForeColor = Color.Gold
         lblNews.BackColor = Color.Yellow
@@ -389,7 +389,7 @@ Partial Public Class frmDownload
     Private Sub DL_AdminSett()
         UMSRouteObj = New UMSRoute
         CurrReq = 1580
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
         Label11.ForeColor = Color.Gold
         lblAdminSett.BackColor = Color.Yellow
@@ -511,7 +511,7 @@ Partial Public Class frmDownload
     Private Sub DL_ErrRect()
         UMSRouteObj = New UMSRoute
         CurrReq = 1520
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
         Label5.ForeColor = Color.Gold
         lblErrRect.BackColor = Color.Yellow
@@ -630,7 +630,7 @@ Partial Public Class frmDownload
     Private Sub DL_TradesDC_New()
         UMSRouteObj = New UMSRoute
         CurrReq = 5506
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
         lblTradesH_DC.ForeColor = Color.Gold
         lblTrades_DC.BackColor = Color.Gold

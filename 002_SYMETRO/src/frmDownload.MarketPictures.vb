@@ -19,7 +19,7 @@ Partial Public Class frmDownload
         ' CurrReq holds the reply code that DispatchMsg is given as the expected reply and that
         ' RemoveMsgNode clears afterwards.
         Me.CurrReq = 1525
-        Me.UMSRouteObj.RegisterUMSType(1605)
+        Me.UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         Init.NIML_MsgBridge.UMSRouteRegister.Add(Me.UMSRouteObj)
 
         Me.Label12.ForeColor = Color.Gold
@@ -184,7 +184,7 @@ Partial Public Class frmDownload
 
         Me.UMSRouteObj = New UMSRoute
         Me.CurrReq = 1560
-        Me.UMSRouteObj.RegisterUMSType(1605)
+        Me.UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         Init.NIML_MsgBridge.UMSRouteRegister.Add(Me.UMSRouteObj)
 
         Me.Label16.ForeColor = Color.Gold
@@ -352,7 +352,7 @@ Partial Public Class frmDownload
 
         Me.UMSRouteObj = New UMSRoute
         Me.CurrReq = 3555
-        Me.UMSRouteObj.RegisterUMSType(1605)
+        Me.UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         Init.NIML_MsgBridge.UMSRouteRegister.Add(Me.UMSRouteObj)
 
         Me.Label16.ForeColor = Color.Gold
@@ -573,7 +573,7 @@ Partial Public Class frmDownload
 
         Me.UMSRouteObj = New UMSRoute
         Me.CurrReq = 5555
-        Me.UMSRouteObj.RegisterUMSType(1605)
+        Me.UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         Init.NIML_MsgBridge.UMSRouteRegister.Add(Me.UMSRouteObj)
 
         Me.lblBBOH_DC.ForeColor = Color.Gold

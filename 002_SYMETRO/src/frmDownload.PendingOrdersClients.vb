@@ -103,7 +103,7 @@ Partial Public Class frmDownload
         UMSRouteObj = New UMSRoute
         CurrReq = 1514
 
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
         Label1.ForeColor = Color.Gold
@@ -263,7 +263,7 @@ Partial Public Class frmDownload
         CurrReq = 5501
 
         UMSRouteObj = New UMSRoute
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
         lblPendOrdH_DC.ForeColor = Color.Gold
@@ -414,7 +414,7 @@ Partial Public Class frmDownload
         CurrReq = 3581
 
         UMSRouteObj = New UMSRoute
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
         lblClientListH.ForeColor = Color.Gold
@@ -549,7 +549,7 @@ Partial Public Class frmDownload
         CurrReq = 3582
 
         UMSRouteObj = New UMSRoute
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
         lblClientLimitH.ForeColor = Color.Gold

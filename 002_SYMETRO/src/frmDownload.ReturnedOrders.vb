@@ -9,7 +9,7 @@ Partial Public Class frmDownload
         ' CurrReq holds the reply code. It must match the third argument of DispatchMsg and the
         ' RemoveMsgNode call below (1419 is answered by 1519).
         CurrReq = 1519
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
 
         ' Paired with the Remove at the end of this method. UMSRouteObj is replaced on every
         ' download, so the Remove must run before the next DL_ call, or this route can no longer
@@ -158,7 +158,7 @@ Partial Public Class frmDownload
 
         UMSRouteObj = New UMSRoute()
         CurrReq = 5502
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
 
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
@@ -296,7 +296,7 @@ Partial Public Class frmDownload
 
         UMSRouteObj = New UMSRoute()
         CurrReq = 3502
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
 
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
@@ -426,7 +426,7 @@ Partial Public Class frmDownload
 
         UMSRouteObj = New UMSRoute()
         CurrReq = 1502
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
 
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
@@ -544,7 +544,7 @@ Partial Public Class frmDownload
         Dim ReplyArr() As Byte
         UMSRouteObj = New UMSRoute()
         CurrReq = 3509
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
 
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 

@@ -21,7 +21,7 @@ Partial Public Class frmDownload
     ''' </summary>
     Private Sub UMSRouteObj_UMSArrived(ByVal UMSType As Integer) Handles UMSRouteObj.UMSArrived
         Dim ReceivedArr() As Byte = UMSRouteObj.Fetch()
-        If UMSType = 1605 And GetNumber(ReceivedArr, 24, 4) = CurrReq Then ExitFlag = True
+        If UMSType = Init.UMSType.UDP_RCV_TYPE_MASTER_COMMON And GetNumber(ReceivedArr, 24, 4) = CurrReq Then ExitFlag = True
     End Sub
 
     ''' <summary>
@@ -45,7 +45,7 @@ Partial Public Class frmDownload
 
         CurrReq = ReplyId
         UMSRouteObj = New UMSRoute
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
         lblHead.ForeColor = Color.Gold

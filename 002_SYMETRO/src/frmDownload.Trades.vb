@@ -94,7 +94,7 @@ Partial Public Class frmDownload
         CurrReq = 3506
         ' The route is registered before sending, so type 1605 messages during the wait reach it.
         ' It is removed at the end on both the sent and the failed paths.
-        UMSRouteObj.RegisterUMSType(1605) ' MESSAGE TYPE TRADE
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON) ' MESSAGE TYPE TRADE
         Init.NIML_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
         ' Colours mean: Gold while waiting, Gold and Yellow toggling for each chunk, GreenYellow
@@ -312,7 +312,7 @@ Partial Public Class frmDownload
 
         UMSRouteObj = New UMSRoute
         CurrReq = 1506
-        UMSRouteObj.RegisterUMSType(1605) '' message type for trade
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON) '' message type for trade
         Init.NIML_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
         ''--- set the DL button caption to yellow on black 
@@ -468,7 +468,7 @@ Partial Public Class frmDownload
 
         UMSRouteObj = New UMSRoute
         CurrReq = 3510
-        UMSRouteObj.RegisterUMSType(1605) '' 1605 and 1607 are type msg for trades 
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON) '' 1605 and 1607 are type msg for trades 
         Init.NIML_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
 
         ''--' set the DL button caption to black on gold 

@@ -353,7 +353,7 @@ Public Class frmMarketWatchQuery
 
         ' Only a message of type 1605 whose 4-byte id at offset 24 is this form's reply id sets
         ' ExitFlag.
-        If UMSType = 1605 And GetNumber(RecArr, 24, 4) = PacketReplyId Then
+        If UMSType = Init.UMSType.UDP_RCV_TYPE_MASTER_COMMON And GetNumber(RecArr, 24, 4) = PacketReplyId Then
             ExitFlag = True
         End If
     End Sub

@@ -102,7 +102,7 @@ Partial Public MustInherit Class frmQR_Base
         Dim MainArr As Byte()
 
         UMSRouteObj = New UMSRoute
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         Init.NIML_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
         Tag = New Button
         Init.SocketRcvArr = New Byte() {}
@@ -174,7 +174,7 @@ Partial Public MustInherit Class frmQR_Base
     End Function
 
     Private Sub UMSRouteObj_UMSArrived(ByVal UMSType As Integer) Handles UMSRouteObj.UMSArrived
-        If UMSType = 1605 AndAlso Utility.GetNumber(UMSRouteObj.Fetch, 24, 4) = PacketReplyId Then ExitFlag = True
+        If UMSType = Init.UMSType.UDP_RCV_TYPE_MASTER_COMMON AndAlso Utility.GetNumber(UMSRouteObj.Fetch, 24, 4) = PacketReplyId Then ExitFlag = True
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick

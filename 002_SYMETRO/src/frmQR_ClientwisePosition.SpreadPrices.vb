@@ -74,7 +74,7 @@ Partial Public Class frmQR_ClientwisePosition
             ' The route is registered before dispatch and removed after the wait, on both the
             ' success and the error path.
             UMSRouteObj = New UMSRoute
-            UMSRouteObj.RegisterUMSType(1605)
+            UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
             MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
             SendArr = GetSendArr(1487)
             ByteArr = GetInt2ByteArr(ClientsCount)

@@ -171,7 +171,7 @@ Partial Public Class frmQR_ClientwisePosition_DC
 
     Private Sub UMSRouteObj_UMSArrived(ByVal UMSType As Integer) Handles UMSRouteObj.UMSArrived
         Dim RecArr() As Byte = UMSRouteObj.Fetch
-        If UMSType = 1605 And GetNumber(RecArr, 24, 4) = CurrReq Then ExitFlag = True
+        If UMSType = Init.UMSType.UDP_RCV_TYPE_MASTER_COMMON And GetNumber(RecArr, 24, 4) = CurrReq Then ExitFlag = True
     End Sub
 
     Private Sub RefreshTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles RefreshTimer.Tick

@@ -609,7 +609,7 @@ nextNode:
 
         CurrReq = 1314
 
-        UMSRouteObj.RegisterUMSType(1605)
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         Init.NIML_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
         Dim RqstArr() As Byte = Utility.GetSendArr(1214)
         Me.Tag = New Button()
@@ -739,7 +739,7 @@ nextNode:
 
         ' The request number at offset 24 must equal CurrReq (1314), so other 1605 messages do not
         ' end the wait.
-        If UMSType = 1605 And Utility.GetNumber(ReceivedArr, 24, 4) = CurrReq Then
+        If UMSType = Init.UMSType.UDP_RCV_TYPE_MASTER_COMMON And Utility.GetNumber(ReceivedArr, 24, 4) = CurrReq Then
             ExitFlag = True
         End If
     End Sub

@@ -38,7 +38,7 @@ Public Class MsgBridgeTests
 
             ' Replies without a form go to SpreadMon; the request goes out XORed with the key.
             Dim Req = Packet(1201, Init.ReqPacketSize)
-            Assert.Equal(300, Bridge.DispatchMsg(Req, 1201, 3501, Nothing, True, True))
+            Assert.Equal(Init.ReqPacketSize, Bridge.DispatchMsg(Req, 1201, 3501, Nothing, True, True))
             Bridge.DispatchMsg(Packet(1201, Init.ReqPacketSize), 1201, 1301, Nothing, True, True)
             Dim Got(599) As Byte
             Dim n = 0

@@ -44,11 +44,11 @@ Public Class OrderFormsTests
     ''' <summary>Reads one request, answers it with Reply and returns the request decrypted.</summary>
     Private Shared Function Serve(Stream As NetworkStream, Reply As Byte()) As Task(Of Byte())
         Return Task.Run(Function()
-                            Dim Req(299) As Byte, n = 0
-                            While n < 300
-                                n += Stream.Read(Req, n, 300 - n)
+                            Dim Req(Init.ReqPacketSize - 1) As Byte, n = 0
+                            While n < Init.ReqPacketSize
+                                n += Stream.Read(Req, n, Init.ReqPacketSize - n)
                             End While
-                            For i = 0 To 299
+                            For i = 0 To Init.ReqPacketSize - 1
                                 Req(i) = Req(i) Xor Key
                             Next
                             Stream.Write(Reply, 0, Reply.Length)
