@@ -11,7 +11,7 @@ namespace AppUpdater
     class Program
     {
         /// <summary>
-        /// This application our application update folder.
+        /// Copies the update folder's files over the program's, then starts SYMETRO.exe.
         /// </summary>
         static void Main(string[] args)
         {
