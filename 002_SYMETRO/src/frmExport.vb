@@ -126,8 +126,7 @@ Public Class frmExport
             SB.AppendLine("</table></body></html>")
             File.WriteAllText(FileName, SB.ToString)
         ElseIf XMLFlag Then
-            Dim XTbl As DataTable = tmpPassTbl.DefaultView.ToTable(Title, False, Cols.Select(Function(kv) kv.Key.ColumnName).ToArray)
-            XTbl.WriteXml(FileName, XmlWriteMode.WriteSchema)
+            tmpPassTbl.DefaultView.ToTable(Title, False, Cols.Select(Function(kv) kv.Key.ColumnName).ToArray).WriteXml(FileName, XmlWriteMode.WriteSchema)
         ElseIf PDFFlag Then
             WritePdf(FileName, Title, Heads, Rows)
         Else

@@ -119,7 +119,7 @@ Partial Public Class frmMarketwatch
                 If MWArr(r).LastTradePrice <> 0 Then
                     If MWArr(r).NoOfTrades > 0 Then
                         NewRow("LastTrdPrice") = MWArr(r).LastTradePrice / PD
-                        NewRow("DeviationPerc") = ((MWArr(r).LastTradePrice - MWArr(r).ClosePrice) * 100) / CDbl(MWArr(r).ClosePrice)
+                        NewRow("DeviationPerc") = ((MWArr(r).LastTradePrice - MWArr(r).ClosePrice) * 100) / MWArr(r).ClosePrice
                         NewRow("HighPrice") = MWArr(r).HighPrice / PD
                         NewRow("LowPrice") = MWArr(r).LowPrice / PD
                     End If
@@ -208,7 +208,7 @@ Partial Public Class frmMarketwatch
         Dim Rows() As DataRow = tmpTable.Select("ContractId=" & SeriesId)
         If Rows.Length = 0 Or MWArr(r).ClosePrice = 0 Then Exit Function
         Rows(0)("ClosePrice") = MWArr(r).ClosePrice / SeriesArr(SIdx).PriceDenom
-        If MWArr(r).NoOfTrades > 0 And SeriesArr(SIdx).SeriesType <> "S" Then Rows(0)("DeviationPerc") = ((MWArr(r).LastTradePrice - MWArr(r).ClosePrice) * 100) / CDbl(MWArr(r).ClosePrice)
+        If MWArr(r).NoOfTrades > 0 And SeriesArr(SIdx).SeriesType <> "S" Then Rows(0)("DeviationPerc") = ((MWArr(r).LastTradePrice - MWArr(r).ClosePrice) * 100) / MWArr(r).ClosePrice
         ColorRow(Rows(0), SIdx, r, False)
     End Function
 

@@ -586,8 +586,7 @@ Namespace FarPoint.Win.Spread
             Dim cellFont = If(s.CellFont(), Font), headFont = If(s.HeaderFont(), Font)
             Dim headBack = First(s.ColumnHeader.DefaultStyle.BackColor, SystemColors.Control)
             Dim headFore = Readable(First(s.ColumnHeader.DefaultStyle.ForeColor, SystemColors.ControlText), headBack)
-            Dim lineColor = Color.Silver
-            Using linePen As New Pen(lineColor), headPen As New Pen(SystemColors.ControlDark)
+            Using linePen As New Pen(Color.Silver), headPen As New Pen(SystemColors.ControlDark)
                 If s.GroupBarVisible Then
                     Dim bar As New Rectangle(0, 0, g.Width, GroupBarHeight)
                     Using b As New SolidBrush(First(s.GroupBarInfo.BackColor, SystemColors.ControlDark))

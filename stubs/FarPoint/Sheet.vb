@@ -443,7 +443,7 @@ Namespace FarPoint.Win.Spread
                     End While
                     Return s
                 Case 1
-                    Return If(AutoText = HeaderAutoText.Blank, Nothing, CObj(CStr(r + 1)))
+                    Return If(AutoText = HeaderAutoText.Blank, Nothing, CStr(r + 1))
             End Select
             Return Nothing
         End Function
@@ -650,7 +650,7 @@ Namespace FarPoint.Win.Spread
                 rowMap.Clear() : sortMap = Nothing : sortCol = -1
                 ColumnHeader.ClearLabels()
                 Models.Selection.Clear()
-                Models.Data = If(dv Is Nothing, New DefaultSheetDataModel(0, ColumnCount), CType(New DefaultSheetDataModel(dv), ISheetDataModel))
+                Models.Data = If(dv Is Nothing, New DefaultSheetDataModel(0, ColumnCount), New DefaultSheetDataModel(dv))
                 _ActiveRowIndex = 0 : _ActiveColumnIndex = 0
             End Set
         End Property

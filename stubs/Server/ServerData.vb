@@ -100,8 +100,7 @@ Public Class ServerData
     Public OrderSeq As Integer = 1000000
 
     Public Shared Function Load(ByVal FileName As String) As ServerData
-        Dim Doc As XDocument = XDocument.Load(FileName)
-        Dim Root As XElement = Doc.Root
+        Dim Root As XElement = XDocument.Load(FileName).Root
         Dim D As New ServerData
         D.ExchangeName = Att(Root, "ExchangeName")
         D.MessageOfTheDay = Att(Root, "MessageOfTheDay")

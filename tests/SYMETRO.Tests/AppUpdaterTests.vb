@@ -21,8 +21,7 @@ Public Class AppUpdaterTests
         Dim unzip = Directory.CreateDirectory(Path.Combine(dir, "Update\Unzip")).FullName
         File.WriteAllText(Path.Combine(unzip, "SYMETRO.dat"), "new")
         File.WriteAllText(Path.Combine(dir, "SYMETRO.dat"), "old")
-        Dim output = RunUpdater(dir)
-        Assert.Contains("Copying SYMETRO.dat", output)
+        Assert.Contains("Copying SYMETRO.dat", RunUpdater(dir))
         Assert.Equal("new", File.ReadAllText(Path.Combine(dir, "SYMETRO.dat")))
     End Sub
 
@@ -52,8 +51,7 @@ Public Class AppUpdaterTests
     <Fact>
     Public Sub SaysPathNotFoundWithoutAnUpdate()
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
-        Dim output = RunUpdater(dir)
-        Assert.Contains("Update\Unzip path not found.", output)
+        Assert.Contains("Update\Unzip path not found.", RunUpdater(dir))
     End Sub
 
 End Class

@@ -110,7 +110,7 @@ Public Class MainWindowTests
             ServerStandInTests.LogOnAs("pass1")
             MenuItem(Main, "SpotPriceToolStripMenuItem").PerformClick()
             Dim SpotFrm = Main.MdiChildren.Single(Function(Child) TypeOf Child Is frmSpotPrice)
-            Dim Sheet = CType(SpotFrm.Controls.Find("MainGrid", True)(0), Object).Sheets(0)
+            Dim Sheet = CType(SpotFrm.Controls.Find("MainGrid", True)(0), FarPoint.Win.Spread.FpSpread).Sheets(0)
             WaitFor(Function() Sheet.RowCount = 3)
             Assert.Equal("GOLD|MUMBAI|6490", Sheet.Cells(0, 0).Text & "|" & Sheet.Cells(0, 1).Text & "|" & CDec(Sheet.Cells(0, 2).Value))
 

@@ -119,8 +119,7 @@ Public Class MarketWatchTests
             ServerStandInTests.LogOnAs("pass1")
             ' MITAREN_MsgBridge is NIML_MsgBridge, as Start_Load makes them; other tests replace NIML_MsgBridge alone.
             Init.MITAREN_MsgBridge = Init.NIML_MsgBridge
-            Dim Item = MainWindow().MainMenuStrip.Items.OfType(Of ToolStripMenuItem)().SelectMany(Function(m) m.DropDownItems.OfType(Of ToolStripMenuItem)()).First(Function(m) m.Name = "TouchlineQueryToolStripMenuItem")
-            Item.PerformClick()
+            MainWindow().MainMenuStrip.Items.OfType(Of ToolStripMenuItem)().SelectMany(Function(m) m.DropDownItems.OfType(Of ToolStripMenuItem)()).First(Function(m) m.Name = "TouchlineQueryToolStripMenuItem").PerformClick()
             Dim Query = Application.OpenForms.OfType(Of frmMarketWatchQuery)().First()
             Dim Close = Ctl(Of Label)(Query, "lblClosePrice")
             Dim Deadline = Now.AddSeconds(20)
@@ -150,8 +149,7 @@ Public Class MarketWatchTests
             ServerStandInTests.LogOnAs("pass1")
             ' As at start-up: with no MWDCConfig.xml the default delivery layout is written and listed.
             Utility.AddMenuItemDC()
-            Dim Entry = MainWindow().ToolStripDropDownButtonDC.DropDownItems(0).Text
-            Dim MW = CType(MainWindow().OpenMarketWatch(Entry, True), frmMarketwatchDC)
+            Dim MW = CType(MainWindow().OpenMarketWatch(MainWindow().ToolStripDropDownButtonDC.DropDownItems(0).Text, True), frmMarketwatchDC)
             Dim Sheet = Ctl(Of FpSpread)(MW, "MainGrid").Sheets(0)
             Assert.Equal("COTTONDEC2026", Sheet.Cells(0, ColumnOf(MW.MainGrid, "ContractCode")).Text)
             Assert.Equal("COTTONJAN2027", Sheet.Cells(0, ColumnOf(MW.MainGrid, "FContractCode")).Text)
