@@ -2,9 +2,15 @@ Imports System.Diagnostics
 
 Public Class AppUpdaterTests
 
+    ''' <summary>Puts AppUpdater.exe into dir, the program's folder, and returns its path there.</summary>
+    Private Shared Function CopyUpdater(dir As String) As String
+        Dim exe = Path.Combine(dir, "AppUpdater.exe")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppUpdater.exe"), exe, True)
+        Return exe
+    End Function
+
     Private Shared Function RunUpdater(dir As String) As String
-        Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppUpdater.exe")
-        File.Copy(exe, Path.Combine(dir, "AppUpdater.exe"), True)
+        CopyUpdater(dir)
         Dim psi As New ProcessStartInfo("mono", "AppUpdater.exe") With {
             .WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardOutput = True}
         Using p = Process.Start(psi)
@@ -35,13 +41,12 @@ Public Class AppUpdaterTests
             File.WriteAllText(Path.Combine(dir, name), "old")
         Next
         Dim order = Directory.GetFiles(unzip).Select(AddressOf Path.GetFileName).ToArray()
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppUpdater.exe"), Path.Combine(dir, "AppUpdater.exe"))
         ' File sharing is enforced within one process under Mono, so the updater runs here, in a domain based in dir.
         Dim cwd = Environment.CurrentDirectory
         Environment.CurrentDirectory = dir
         Using held As New FileStream(Path.Combine(dir, order(0)), FileMode.Open, FileAccess.ReadWrite, FileShare.None)
             Dim domain = AppDomain.CreateDomain("updater", Nothing, New AppDomainSetup With {.ApplicationBase = dir & Path.DirectorySeparatorChar})
-            domain.ExecuteAssembly(Path.Combine(dir, "AppUpdater.exe"))
+            domain.ExecuteAssembly(CopyUpdater(dir))
             AppDomain.Unload(domain)
         End Using
         Environment.CurrentDirectory = cwd
