@@ -184,8 +184,8 @@ Partial Public Class Start
     End Sub
 
     ''' <summary>
-    ''' A server order message in the order files (Start.PendingOrderUpdates.vb) and the trade file. Delivery
-    ''' contracts (not in SeriesArr) use the delivery pending and trade files.
+    ''' A server order message in the order files (Start.PendingOrderUpdates.vb) and the trade file.
+    ''' Delivery contracts (not in SeriesArr) use the delivery pending and trade files.
     ''' </summary>
     Private Sub UpdateOrdFiles(ByVal MsgArr() As Byte)
         Dim ContractId, PendQty, ReasonId As Integer

@@ -3,9 +3,10 @@ Imports System.IO
 ''' <summary>
 ''' The order and trade books that no form of the program shows: the returned orders, the trade
 ''' book, the institutional, delivery and spread books and the error rectifications. One window
-''' lists the lines of the book's files, as the download, Start.PendingOrderUpdates.vb and Start.LogOn.vb keep them, a
-''' column per field (Maps: the field of each column in each file, -1 for none); the spread books
-''' list their tables of the spread-order database. Refresh reads them again.
+''' lists the lines of the book's files, as the download, Start.PendingOrderUpdates.vb and
+''' Start.LogOn.vb keep them, a column per field (Maps: the field of each column in each file, -1
+''' for none); the spread books list their tables of the spread-order database. Refresh reads them
+''' again.
 ''' </summary>
 Public Class frmBook
     Inherits frmQR_Base

@@ -1,6 +1,7 @@
 ' Stand-in for the trading server, written for this project: the UDP broadcasts to the
 ' workstations, built from the contracts' state. Each datagram is [length LE][type LE][body], the
-' length counting the bytes after it, with little-endian numbers as Start.BroadcastTimer.vb reads them:
+' length counting the bytes after it, with little-endian numbers as Start.BroadcastTimer.vb reads
+' them:
 ' 1707 market picture (contract at 16, the picture fields in eMktPicQryReply order from 16,
 ' segment 'N' or 'D' at 240), 1709 last trade (contract 12, price 16, code 20, quantity 33,
 ' segment 37), 1705 session (12), 1708 server time (12), 1703 news (id 12, pop-up flag 16,
