@@ -306,7 +306,7 @@ Module CLRM
             ' reduction.
             UpdateOrderQty(dtOrders.Rows(RowIndex).Item("ClientCd").ToString, _
                            dtOrders.Rows(RowIndex).Item("ClientType").ToString, _
-                           CInt(dtOrders.Rows(RowIndex).Item("ContractId").ToString), PassQty * -1)
+                           CInt(dtOrders.Rows(RowIndex).Item("ContractId").ToString), Math.Min(PassQty, CInt(dtOrders.Rows(RowIndex).Item("PendOrdQty").ToString)) * -1)
 
             ' A fill equal to or larger than the pending quantity removes the order, so an
             ' overfill never leaves a zero or negative pending quantity on the row.
@@ -329,7 +329,7 @@ Module CLRM
             If RowIndex <> -1 Then
                 UpdateOrder_SLQty(dtOrders_SL.Rows(RowIndex).Item("ClientCd").ToString, _
                                dtOrders_SL.Rows(RowIndex).Item("ClientType").ToString, _
-                               CInt(dtOrders_SL.Rows(RowIndex).Item("ContractId").ToString), PassQty * -1)
+                               CInt(dtOrders_SL.Rows(RowIndex).Item("ContractId").ToString), Math.Min(PassQty, CInt(dtOrders_SL.Rows(RowIndex).Item("PendOrdQty").ToString)) * -1)
 
                 If CInt(dtOrders_SL.Rows(RowIndex).Item("PendOrdQty").ToString) - PassQty > 0 Then
                     dtOrders_SL.Rows(RowIndex).Item("PendOrdQty") = CInt(dtOrders_SL.Rows(RowIndex).Item("PendOrdQty").ToString) - PassQty
@@ -618,8 +618,9 @@ Module CLRM
             ' it. The stop-loss row is released before it is deleted, so the same part inside
             ' UpdateOrder_SLQty still counts it.
             UpdateOrderQty(nRowOrder_SL(0)("ClientCd"), nRowOrder_SL(0)("ClientType"), CInt(nRowOrder_SL(0)("ContractId")), COrdQty)
-            UpdateOrder_SLQty(nRowOrder_SL(0)("ClientCd"), nRowOrder_SL(0)("ClientType"), CInt(nRowOrder_SL(0)("ContractId")), COrdQty * -1)
+            UpdateOrder_SLQty(nRowOrder_SL(0)("ClientCd"), nRowOrder_SL(0)("ClientType"), CInt(nRowOrder_SL(0)("ContractId")), CInt(nRowOrder_SL(0)("PendOrdQty").ToString) * -1)
             nRowOrder_SL(0).Delete()
+            dsCLRM.Tables("Orders_SL").AcceptChanges()
         End If
 
         Return flgResult
@@ -707,17 +708,15 @@ Module CLRM
 
                 If ErrorMsg.Length = 0 Then
                     MaxAllowedOpenPos = CInt(nRowTradingRestriction(0)("MaxOpenPos").ToString)
-                    ' This check reads the position row, so a ClientOpenPosMargin row must exist
-                    ' whenever MaxOpenPos is set. Pending orders on the same side count against
+                    ' This check takes the open position from the ClientOpenPosMargin row, and 0 when
+                    ' the client has none for the contract. Pending orders on the same side count against
                     ' the limit. With MaxOpenPos 100 and NetQty +30, buys of up to 70 and sells of
                     ' up to 130 are allowed in total; the sells could take the position from +30
                     ' to -100.
                     If MaxAllowedOpenPos > 0 Then
-                        PendingOrderQty = GetPendingOrderQty(nRowClientOpenPosMargin(0)("ClientCode").ToString,
-                                                             nRowClientOpenPosMargin(0)("ClientType").ToString, CInt(nRowClientOpenPosMargin(0)("ContractId").ToString))
-                        PendingOrder_SLQty = GetPendingOrderSLQty(nRowClientOpenPosMargin(0)("ClientCode").ToString,
-                                                             nRowClientOpenPosMargin(0)("ClientType").ToString, CInt(nRowClientOpenPosMargin(0)("ContractId").ToString))
-                        CurntOpenPos = CInt(nRowClientOpenPosMargin(0)("NetQty").ToString)
+                        PendingOrderQty = GetPendingOrderQty(ClientCode, ClientType, ContractId)
+                        PendingOrder_SLQty = GetPendingOrderSLQty(ClientCode, ClientType, ContractId)
+                        If nRowClientOpenPosMargin.Length > 0 Then CurntOpenPos = CInt(nRowClientOpenPosMargin(0)("NetQty").ToString)
                         If B_S = "B" Then
                             MaxAllowedQty = MaxAllowedOpenPos - CurntOpenPos
                             If PendingOrderQty(1) + PendingOrder_SLQty(1) + OrdQty > MaxAllowedQty Then
@@ -1052,7 +1051,7 @@ Module CLRM
         Dim nRowContracts() As DataRow
         Dim FilterKey As String = ""
         Dim rowIdx_s As Integer
-        Dim rowIdx_e As Integer
+        Dim rowIdx_e As Integer = -1
         Dim i As Integer
         Dim j As Integer
 
