@@ -16,6 +16,8 @@ Public Class PathGradientSelectionRenderer : Implements ISelectionRenderer
             Dim clr As Color() = {Color.FromArgb(100, 0, 0, 255)}
             pgb.SurroundColors = clr
             g.FillRectangle(pgb, x, y, width, height)
+            pgb.Dispose()
+            path.Dispose()
         End If
     End Sub
 End Class
