@@ -29,6 +29,8 @@ Public Class PathGradientSelectionRenderer_130816
 
             'Do the fillpath
             g.FillRectangle(pthBrush, x, y, width, height)
+            pthBrush.Dispose()
+            path.Dispose()
 
         End If
     End Sub
