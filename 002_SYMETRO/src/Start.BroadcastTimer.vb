@@ -93,6 +93,7 @@ Partial Public Class Start
 
         If PostBCastFetchArr.CQ_Length > 0 Then
             BCastFetchTimer.Enabled = False
+            Try
             ByteArr = PostBCastFetchArr.CQ_Fetch(4, True)
             PacketSize = GetNumberLE(ByteArr, 0, 4)
 
@@ -490,7 +491,9 @@ Partial Public Class Start
                 End Select
                 End If
             End If
-            BCastFetchTimer.Enabled = True
+            Finally
+                BCastFetchTimer.Enabled = True
+            End Try
         End If
 
 
