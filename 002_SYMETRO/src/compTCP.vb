@@ -69,9 +69,14 @@ Public Class compTCP
     Public Function DisConnect() As Boolean
         ' stop processing incoming data
         sockTimer.Stop()
-        tcpSock.Shutdown(SocketShutdown.Both)
-        ' Passing True keeps the socket reusable, so Connect can be called again on this instance.
-        tcpSock.Disconnect(True)
+        Try
+            tcpSock.Shutdown(SocketShutdown.Both)
+            ' Passing True keeps the socket reusable, so Connect can be called again on this instance.
+            tcpSock.Disconnect(True)
+        Catch errSock As SocketException
+            LastSockErr = errSock   ' preserve exception
+            Return False
+        End Try
         Return True
     End Function
 
