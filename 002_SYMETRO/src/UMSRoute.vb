@@ -1,7 +1,7 @@
 Public Class UMSRoute
     Private UMSList As New ArrayList()
     Private UMSTypeCnt As Integer = 0
-    Private UMSTypeArr() As Integer
+    Private UMSTypeArr() As Integer = New Integer() {}
 
 
     Public Sub Add(UMSType As Integer, ByteArr As Byte())
