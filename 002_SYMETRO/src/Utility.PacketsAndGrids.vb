@@ -19,7 +19,8 @@ Partial Module Utility
         Array.Copy(ByteArr, 0, SendArr, 0, 4)
 
         'MSGTAG / ORDID ************************************
-        cMsgTag = ((Now.Hour * 3600) + (Now.Minute * 60) + Now.Second) * 1000 + Now.Millisecond
+        Dim tNow As DateTime = Now
+        cMsgTag = ((tNow.Hour * 3600) + (tNow.Minute * 60) + tNow.Second) * 1000 + tNow.Millisecond
         gOrdMsgTag = cMsgTag
         ByteArr = GetInt2ByteArr(cMsgTag)
         Array.Copy(ByteArr, 0, SendArr, 4, 4) 'OrderId
@@ -57,7 +58,8 @@ Partial Module Utility
         ByteArr = GetInt2ByteArr(MsgType)
         Array.Copy(ByteArr, 0, SendArr, 0, 4)
 
-        cMsgTag = ((Now.Hour * 3600) + (Now.Minute * 60) + Now.Second) * 1000 + Now.Millisecond
+        Dim tNow As DateTime = Now
+        cMsgTag = ((tNow.Hour * 3600) + (tNow.Minute * 60) + tNow.Second) * 1000 + tNow.Millisecond
         gOrdMsgTag = cMsgTag
         ByteArr = GetInt2ByteArr(cMsgTag)
         Array.Copy(ByteArr, 0, SendArr, 4, 4) 'OrderId
