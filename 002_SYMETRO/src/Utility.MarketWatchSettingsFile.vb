@@ -15,6 +15,7 @@ Partial Module Utility
             ' If the file is missing, MWDet is left exactly as it was rather than emptied.
             If File.Exists(FileNameStr) = True Then
                 Dim XR As XmlReader = XmlReader.Create(FileNameStr, lclXmlReadSettings)
+                Try
                 ' Cleared only after the reader has opened, so a file that cannot be opened leaves
                 ' the current entries in place.
                 MWDet.Clear()
@@ -140,8 +141,10 @@ Partial Module Utility
                             lclMWClass.SortStr4 = XR.ReadElementString
                     End Select
                 End While
-                ' Reached only when the whole file parsed without an exception.
+                Finally
+                ' Reached whether or not the whole file parsed without an exception.
                 XR.Close()
+                End Try
             End If
 
         End Function
@@ -158,6 +161,7 @@ Partial Module Utility
             ' Creating the writer on a path replaces the existing file at once. From here on the
             ' old contents are gone, even if a later write fails.
             Dim XW As XmlWriter = XmlWriter.Create(FileNameStr, lclXmlWriteSettings)
+            Try
             Dim i As Integer
             Dim lclMWClass As MWClass
             XW.WriteStartElement("MarketWatch")
@@ -321,8 +325,10 @@ Partial Module Utility
             ' element.
             XW.WriteEndElement()
             XW.Flush()
+            Finally
             XW.Close()
             XW = Nothing
+            End Try
 
         End Function
     End Class
