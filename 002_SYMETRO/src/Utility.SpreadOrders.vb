@@ -198,6 +198,7 @@ Partial Module Utility
                                 ' The leg's tag is whatever gOrdMsgTag holds after this
                                 ' dispatch. Each read must stay after its own dispatch.
                                 RecsAffected = NIML_MsgBridge.DispatchMsg(SendArr, 1201, 1301, Nothing, True, True)
+                                UpdateUnderProcessFlag(CLng(.Rows(I).Item("TranId")), True)
 
                                 ' One group id is shared by both legs' log entries.
                                 OrdDet.GroupId = GetLastGroup(CInt(.Rows(I).Item("TranId")))
@@ -304,7 +305,7 @@ Partial Module Utility
 
     ''' <summary>
     ''' Subtracts a filled quantity and clears UnderProcessFlag, so an order with quantity left
-    ''' can be matched again. Example: RemQty 10 with Qty 4 leaves 6. Always returns True.
+    ''' can be matched again. Example: RemQty 10 with Qty 4 leaves 6. Returns False if the update fails.
     ''' </summary>
     Public Function UpdateOrderData(ByVal TranId As Long, ByVal Qty As Integer) As Boolean
         Dim SelStr As String
@@ -313,7 +314,7 @@ Partial Module Utility
         Try
             Cmd.ExecuteNonQuery()
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
