@@ -354,9 +354,9 @@ Partial Module Utility
             .ColWidth = 90
             .ColCurrIdx = 22
             .ColDataSize = 0
-            ' PrevOpenInt, OpenInt and ChangeInOpenInt share the System.Int16 type, so each is
-            ' held within -32768 to 32767.
-            .ColDataType = "System.Int16"
+            ' PrevOpenInt, OpenInt and ChangeInOpenInt share the System.Int32 type, so each is
+            ' held within -2147483648 to 2147483647.
+            .ColDataType = "System.Int32"
             .ColVisible = True
             .ColAllowDBNull = True
             .ColScale = 0
@@ -370,7 +370,7 @@ Partial Module Utility
             .ColWidth = 75
             .ColCurrIdx = 23
             .ColDataSize = 0
-            .ColDataType = "System.Int16"
+            .ColDataType = "System.Int32"
             .ColVisible = True
             .ColAllowDBNull = True
             .ColScale = 0
@@ -384,7 +384,7 @@ Partial Module Utility
             .ColWidth = 90
             .ColCurrIdx = 24
             .ColDataSize = 0
-            .ColDataType = "System.Int16"
+            .ColDataType = "System.Int32"
             .ColVisible = True
             .ColAllowDBNull = True
             .ColScale = 0
