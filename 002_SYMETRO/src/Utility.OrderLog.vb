@@ -440,14 +440,14 @@ Partial Module Utility
             ep = LastTradePrice * (1 + Pricebend / 100)
             ' The lower bound rounds up and the upper bound rounds down to a tick. Example:
             ' LastTradePrice 10000, Pricebend 5, TickSize 5 gives sp 9500, already on a tick,
-            ' which still moves up to 9505, while ep stays 10500. With TickSize 0 no rounding is
+            ' which stays 9500, while ep stays 10500. With TickSize 0 no rounding is
             ' done.
             If TickSize <> 0 Then
-                sp = sp + (TickSize - (sp Mod TickSize))
+                sp = sp + ((TickSize - (sp Mod TickSize)) Mod TickSize)
                 ep = ep - (ep Mod TickSize)
             End If
             ' Bounds are divided by 100 before comparing with Price, so LastTradePrice and
-            ' TickSize are on a scale 100 times that of Price; the example below gives 95.05 to
+            ' TickSize are on a scale 100 times that of Price; the example below gives 95.00 to
             ' 105.00. Both ends are inclusive.
             sp = sp / 100
             ep = ep / 100
