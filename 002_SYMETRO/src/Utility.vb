@@ -54,16 +54,21 @@ Partial Module Utility
             reqFTP.Credentials = New NetworkCredential(FTP_UN, FTP_PW)
             reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
             response = CType(reqFTP.GetResponse(), FtpWebResponse)
-            responseStream = response.GetResponseStream()
-            Dim fs As New IO.FileStream(Application.StartupPath + "\Update\update_CLRM.zip", IO.FileMode.Create)
-            Dim buffer(2048) As Byte
-            Dim read As Integer
-            Do
-                read = responseStream.Read(buffer, 0, buffer.Length)
-                If read = 0 Then Exit Do
-                fs.Write(buffer, 0, read)
-            Loop
-            fs.Close()
+            Using response
+                responseStream = response.GetResponseStream()
+                Using responseStream
+                    Using fs As New IO.FileStream(Application.StartupPath + "\Update\update_CLRM.zip", IO.FileMode.Create)
+                        Dim buffer(2048) As Byte
+                        Dim read As Integer
+                        Do
+                            read = responseStream.Read(buffer, 0, buffer.Length)
+                            If read = 0 Then Exit Do
+                            fs.Write(buffer, 0, read)
+                        Loop
+                        fs.Close()
+                    End Using
+                End Using
+            End Using
             System.IO.Compression.ZipFile.ExtractToDirectory(Application.StartupPath + "\Update\update_CLRM.zip", Application.StartupPath + "\Update\Unzip")
         Catch ex As Exception
             MsgBox(ex.Message.ToString)
@@ -173,6 +178,7 @@ Partial Module Utility
             End If
             IntCount = IntCount + 1
         Next
+        If C1 = TmpArr.Length - 1 Then ByteArr(IntCount) = TmpArr(C1)
         ReDim Preserve ByteArr(IntCount)
 
 
@@ -278,7 +284,7 @@ Partial Module Utility
     Public Function GetNumberLongBoth(ByVal ByteArr() As Byte, ByVal ByteArrIndex As Integer, ByVal NoBytes As Integer) As Long
         Dim RetNum As Int64 = 0
         Dim ByteTmp(7) As Byte
-        Array.Copy(ByteArr, ByteArrIndex, ByteTmp, 0, NoBytes)
+        Array.Copy(ByteArr, ByteArrIndex, ByteTmp, 8 - NoBytes, NoBytes)
         If BitConverter.IsLittleEndian Then Array.Reverse(ByteTmp)
         RetNum = BitConverter.ToInt64(ByteTmp, 0)
         Return RetNum
@@ -333,7 +339,7 @@ Partial Module Utility
             GetNumberBoth = 0
             Exit Function
         Else
-            If ByteArr(ByteArrIndex) = 255 Then
+            If ByteArr(ByteArrIndex) = 255 OrElse (NoBytes = 4 AndAlso ByteArr(ByteArrIndex) >= 128) Then
                 TmpNum = CInt(GetNumberNeg(ByteArr, ByteArrIndex, NoBytes))
                 GetNumberBoth = TmpNum
             Else
