@@ -484,7 +484,7 @@ Partial Public Class frmDownload
                 DataStr = DataStr & GetNumber(ReplyArr, lCnt2 + 4, 4).ToString & "|"
             End If
             If AreAll255(ReplyArr, lCnt2 + 8, 4) Then
-                DataStr += "-1|"
+                DataStr += "-1"
             Else
                 DataStr = DataStr & GetNumber(ReplyArr, lCnt2 + 8, 4).ToString
             End If
