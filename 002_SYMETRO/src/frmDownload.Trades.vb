@@ -274,9 +274,9 @@ Partial Public Class frmDownload
 
             ''''''''Add to the TradeBook dataset here
             SeriesIndex = Utility.FindSeriesArrIndex(tempId)
-            ' Only rows passing IsValidClientCode reach TradeBook. The file and the totals take
-            ' every row.
-            If IsValidClientCode(CType(System.Text.Encoding.UTF8.GetString(ReplyArr, RepPtr + 232 + 4 + 25 + 4 + 4 + 4 + 25 + 8 + 8, 25), String).Trim, Chr(ReplyArr(RepPtr + 232 + 4 + 25 + 4 + 4 + 4 + 25 + 8 + 8 + 25))) Then
+            ' Only rows with a known series that pass IsValidClientCode reach TradeBook. The file
+            ' and the totals take every row.
+            If SeriesIndex >= 0 AndAlso IsValidClientCode(CType(System.Text.Encoding.UTF8.GetString(ReplyArr, RepPtr + 232 + 4 + 25 + 4 + 4 + 4 + 25 + 8 + 8, 25), String).Trim, Chr(ReplyArr(RepPtr + 232 + 4 + 25 + 4 + 4 + 4 + 25 + 8 + 8 + 25))) Then
                 newRow = TradeDT.NewRow()
                 newRow("ContractId") = Utility.GetNumber(ReplyArr, RepPtr + 232, 4)
                 newRow("TradeId") = CType(System.Text.Encoding.UTF8.GetString(ReplyArr, RepPtr + 232 + 4, 25), String).Trim
