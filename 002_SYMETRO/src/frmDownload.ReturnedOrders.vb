@@ -107,7 +107,7 @@ Partial Public Class frmDownload
             lblRetInstOrd.Refresh()
             UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Transmission Error, Try Again !")
         End If
-        lblRetOrderH.ForeColor = Color.WhiteSmoke
+        Label7.ForeColor = Color.WhiteSmoke
         MITAREN_MsgBridge.UMSRouteRegister.Remove(UMSRouteObj)
     End Sub
     Private Sub saveRetInstOrd(ByRef ReplyArr() As Byte)
