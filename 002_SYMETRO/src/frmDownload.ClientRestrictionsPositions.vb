@@ -157,6 +157,7 @@ Partial Public Class frmDownload
         UMSRouteObj = New UMSRoute
         UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
         MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
+        Try
 
         lblAppMarginH.ForeColor = Color.Gold
         lblAppMargin.BackColor = Color.Gold
@@ -230,7 +231,9 @@ Partial Public Class frmDownload
             Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Transmission Error, Try Again !")
         End If
         lblAppMarginH.ForeColor = Color.WhiteSmoke
+        Finally
         MITAREN_MsgBridge.UMSRouteRegister.Remove(UMSRouteObj)
+        End Try
     End Sub
     ''' <summary>
     ''' This replaces all ContractIM rows with the reply's records and always returns True. Percent
@@ -321,7 +324,7 @@ Partial Public Class frmDownload
             End While
             ReplyArr = SocketRcvArr
             HasData = IIf(ReplyArr.Length = 0, False, True)
-            MITAREN_MsgBridge.RemoveMsgNode(3561)
+            MITAREN_MsgBridge.RemoveMsgNode(3585)
             If HasData Then 'remove must be done after use
                 If Utility.UpdateFBStatus(lblReplyImage, lblReplyText, ReplyArr) = eFBStatus.eFBStatus_Success Then
                     If HasData Then
