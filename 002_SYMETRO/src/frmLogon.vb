@@ -557,11 +557,16 @@ Public Class frmLogon
         If ReturnVal = SendArr.Length Then
             OK.Enabled = False
             lblReplyText.Text = "OTP Verification Request Sent!, Waiting for Reply ...."
-            ' Unlike the logon wait, this loop ends only when Tag becomes an array. ExitFlag is
-            ' not consulted.
-            While Me.Tag.GetType().IsArray = False
+            ExitFlag = False
+            ' Like the logon wait, this loop ends when Tag becomes an array or when Cancel_Click
+            ' sets ExitFlag during DoEvents.
+            While ExitFlag = False
+                ExitFlag = Me.Tag.GetType().IsArray
                 System.Windows.Forms.Application.DoEvents()
             End While
+            If Me.Tag.GetType().IsArray = False Then
+                Exit Function
+            End If
             ' This local ReplyArr shadows the field on purpose: the field must still hold the
             ' logon reply, because PostLogOnProcess reads the exchange name and password-expiry
             ' flag from it after the OTP step.
