@@ -162,6 +162,21 @@ Partial Module Utility
         End If
 
     End Function
+    ''' <summary>Quotes a typed value for a LIKE filter, so that brackets, * and % match as themselves.</summary>
+    Public Function EscapeLikeValue(ByVal Value As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ch As Char In Value
+            Select Case ch
+                Case "["c, "]"c, "*"c, "%"c
+                    sb.Append("[").Append(ch).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(ch)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
     Public Sub ProcessArr4CRLF(ByRef ByteArr() As Byte)
         Dim C1 As Integer
         Dim TmpArr(0 To ByteArr.Length - 1) As Byte

@@ -290,7 +290,7 @@ Partial Public Class frmMTM
                 If lblSearch.Text.Length > 0 Then
                     lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, lblSearch.Text.Length - 1)
                     If tmpTable_Exp.Columns(ColName).DataType.Name = "String" Then
-                        FindRow = tmpTable_Exp.Select(ColName & " LIKE '" & lblSearch.Text.Replace("'", "''") & "*' ", ColName & " Asc")
+                        FindRow = tmpTable_Exp.Select(ColName & " LIKE '" & EscapeLikeValue(lblSearch.Text) & "*' ", ColName & " Asc")
                         If FindRow.Length > 0 Then
                             MainGrid_Expiry.Search(0, FindRow(0).Item(ColName), False, True, False, False, 0, MainGrid_Expiry.Sheets(0).ActiveColumnIndex, MainGrid_Expiry.Sheets(0).Rows.Count, MainGrid_Expiry.Sheets(0).ActiveColumnIndex,
                                                    RowIdx, ColIdx)
@@ -309,10 +309,10 @@ Partial Public Class frmMTM
             Case Else
                 lblSearch.Text = lblSearch.Text & e.KeyChar
                 If tmpTable_Exp.Columns(ColName).DataType.Name = "String" Then
-                    ' Typed text is matched as a prefix. Quotes are doubled so the filter
+                    ' Typed text is matched as a prefix. EscapeLikeValue quotes it so the filter
                     ' expression stays valid. The smallest matching value is then located in the
                     ' grid.
-                    FindRow = tmpTable_Exp.Select(ColName & " LIKE '" & lblSearch.Text.Replace("'", "''") & "*' ", ColName & " Asc")
+                    FindRow = tmpTable_Exp.Select(ColName & " LIKE '" & EscapeLikeValue(lblSearch.Text) & "*' ", ColName & " Asc")
                     If FindRow.Length > 0 Then
                         MainGrid_Expiry.Search(0, FindRow(0).Item(ColName), False, True, False, False, 0, MainGrid_Expiry.Sheets(0).ActiveColumnIndex, MainGrid_Expiry.Sheets(0).Rows.Count, MainGrid_Expiry.Sheets(0).ActiveColumnIndex,
                                                RowIdx, ColIdx)
