@@ -79,8 +79,12 @@ Public Class frmMarketWatchQuery
         Array.Copy(SrByteArr, 0, SendData, Init.cSendArrOffset + FldMaster.SeriesId, 4)
 
         ' Tag starts as a non-array object so the wait loop below does not end at once; it runs
-        ' until Tag holds an array.
+        ' until Tag holds an array or the server's 1605 end message sets ExitFlag.
         Me.Tag = New Button
+        ExitFlag = False
+        UMSRouteObj = New UMSRoute
+        UMSRouteObj.RegisterUMSType(UMSType.UDP_RCV_TYPE_MASTER_COMMON)
+        MITAREN_MsgBridge.UMSRouteRegister.Add(UMSRouteObj)
         ' Cleared before sending so a reply left over from an earlier request is not read as this
         ' one.
         SocketRcvArr = New Byte() {}
@@ -90,11 +94,11 @@ Public Class frmMarketWatchQuery
         If rc = SendData.Length Then
             UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Warning, "Get Market Watch Query Sent, Waiting for Reply !")
             ' DoEvents keeps the window responsive while waiting, which is why the Refresh button
-            ' is disabled first; this loop has no timeout.
-            While Me.Tag.GetType.IsArray = False
+            ' is disabled first.
+            While Me.Tag.GetType.IsArray = False And ExitFlag = False
                 Application.DoEvents()
             End While
-            Dim ReplyArr() As Byte = Me.Tag
+            Dim ReplyArr() As Byte = TryCast(Me.Tag, Byte())
             Me.Tag = Nothing
             ' The reply bytes are read from SocketRcvArr, not from Tag.
             ReplyArr = SocketRcvArr
@@ -102,12 +106,15 @@ Public Class frmMarketWatchQuery
             tempFlag = IIf(ReplyArr.Length = 0, False, True)
             ' Drops the pending entry for this reply id once the reply is in hand.
             MITAREN_MsgBridge.RemoveMsgNode(PacketReplyId)
-            If UpdateFBStatus(lblReplyImage, lblReplyText, ReplyArr) = eFBStatus.eFBStatus_Success Then
+            If ReplyArr.Length = 0 Then
+                UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Transmission Error, Try Again !")
+            ElseIf UpdateFBStatus(lblReplyImage, lblReplyText, ReplyArr) = eFBStatus.eFBStatus_Success Then
                 FillData(ReplyArr)
             End If
         Else
             UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Error, "Transmission Error, Try Again !")
         End If
+        MITAREN_MsgBridge.UMSRouteRegister.Remove(UMSRouteObj)
         btnRefresh.Enabled = True
     End Sub
 
@@ -189,9 +196,8 @@ Public Class frmMarketWatchQuery
         ' offset on top. LTP must stay 0 or every field would be shifted by it twice.
         CurArrOffset = FldReplyDet.LTP + offset
 
-        ' PriceDenom is taken from the series selected now, so it must be the series that was
-        ' requested.
-        IdxSeriesArr = FindSeriesId(cmbSeries.SelectedValue)
+        ' PriceDenom is taken from the series that was requested.
+        IdxSeriesArr = FindSeriesId(TempSrId)
 
         ' Prices arrive as integers and are divided by the series' price denominator, e.g. 123456
         ' with a denominator of 100 shows as 1234.5600.
