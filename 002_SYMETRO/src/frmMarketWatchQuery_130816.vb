@@ -341,6 +341,10 @@ Public Class frmMarketWatchQuery_130816
         Dim perdailytick As Integer
         ' Daily cap is the percentage gap from the close price up to the day's max allowed price.
         ' Example: max 10517 and close 10000 give 5.17.
+        If Utility.GetNumberBoth(ReplyArr, CurrPointer + FldReplyDet.ClosePrice, 4) = 0 Then
+            lblDailyCapPer.Text = "N/A"
+            Exit Sub
+        End If
         perdaily = (100 * (Utility.GetNumberBoth(ReplyArr, CurrPointer + FldReplyDet.MaxAllowPrice, 4) - Utility.GetNumberBoth(ReplyArr, CurrPointer + FldReplyDet.ClosePrice, 4))) / Utility.GetNumberBoth(ReplyArr, CurrPointer + FldReplyDet.ClosePrice, 4)
         ' The gap between rounding to two decimals and to one decimal, in hundredths, picks how to
         ' snap. For 5.17, 5.17 - 5.2 = -0.03 gives a tick of -3. The Integer assignment rounds
@@ -473,6 +477,8 @@ Public Class frmMarketWatchQuery_130816
         Dim actvmdiform As New frmMarketwatch
         Dim actmwbbo As New frmMWBBO
         actvmdiform.Tag = "MW"
+        actvmdiform.Dispose()
+        actmwbbo.Dispose()
         ' This finds the frmMarketwatch or frmMWBBO child whose caption equals ActiveWinName,
         ' selects its series and sends the query at once.
         For Each actvForm In Start.MdiChildren
@@ -483,6 +489,7 @@ Public Class frmMarketWatchQuery_130816
                     For ctr = 0 To SeriesGrid.Sheets(0).Rows.Count - 1
                         If SeriesGrid.Sheets(0).Cells(ctr, 1).Value = MarketWatchSeriesId Then
                             SeriesGrid.Sheets(0).SetActiveCell(ctr, 0)
+                            ActRow = ctr
                             SeriesGrid.Sheets(0).Cells(ctr, 0).BackColor = Color.FromArgb(170, 170, 213)
                             SeriesGrid.ShowRow(0, ctr, CType(3, VerticalPosition))
                             Exit For
@@ -500,6 +507,7 @@ Public Class frmMarketWatchQuery_130816
                     For ctr = 0 To SeriesGrid.Sheets(0).Rows.Count - 1
                         If SeriesGrid.Sheets(0).Cells(ctr, 1).Value = MarketWatchSeriesId Then
                             SeriesGrid.Sheets(0).SetActiveCell(ctr, 0)
+                            ActRow = ctr
                             SeriesGrid.Sheets(0).Cells(ctr, 0).BackColor = Color.FromArgb(170, 170, 213)
                             SeriesGrid.ShowRow(0, ctr, CType(3, VerticalPosition))
                             Exit For
