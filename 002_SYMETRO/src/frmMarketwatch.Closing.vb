@@ -29,7 +29,7 @@ Partial Public Class frmMarketwatch
             ' Drops the first 14 characters, then the last 2, trimming each time. For example, a
             ' 20-character title leaves characters 15 to 18 as the market name.
             sMarketName = Trim(Microsoft.VisualBasic.Right(sMarketName, Len(sMarketName) - 14))
-            sMarketName = Trim(Microsoft.VisualBasic.Left(sMarketName, Len(sMarketName) - 2))
+            sMarketName = Trim(Microsoft.VisualBasic.Left(sMarketName, Math.Max(0, Len(sMarketName) - 2)))
             ' Stops at Count - 5, so the last four drop-down items are never compared. With fewer
             ' than five items the loop body never runs.
             For idx = 0 To Start.ToolStripDropDownButton1.DropDownItems.Count - 5
