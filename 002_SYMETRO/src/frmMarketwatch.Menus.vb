@@ -57,7 +57,7 @@ Partial Public Class frmMarketwatch
 
                     Dim tstr2 As String()
                     tstr2 = MWObj.ContractCode.Split(","c)
-                    width = CInt(tstr2(tstr1.Length - 2))
+                    width = CInt(tstr2(tstr2.Length - 2))
                     .Columns(1).Width = width
 
                     Dim tstr3 As String()
@@ -112,7 +112,7 @@ Partial Public Class frmMarketwatch
 
                     Dim tstr13 As String()
                     tstr13 = MWObj.DeviationPerc.Split(","c)
-                    width = CInt(tstr13(tstr12.Length - 2))
+                    width = CInt(tstr13(tstr13.Length - 2))
                     .Columns(12).Width = width
 
                     Dim tstr14 As String()
@@ -308,7 +308,7 @@ Partial Public Class frmMarketwatch
             MWObj.SortStr4 = ToolStripComboBox4.SelectedItem.ToString
         End If
         mwset.SetElement(MWObj)
-        Dim FilterStr As String = ""
+        Dim FilterStr As String = " "
         With MainGrid.Sheets(0)
             For i As Integer = 0 To .RowCount - 1
                 If .Rows(i).Visible Then
@@ -322,7 +322,7 @@ Partial Public Class frmMarketwatch
         UpdtColorOnLoad()
         With MainGrid.Sheets(0)
             For i As Integer = 0 To .RowCount - 1
-                If InStr(FilterStr, .Cells(i, MWColArr(cMainGrid.ContractId).ColCurrIdx).Text, CompareMethod.Text) <> 0 Then
+                If InStr(FilterStr, " " & .Cells(i, MWColArr(cMainGrid.ContractId).ColCurrIdx).Text & " ", CompareMethod.Text) <> 0 Then
                     .Rows(i).Visible = True
                 Else
                     .Rows(i).Visible = False
