@@ -39,7 +39,7 @@ Partial Public Class frmMarketwatchDC
         ' characters, then 10.
         If (Len(tempStr) > 18) Then
             tempStr1 = Trim(Microsoft.VisualBasic.Right(tempStr, Len(tempStr) - 18))
-            tempStr1 = Trim(Microsoft.VisualBasic.Left(tempStr1, Len(tempStr1) - 2))
+            tempStr1 = Trim(Microsoft.VisualBasic.Left(tempStr1, Math.Max(0, Len(tempStr1) - 2)))
             ' The last four drop-down items are never compared; only the entries before them can
             ' match the name.
             For i As Integer = 0 To Start.ToolStripDropDownButtonDC.DropDownItems.Count - 5
