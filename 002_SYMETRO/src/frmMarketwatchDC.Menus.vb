@@ -265,7 +265,7 @@ Partial Public Class frmMarketwatchDC
 
         ' Visible contract ids are saved as one space-separated string before the sort, then used
         ' after ConfMainGrid to hide every row whose id is not in it.
-        Dim TmpStr As String = ""
+        Dim TmpStr As String = " "
         Dim TmpRowCtr As Integer
         With MainGrid.Sheets(0)
             For TmpRowCtr = 0 To .RowCount - 1
@@ -284,7 +284,7 @@ Partial Public Class frmMarketwatchDC
 
         With MainGrid.Sheets(0)
             For TmpRowCtr = 0 To .RowCount - 1
-                If InStr(TmpStr, .Cells(TmpRowCtr, MWDCColArr(CType(cMainGrid.ContractId, Integer)).ColCurrIdx).Text, CompareMethod.Text) Then
+                If InStr(TmpStr, " " & .Cells(TmpRowCtr, MWDCColArr(CType(cMainGrid.ContractId, Integer)).ColCurrIdx).Text & " ", CompareMethod.Text) Then
                     .Rows(TmpRowCtr).Visible = True
                 Else
                     .Rows(TmpRowCtr).Visible = False
