@@ -557,11 +557,11 @@ Public Class frmMarketwatch_280907
             tmpRow = tmpTable.NewRow
 
             Dim tmpIndex As Integer
-            tmpIndex = MainGrid.ActiveSheet.ActiveRowIndex
-            tmpTable.Rows.InsertAt(tmpRow, MainGrid.ActiveSheet.ActiveRowIndex)
-            ' The active row index is restored after the insert, so the caret stays on the same
-            ' index, which now holds the new blank row.
-            MainGrid.ActiveSheet.ActiveRowIndex = tmpIndex
+            tmpIndex = MainGrid.ActiveSheet.GetModelRowFromViewRow(MainGrid.ActiveSheet.ActiveRowIndex)
+            tmpTable.Rows.InsertAt(tmpRow, tmpIndex)
+            ' After the insert, the active row is set to the grid row that shows the new blank
+            ' row.
+            MainGrid.ActiveSheet.ActiveRowIndex = MainGrid.ActiveSheet.GetViewRowFromModelRow(tmpIndex)
 
             MainGrid.ActiveSheet.ActiveRow.MergePolicy = FarPoint.Win.Spread.Model.MergePolicy.Restricted
 
@@ -666,8 +666,8 @@ Public Class frmMarketwatch_280907
         Dim tmpcol As New DataColumn
         Dim tmpRow As DataRow
         ' VB names ignore case, so this local tmptable hides the form's tmpTable for the rest of
-        ' the method. Every tmpTable below, including the one handed to NewExpGrid and tmpPassTbl,
-        ' is this column-name list, not the market data.
+        ' the method. Every tmpTable below is this column-name list; the market data handed to
+        ' NewExpGrid and tmpPassTbl is reached as Me.tmpTable.
         Dim tmptable As New DataTable
         Dim i As Integer
 
@@ -808,8 +808,8 @@ Public Class frmMarketwatch_280907
                 .ExpGrid.Sheets(0).Cells(i, 0).Value = True
             Next i
             .PassEntryName = FormName
-            .NewExpGrid.Sheets(0).DataSource = tmpTable
-            .tmpPassTbl = tmpTable
+            .NewExpGrid.Sheets(0).DataSource = Me.tmpTable
+            .tmpPassTbl = Me.tmpTable
         End With
         frmColumnSel.ShowDialog()
     End Sub
@@ -824,8 +824,8 @@ Public Class frmMarketwatch_280907
         Dim tmpExport As New frmExport
         Dim tmpcol As New DataColumn
         Dim tmpRow As DataRow
-        ' VB names ignore case, so this local tmptable hides the form's tmpTable here too. Both
-        ' table arguments passed to SetExportFlagTrue below are this same three-row list.
+        ' VB names ignore case, so this local tmptable hides the form's tmpTable here too. The
+        ' column list passed to SetExportFlagTrue below is this three-row list; the data is Me.tmpTable.
         Dim tmptable As New DataTable
         Dim i As Integer
 
@@ -851,7 +851,7 @@ Public Class frmMarketwatch_280907
         tmpRow("ColName") = "CollateralUsed"
         tmptable.Rows.Add(tmpRow)
 
-        SetExportFlagTrue(sender, FormName, tmptable, tmpTable)
+        SetExportFlagTrue(sender, FormName, tmptable, Me.tmpTable)
         frmExport.ShowDialog()
     End Sub
 
