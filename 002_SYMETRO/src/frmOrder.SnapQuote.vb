@@ -254,7 +254,7 @@ Partial Public Class frmOrder
                         sqBPTrend.Image = Nothing
                     End If
                 Else
-                    sqBuyPrice.Text = Format(ltBuyPrice, "####0.00")
+                    sqBuyPrice.Text = Format(ltBuyPrice, "####0.0000")
                     sqBPTrend.Image = Nothing
                 End If
             End If
