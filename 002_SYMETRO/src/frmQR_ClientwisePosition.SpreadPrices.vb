@@ -33,7 +33,7 @@ Partial Public Class frmQR_ClientwisePosition
                 e.Handled = True
             Else
                 Idx = FBComboBox.FindString(FindStr)
-                If Idx <> 0 Then
+                If Idx <> -1 Then
                     FBComboBox.SelectedIndex = Idx
                 End If
                 e.Handled = True
@@ -251,6 +251,8 @@ Partial Public Class frmQR_ClientwisePosition
         Dim SpreadPrice As Decimal
         Dim FrMonthIdx, NrMonthIdx, IDX As Integer
         SpreadPrice = 0
+        FrMonthIdx = -1
+        NrMonthIdx = -1
         For IDX = 0 To MWArr.Length - 1
             If MWArr(IDX).SeriesId = NrMonthSeriesId Then
                 NrMonthIdx = IDX
@@ -265,6 +267,9 @@ Partial Public Class frmQR_ClientwisePosition
         Next
         ' Prices are stored in hundredths. The spread is far close minus near close. For example,
         ' near 12345 and far 12545 give 200 / 100 = 2.00.
+        If FrMonthIdx = -1 Or NrMonthIdx = -1 Then
+            Return SpreadPrice
+        End If
         SpreadPrice = MWArr(FrMonthIdx).ClosePrice - MWArr(NrMonthIdx).ClosePrice
         Return SpreadPrice / 100
     End Function
