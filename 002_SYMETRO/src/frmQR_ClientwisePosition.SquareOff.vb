@@ -141,7 +141,7 @@ Partial Public Class frmQR_ClientwisePosition
             Array.Copy(TokenArr, 0, SendArr, cSendArrOffset + 0, 4)
         End If
 
-        SendArr(cSendArrOffset + 4) = Asc(Trim(x))
+        If Trim(x).Length > 0 Then SendArr(cSendArrOffset + 4) = Asc(Trim(x))
 
         TokenArr = System.Text.Encoding.UTF8.GetBytes(MemberCd)
         Array.Copy(TokenArr, 0, SendArr, cSendArrOffset + 5, MemberCd.Length)
