@@ -369,8 +369,7 @@ nextNode:
             Array.Copy(Recbytes, 0, SendArr, Offset + SetGroupRqstDet.AdminFlag, 1)
 
             'Trader Name
-            Recbytes = System.Text.Encoding.UTF8.GetBytes(TraderName)
-            Array.Copy(Recbytes, 0, SendArr, Offset + SetGroupRqstDet.TraderCode, TraderName.Length)
+            Array.Copy(TraderCode, 0, SendArr, Offset + SetGroupRqstDet.TraderCode, 7)
 
             ' A request holds at most 13 records; the 13th filled slot (InfoLen 12) sends the
             ' batch and the count 13 is written first.
@@ -565,6 +564,9 @@ nextNode:
         For Each Drow In tmpTable.Rows
             If Drow("TraderCode") = MemberCd Then
                 Drow("AdminFlag") = ChkAdminFlag.Checked
+                Drow("Changed") = "T"
+                ChangeFlag = True
+                ChkAdminFlag.Tag = MemberCd & "," & ChkAdminFlag.Checked.ToString
                 Exit For
             End If
         Next
