@@ -394,7 +394,7 @@ Partial Module Utility
             GetNumberBothLE = 0
             Exit Function
         Else
-            If ByteArr(ByteArrIndex + NoBytes - 1) = 255 Then
+            If ByteArr(ByteArrIndex + NoBytes - 1) = 255 OrElse (NoBytes = 4 AndAlso ByteArr(ByteArrIndex + NoBytes - 1) >= 128) Then
                 TmpNum = CInt(GetNumberNegLE(ByteArr, ByteArrIndex, NoBytes))
                 GetNumberBothLE = TmpNum
             Else
