@@ -281,10 +281,10 @@ Public Class frmMarketWatchQuery
 
         ' The upper limit is rounded down to a tick and the lower limit moved up to the next tick,
         ' so both stay inside the band. Example: mid 100.10 at 5% gives 105.105 and 95.095; with
-        ' tick 5 (0.05) they become 105.10 and 95.10. A lower limit already on a tick still moves
-        ' up one full tick, e.g. 95.00 becomes 95.05.
+        ' tick 5 (0.05) they become 105.10 and 95.10. A lower limit already on a tick stays, e.g.
+        ' 95.00.
         If TickSize <> 0 Then
-            DCLL = DCLL + (TickSize - (DCLL Mod TickSize))
+            DCLL = DCLL + ((TickSize - (DCLL Mod TickSize)) Mod TickSize)
             DCUL = DCUL - (DCUL Mod TickSize)
         End If
 
