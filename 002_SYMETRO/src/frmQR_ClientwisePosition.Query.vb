@@ -190,7 +190,7 @@ Partial Public Class frmQR_ClientwisePosition
 
         RowIdx = -1
         If Tbl.Columns(ColName).DataType Is GetType(String) Then
-            FindRow = Tbl.Select(ColName & " LIKE '" & lblSearch.Text.Replace("'", "''") & "*' ", ColName & " Asc")
+            FindRow = Tbl.Select(ColName & " LIKE '" & EscapeLikeValue(lblSearch.Text) & "*' ", ColName & " Asc")
             If FindRow.Length > 0 Then Grid.Search(0, FindRow(0).Item(ColName), False, True, False, False, 0, Col, Grid.Sheets(0).RowCount, Col, RowIdx, ColIdx)
         Else
             Grid.Search(0, lblSearch.Text, False, False, False, True, 0, Col, Grid.Sheets(0).RowCount, Col, RowIdx, ColIdx)
