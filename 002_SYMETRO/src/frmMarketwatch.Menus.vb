@@ -363,6 +363,7 @@ Partial Public Class frmMarketwatch
         Dim SB As New System.Text.StringBuilder
         If PostBCastFetchArr.CQ_Length > 0 Then
             BCastFetchTimer.Enabled = False
+            Try
             Dim MsgSize As Integer
             Dim MsgType As Integer
             Dim RowNo As Integer
@@ -415,7 +416,9 @@ Partial Public Class frmMarketwatch
                     End Select
                 End If
             End If
-            BCastFetchTimer.Enabled = True
+            Finally
+                BCastFetchTimer.Enabled = True
+            End Try
         End If
         MWRefreshTimer += 1
         If MWRefreshTimer >= 20 Then

@@ -335,6 +335,7 @@ Partial Public Class frmMarketwatchDC
             ' The timer is off while a message is processed, so a tick cannot re-enter and read a
             ' half-consumed queue.
             BCastFetchTimer.Enabled = False
+            Try
             GrpHdrArr = PostBCastFetchArr.CQ_Fetch(4, True)
             GrpHdrMsgSize = GetNumberLE(GrpHdrArr, 0, 4)
 
@@ -403,7 +404,9 @@ Partial Public Class frmMarketwatchDC
                     End Select
                 End If
             End If
-            BCastFetchTimer.Enabled = True
+            Finally
+                BCastFetchTimer.Enabled = True
+            End Try
         End If
         ' The counter cycles 1 to 19, and reaching 20 sends it back to 1.
         MWRefreshTimer += 1
