@@ -148,6 +148,7 @@ Partial Module Utility
 
             If File.Exists(FileNameStr) Then
                 reader = XmlReader.Create(FileNameStr, settings)
+                Try
 
                 ' The list is cleared only when the file exists. Without the file, whatever is
                 ' already in memory is kept.
@@ -213,7 +214,9 @@ Partial Module Utility
                         End If
                     End If
                 End While
+                Finally
                 reader.Close()
+                End Try
             End If
         End Function
 

@@ -12,6 +12,7 @@ Partial Module Utility
             Dim i As Integer
             Dim StrCurMW As MWDCClass
             Dim writetoxml As System.Xml.XmlWriter = XmlWriter.Create(FileNameStr, writersettings)
+            Try
             writetoxml.WriteStartElement("MarketWatch")
             For i = 0 To MWDCDet.Count - 1
                 StrCurMW = CType(MWDCDet(i), MWDCClass)
@@ -131,8 +132,10 @@ Partial Module Utility
 
             writetoxml.WriteEndElement()
             writetoxml.Flush()
+            Finally
             writetoxml.Close()
             writetoxml = Nothing
+            End Try
         End Function
 
     End Class
