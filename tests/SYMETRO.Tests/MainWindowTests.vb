@@ -91,6 +91,22 @@ Public Class MainWindowTests
         Finish(Main)
     End Sub
 
+    ''' <summary>A suspension of a contract that the program does not know throws, and the broadcast timer runs on.</summary>
+    <Fact>
+    Public Sub TheBroadcastTimerRunsOnAfterAMessageThatFails()
+        Dim Port As Integer
+        Dim Main = ListeningStart(Port)
+        Init.SeriesArr = {New Init.tSeries}
+        Dim Msg = Frame(1722, 13)
+        BitConverter.GetBytes(999).CopyTo(Msg, 8)
+        Msg(12) = Asc("S")
+        Main.PostBCastFetchArr.CQ_Append(Msg, Msg.Length)
+        Dim Tick = GetType(Start).GetMethod("BCastFetchTimer_Tick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Assert.Throws(Of TargetInvocationException)(Sub() Tick.Invoke(Main, {Main, EventArgs.Empty}))
+        Assert.True(Main.BCastFetchTimer.Enabled)
+        Finish(Main)
+    End Sub
+
     ''' <summary>
     ''' The download brings the stand-in's spot prices into the spot price window; the operator's new
     ''' price comes as broadcast 1718.

@@ -127,9 +127,13 @@ Public Class MarketWatchTests
                 Application.DoEvents()
             End While
             ' The contract of the active market watch, else the first product's first one; its close
-            ' price as the stand-in's data file has it.
+            ' price as the stand-in's data file has it, and the low limit of its daily cap, which
+            ' stays where it already lies on a tick.
             Dim Closes As New Dictionary(Of String, String) From {{"COTTONJAN2027", "21500.0000"}, {"GOLDDEC2026", "6500.0000"}, {"GOLDFEB2027", "6550.0000"}}
-            Assert.Equal(Closes(Ctl(Of ComboBox)(Query, "cmbSeries").Text), Close.Text)
+            Dim Lows As New Dictionary(Of String, String) From {{"COTTONJAN2027", "Low : 20640.0000"}, {"GOLDDEC2026", "Low : 6175.0000"}, {"GOLDFEB2027", "Low : 6223.0000"}}
+            Dim Series = Ctl(Of ComboBox)(Query, "cmbSeries").Text
+            Assert.Equal(Closes(Series), Close.Text)
+            Assert.Equal(Lows(Series), Ctl(Of Label)(Query, "lblDailyCapLow").Text)
             Query.Close()
         Finally
             Server.Kill()

@@ -112,13 +112,7 @@ Public Class PositionTests
     <Fact>
     Public Sub ClientMarginAfterATradeFromCLRM()
         Init.SeriesArr = {New Init.tSeries, New Init.tSeries With {.SeriesId = 101, .ProdId = 1, .PriceDenom = 100, .Multiplier = 1}}
-        If CLRM.dsCLRM.Tables.Count = 0 Then CLRM.CreateCLRMTables()
-        CLRM.dsCLRM.Clear()
-        ' The trade's time goes in as text day first, as in the culture the program was made for.
-        CLRM.dsCLRM.Locale = New Globalization.CultureInfo("en-IN")
-        AddRow("Contracts", "ProdId", 1, "ContractId", 101, "Multiplier", 1, "PriceDenom", 100, "LTP", 6500)
-        AddRow("ContractIM", "ContractId", 101, "IMPerc", 5, "IMPerc_Spread", 2.5, "ELMPerc", 1, "ELMPerc_Spread", 0.5, "SMSide", "B", "AppliedPrice", 6500)
-        AddRow("ClientLevelMargin", "ClientCode", "CL001", "ClientType", "C", "Status", "A")
+        MarginTablesOfCL001()
         AddRow("ClientOpenPosMargin", "ClientCode", "CL001", "ClientType", "C", "ProductId", 1, "ContractId", 101)
         AddRow("IdxCOPM", "idxKey", "CL001_C_1", "StartPos", 0, "EndPos", 0)
 
@@ -139,6 +133,78 @@ Public Class PositionTests
         Assert.Equal(5, CInt(CLRM.dsCLRM.Tables("ClientOpenPosMargin").Rows(0)("NetQty")))
         Assert.Equal(1950D, CDec(Client("TotalMargin")))
         CLRM.dsCLRM.Clear()
+    End Sub
+
+    ''' <summary>Contract 101 at an applied price of 6500 (IM 5 %, ELM 1 %: 390 a lot) and client CL001, with no position yet.</summary>
+    Private Shared Sub MarginTablesOfCL001()
+        If CLRM.dsCLRM.Tables.Count = 0 Then CLRM.CreateCLRMTables()
+        CLRM.dsCLRM.Clear()
+        ' The trade's time goes in as text day first, as in the culture the program was made for.
+        CLRM.dsCLRM.Locale = New Globalization.CultureInfo("en-IN")
+        AddRow("Contracts", "ProdId", 1, "ContractId", 101, "Multiplier", 1, "PriceDenom", 100, "LTP", 6500)
+        AddRow("ContractIM", "ContractId", 101, "IMPerc", 5, "IMPerc_Spread", 2.5, "ELMPerc", 1, "ELMPerc_Spread", 0.5, "SMSide", "B", "AppliedPrice", 6500)
+        AddRow("ClientLevelMargin", "ClientCode", "CL001", "ClientType", "C", "Status", "A")
+    End Sub
+
+    ''' <summary>
+    ''' A fill of 15 on a pending buy of 10, and a stop-loss order of 10 triggered as a limit order of
+    ''' 4, release all of their pending quantity and margin; the stop-loss table can be searched after.
+    ''' </summary>
+    <Fact>
+    Public Sub PendingMarginIsReleasedWholeOnAnOverfillAndAStopLossTrigger()
+        MarginTablesOfCL001()
+        AddRow("ClientOpenPosMargin", "ClientCode", "CL001", "ClientType", "C", "ProductId", 1, "ContractId", 101)
+        AddRow("Orders", "OrderId", "O1", "ClientCd", "CL001", "ClientType", "C", "ContractId", 101, "BSFlag", "B", "PendOrdQty", 10)
+        CLRM.UpdateOrderQty("CL001", "C", 101, 10)
+        AddRow("Orders_SL", "OrderId", "S1", "ClientCd", "CL001", "ClientType", "C", "ContractId", 101, "BSFlag", "B", "PendOrdQty", 10)
+        CLRM.dsCLRM.Tables("Orders_SL").AcceptChanges()
+        CLRM.UpdateOrder_SLQty("CL001", "C", 101, 10)
+        Dim Position = CLRM.dsCLRM.Tables("ClientOpenPosMargin").Rows(0)
+        Assert.Equal(3900D, CDec(Position("PendOrdMargin")))
+
+        CLRM.DelPendOrdCLRM("O1", 15)
+        Assert.Equal(0, CInt(Position("PendOrdQty")))
+        Assert.Equal(0D, CDec(Position("PendOrdMargin")))
+        CLRM.StopLossConvertedToLimit("S1", 4)
+        Assert.Equal(0, CInt(Position("PendOrd_SLQty")))
+        Assert.Equal(0D, CDec(CLRM.dsCLRM.Tables("ClientLevelMargin").Rows(0)("PendOrd_SLMargin")))
+        CLRM.DelPendOrdCLRM("S2", 1)
+        Assert.Equal(0, CLRM.dsCLRM.Tables("Orders_SL").Rows.Count)
+        CLRM.dsCLRM.Clear()
+    End Sub
+
+    ''' <summary>An open position limit of 100 refuses a buy of 500 also before the client holds any position in the contract.</summary>
+    <Fact>
+    Public Sub TheOpenPositionLimitHoldsWithoutAPosition()
+        MarginTablesOfCL001()
+        AddRow("TradingRestriction", "ClientCode", "CL001", "ClientType", "C", "ContractId", 101, "MaxOpenPos", 100)
+        Assert.Equal("Maximum 100 Open Position is allowed .", CLRM.CheckTradingRestriction("CL001", "C", 101, "B", 500, 6500))
+        Assert.Equal("", CLRM.CheckTradingRestriction("CL001", "C", 101, "B", 100, 6500))
+        CLRM.dsCLRM.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' The trade download goes on past a trade in a contract that the program does not list (201):
+    ''' the trade file takes all three trades of the member (both sides of the one in 201), TradeBook
+    ''' the one in contract 101.
+    ''' </summary>
+    <Fact>
+    Public Sub TheTradeDownloadGoesOnPastAnUnlistedContract()
+        Dim Data = StandIn()
+        ' MWArr shares SeriesArr's indexes here, as the download makes them.
+        Init.MWArr = {New Init.tMW, New Init.tMW With {.SeriesId = 101, .Multiplier = 1}}
+        MarginTablesOfCL001()
+        AddRow("ClientLevelMargin", "ClientCode", "CL002", "ClientType", "N", "Status", "A")
+        StandInTrade(Data, "CL002", "B", 2, 2155000, 201)
+        StandInTrade(Data, "CL002", "B", 1, 650500)
+        Dim Dl As New frmDownload()
+        GetType(frmDownload).GetMethod("DL_Trades_New", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Dl, Nothing)
+
+        Assert.Equal(3, File.ReadAllLines(Path.Combine(Init.PathStr, Init.TradeFileName)).Length)
+        Assert.Equal({101}, CLRM.dsCLRM.Tables("TradeBook").Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("ContractId"))))
+        Dl.Dispose()
+        CLRM.dsCLRM.Clear()
+        Disconnect()
     End Sub
 
     ''' <summary>A row whose numbers are 0 but for the given column values.</summary>
@@ -194,6 +260,28 @@ Public Class PositionTests
         Again.Show()
         Assert.True(Again.tvGroup.Nodes("Group001").Nodes.ContainsKey("TRD03"))
         Again.Close()
+        Disconnect()
+    End Sub
+
+    ''' <summary>Ticking a trader's admin flag and pressing Set saves the flag; ticking it off again before Set leaves it as it was.</summary>
+    <Fact>
+    Public Sub TheAdminFlagOfATraderIsSaved()
+        Dim Data = StandIn()
+        Dim f As New frmTraderGroupNew()
+        f.Show()
+        f.lbTraders.SelectedIndex = f.lbTraders.FindStringExact("TRD02")
+        f.ChkAdminFlag.Checked = True
+        f.ValidateChildren()
+        f.ChkAdminFlag.Checked = False
+        f.ValidateChildren()
+        f.lbTraders.SelectedIndex = f.lbTraders.FindStringExact("TRD03")
+        f.ChkAdminFlag.Checked = True
+        f.ValidateChildren()
+        f.BtnSet.PerformClick()
+
+        Assert.True(Data.Traders("TRD03").Admin)
+        Assert.False(Data.Traders("TRD02").Admin)
+        f.Close()
         Disconnect()
     End Sub
 

@@ -83,6 +83,8 @@ Public Class ServerStandInTests
             Assert.StartsWith("201|2|2|2155000|0|S|L|1000006|GFD|CL001|N|N|", File.ReadAllLines(Path.Combine(Init.PathStr, "DL_PEND_ORD.dat"))(0))
             Assert.True(Init.IsDCDayFlag)
             Assert.Equal(901, Init.SeriesDCArr(1).SeriesId)
+            ' Each download step drops the reply node that it put in the bridge's queue.
+            Assert.DoesNotContain(Init.MITAREN_MsgBridge.MsgQueue.Cast(Of MsgBridge.tMsgNode)(), Function(n) TypeOf n.MsgFormObj Is frmDownload)
         Finally
             Server.Kill()
             Init.ConnStatus = Init.eConnStatus.NO_STATUS
