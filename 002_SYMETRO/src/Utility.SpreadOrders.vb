@@ -198,6 +198,8 @@ Partial Module Utility
                                 ' The leg's tag is whatever gOrdMsgTag holds after this
                                 ' dispatch. Each read must stay after its own dispatch.
                                 RecsAffected = NIML_MsgBridge.DispatchMsg(SendArr, 1201, 1301, Nothing, True, True)
+                                ' Keeps this order out of the selection above until
+                                ' UpdateOrderData clears the flag, also when a later step fails.
                                 UpdateUnderProcessFlag(CLng(.Rows(I).Item("TranId")), True)
 
                                 ' One group id is shared by both legs' log entries.
@@ -285,9 +287,6 @@ Partial Module Utility
                                     OrdDet.ClientCode = Trim(CStr(.Rows(I).Item("ClientCode"))) & Space(12 - (Trim(CStr(.Rows(I).Item("ClientCode"))).Length))
                                 End If
                                 OrdDet.SQFFlag = False
-                                ' Keeps this order out of the selection above until
-                                ' UpdateOrderData clears the flag.
-                                UpdateUnderProcessFlag(CLng(.Rows(I).Item("TranId")), True)
                                 ' At most one order is sent per call.
                                 Exit For
                             End If

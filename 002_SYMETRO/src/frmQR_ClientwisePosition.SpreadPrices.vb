@@ -265,11 +265,11 @@ Partial Public Class frmQR_ClientwisePosition
                 Exit For
             End If
         Next
-        ' Prices are stored in hundredths. The spread is far close minus near close. For example,
-        ' near 12345 and far 12545 give 200 / 100 = 2.00.
         If FrMonthIdx = -1 Or NrMonthIdx = -1 Then
             Return SpreadPrice
         End If
+        ' Prices are stored in hundredths. The spread is far close minus near close. For example,
+        ' near 12345 and far 12545 give 200 / 100 = 2.00.
         SpreadPrice = MWArr(FrMonthIdx).ClosePrice - MWArr(NrMonthIdx).ClosePrice
         Return SpreadPrice / 100
     End Function
