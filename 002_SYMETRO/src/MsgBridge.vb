@@ -128,17 +128,20 @@ Public Class MsgBridge
         Dim ContFlag As Boolean = False
 
         RcvQty = ConnMITAREN_TCP.FetchData(RcvArr, 0)
-        Do While RcvQty >= 8 Or PostFetchArr.CQ_Length >= 8
+        Do While RcvQty > 0 Or PostFetchArr.CQ_Length >= 8
             If Not RcvQty = 0 Then
                 PostFetchArr.CQ_Append(RcvArr, RcvArr.GetLength(0))
             End If
 
             Start.ALOStartTime = Now
-            RcvMsgType = GetNumber(RcvArr, 0, 4)
+            ' The header is read at the head of the queue; while fewer than 8 bytes wait it reads as
+            ' type 0, and the length check below waits for more.
+            CcArr = PostFetchArr.CQ_Fetch(Math.Min(8, PostFetchArr.CQ_Length), True)
+            RcvMsgType = GetNumber(CcArr, 0, 4)
             If RcvMsgType = 1501 Or RcvMsgType = 1502 Or RcvMsgType = 1503 Or RcvMsgType = 1504 Or RcvMsgType = 2501 Or RcvMsgType = 2502 Or RcvMsgType = 2503 Or RcvMsgType = 2530 Or RcvMsgType = 2531 Or RcvMsgType = 2532 Or RcvMsgType = 2560 Or RcvMsgType = 3501 Or RcvMsgType = 3502 Or RcvMsgType = 3506 Or RcvMsgType = 3507 Or RcvMsgType = 3509 Or RcvMsgType = 3510 Or RcvMsgType = 3520 Or RcvMsgType = 3551 Or RcvMsgType = 3552 Or RcvMsgType = 3554 Or RcvMsgType = 3555 Or RcvMsgType = 3558 Or RcvMsgType = 3561 Or RcvMsgType = 3571 Or RcvMsgType = 3581 Or RcvMsgType = 3582 Or RcvMsgType = 3583 Or RcvMsgType = 3584 Or RcvMsgType = 3585 Or RcvMsgType = 3597 Or RcvMsgType = 3598 Or RcvMsgType = 3599 Or RcvMsgType = 4501 Or RcvMsgType = 4502 Or RcvMsgType = 4503 Or _
                 RcvMsgType = 5501 Or RcvMsgType = 5502 Or RcvMsgType = 5506 Or RcvMsgType = 5555 Or RcvMsgType = 5561 Or RcvMsgType = 5599 Then
                 MsgLen = RepPacketSize_New
-            ElseIf RcvMsgType = 1600 And GetNumber(RcvArr, 4, 4) = 1604 Then
+            ElseIf RcvMsgType = 1600 And GetNumber(CcArr, 4, 4) = 1604 Then
                 MsgLen = RepPacketSize_New
             Else
                 MsgLen = RepPacketSize
@@ -177,28 +180,30 @@ Public Class MsgBridge
                             End If
                         Next
                     Else
-                        For Route = MsgQueue.Count - 1 To 0 Step -1
-                            TmpMsgNode = MsgQueue(Route)
-                            If TmpMsgNode.MsgFormObj Is Nothing = False Then
-                                If TmpMsgNode.MsgReplyId = RcvMsgType Then
-                                    If TmpMsgNode.AutoRemoveFlag = True Then MsgQueue.RemoveAt(Route)
-                                    TmpMsgNode.MsgFormObj.Tag = RcvMsg
+                        SyncLock MsgQueue
+                            For Route = MsgQueue.Count - 1 To 0 Step -1
+                                TmpMsgNode = MsgQueue(Route)
+                                If TmpMsgNode.MsgFormObj Is Nothing = False Then
+                                    If TmpMsgNode.MsgReplyId = RcvMsgType Then
+                                        If TmpMsgNode.AutoRemoveFlag = True Then MsgQueue.RemoveAt(Route)
+                                        TmpMsgNode.MsgFormObj.Tag = RcvMsg
 
-                                    ReDim Preserve SocketRcvArr(SocketRcvArr.Length + RcvMsg.Length - 1)
-                                    Array.Copy(RcvMsg, 0, SocketRcvArr, SocketRcvArr.Length - RcvMsg.Length, RcvMsg.Length)
+                                        ReDim Preserve SocketRcvArr(SocketRcvArr.Length + RcvMsg.Length - 1)
+                                        Array.Copy(RcvMsg, 0, SocketRcvArr, SocketRcvArr.Length - RcvMsg.Length, RcvMsg.Length)
+                                    End If
+
+                                Else
+                                    If TmpMsgNode.MsgReplyId = RcvMsgType Then
+                                        ContFlag = True
+
+                                        If TmpMsgNode.AutoRemoveFlag = True Then MsgQueue.RemoveAt(Route)
+                                        SpreadMon.OrdReplyArr.CQ_Append(RcvMsg, RcvMsg.GetLength(0))
+                                        ' to empty the buffer before waiting for the ack
+                                        Exit For
+                                    End If
                                 End If
-
-                            Else
-                                If TmpMsgNode.MsgReplyId = RcvMsgType Then
-                                    ContFlag = True
-
-                                    If TmpMsgNode.AutoRemoveFlag = True Then MsgQueue.RemoveAt(Route)
-                                    SpreadMon.OrdReplyArr.CQ_Append(RcvMsg, RcvMsg.GetLength(0))
-                                    ' to empty the buffer before waiting for the ack
-                                    Exit For
-                                End If
-                            End If
-                        Next
+                            Next
+                        End SyncLock
                     End If
                 End If
             End If
@@ -234,8 +239,10 @@ Public Class MsgBridge
                 UDP_PostFetchArr.CQ_Append(RcvArr, RcvArr.GetLength(0))
             End If
 
-            RcvMsg = UDP_PostFetchArr.CQ_Fetch(4, True)
+            RcvMsg = UDP_PostFetchArr.CQ_Fetch(Math.Min(4, UDP_PostFetchArr.CQ_Length), True)
             MsgLen = GetNumberLE(RcvMsg, 0, 4)
+            ' A message split over datagrams waits until all of it is queued.
+            iHLFRemainLen = MsgLen + 4
 
             If UDP_PostFetchArr.CQ_Length >= iHLFRemainLen Then
                 If FixedOutLenFlag Then
@@ -321,7 +328,9 @@ Public Class MsgBridge
             MsgNode.MsgReplyId = MsgReplyId
             MsgNode.MsgFormObj = MsgFormObj
             MsgNode.AutoRemoveFlag = ARFlag
-            MsgQueue.Add(MsgNode)
+            SyncLock MsgQueue
+                MsgQueue.Add(MsgNode)
+            End SyncLock
         End If
 
         If EncryptFlag Then
@@ -340,13 +349,15 @@ Public Class MsgBridge
         Dim TmpMsgNode As tMsgNode
         Dim RmvFlag As Boolean = False
 
-        For TblInd = MsgQueue.Count - 1 To 0 Step -1
-            TmpMsgNode = MsgQueue(TblInd)
-            If TmpMsgNode.MsgReplyId = MsgId Then
-                MsgQueue.RemoveAt(TblInd)
-                RmvFlag = True
-            End If
-        Next
+        SyncLock MsgQueue
+            For TblInd = MsgQueue.Count - 1 To 0 Step -1
+                TmpMsgNode = MsgQueue(TblInd)
+                If TmpMsgNode.MsgReplyId = MsgId Then
+                    MsgQueue.RemoveAt(TblInd)
+                    RmvFlag = True
+                End If
+            Next
+        End SyncLock
         Return RmvFlag
 
     End Function

@@ -88,6 +88,13 @@ Public Class MainWindowTests
 
         WaitFor(Function() Session.Text = "Trading")
         Assert.Equal(CInt(Init.eSessionCode.Trading), Init.CurrSess)
+
+        ' A message split over two datagrams is read once both are in.
+        BitConverter.GetBytes(CInt(Init.eSessionCode.Break)).CopyTo(Msg, 12)
+        Broadcast(Port, Msg.Take(10).ToArray())
+        Threading.Thread.Sleep(300)
+        Broadcast(Port, Msg.Skip(10).ToArray())
+        WaitFor(Function() Init.CurrSess = Init.eSessionCode.Break)
         Finish(Main)
     End Sub
 

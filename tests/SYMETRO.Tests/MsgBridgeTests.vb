@@ -51,10 +51,20 @@ Public Class MsgBridgeTests
             WaitFor(Function() Init.SpreadMon.OrdReplyArr.CQ_Length = Init.RepPacketSize_New)
             Stream.Write(Packet(1301, Init.RepPacketSize), 0, Init.RepPacketSize)
             WaitFor(Function() Init.SpreadMon.OrdReplyArr.CQ_Length = Init.RepPacketSize_New + Init.RepPacketSize)
+
+            ' A reply whose first bytes come with the one before it is cut by its own header.
+            Bridge.DispatchMsg(Packet(1201, Init.ReqPacketSize), 1201, 1301, Nothing, True, True)
+            Bridge.DispatchMsg(Packet(1201, Init.ReqPacketSize), 1201, 3501, Nothing, True, True)
+            Dim Both = Packet(1301, Init.RepPacketSize).Concat(Packet(3501, Init.RepPacketSize_New)).ToArray()
+            Stream.Write(Both, 0, Init.RepPacketSize + 3)
+            WaitFor(Function() Init.SpreadMon.OrdReplyArr.CQ_Length = Init.RepPacketSize_New + 2 * Init.RepPacketSize)
+            Stream.Write(Both, Init.RepPacketSize + 3, Init.RepPacketSize_New - 3)
+            WaitFor(Function() Init.SpreadMon.OrdReplyArr.CQ_Length = 2 * (Init.RepPacketSize_New + Init.RepPacketSize))
         End Using
         Dim Replies = Init.SpreadMon.OrdReplyArr.CQ_Fetch(Init.SpreadMon.OrdReplyArr.CQ_Length, False)
         Assert.Equal(New Byte() {0, 0, &HD, &HAD}, Replies.Take(4).ToArray())
         Assert.Equal(New Byte() {0, 0, 5, &H15}, Replies.Skip(700).Take(4).ToArray())
+        Assert.Equal(New Byte() {0, 0, &HD, &HAD}, Replies.Skip(1708).Take(4).ToArray())
         Bridge.DisConnectAll()
         Listener.Stop()
         Init.TheKey = 0
