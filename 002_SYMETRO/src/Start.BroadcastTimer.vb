@@ -228,7 +228,7 @@ Partial Public Class Start
                         OpenMyMsgBox("Circuit hit", newText)
 
                     Case 1720   'Circuit Relaxed
-                        Dim ContractId As Integer, ULLimit As Integer, LLimit As Integer, SeriesArrIndx As Integer
+                        Dim ContractId As Integer, ULLimit As Decimal, LLimit As Decimal, SeriesArrIndx As Integer
 
                         ContractId = GetNumberLE(ByteArr, 12, 4)
                         ULLimit = GetNumberLE(ByteArr, 16, 4) / 100

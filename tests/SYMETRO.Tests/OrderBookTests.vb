@@ -269,6 +269,13 @@ Public Class OrderBookTests
         ' Ten trade with the resting sell at 6505.00, the eleventh at 6825.00.
         PlaceOrder("B"c, "CL001", 11, 6825D).Close()
         PositionTests.WaitUntil(Function() Main.txtEventLog.Text.Contains("Upper circuit hit in GOLDDEC2026."))
+        ' The operator relaxes the band to 7.5 % up and 2.5 % down.
+        Dim Gold = Data.FindContract(101)
+        Gold.DPRHigh = 750 : Gold.DPRLow = 250
+        Broadcast.SendCircuitRelaxed(Gold)
+        PositionTests.WaitUntil(Function() Main.txtEventLog.Text.Contains("Circuit relaxed in GOLDDEC2026."))
+        Assert.Equal(7.5D, Init.SeriesArr(1).DPRPerc_High)
+        Assert.Equal(2.5D, Init.SeriesArr(1).DPRPerc_Low)
         Main.MsgBridge1.ConnMITAREN_UDP.DisConnect()
         Broadcast.Ports = {0, 0, 0}
     End Sub
