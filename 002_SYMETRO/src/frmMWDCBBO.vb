@@ -183,8 +183,8 @@ Public Class frmMWDCBBO
             End If
         Next
 
-        ' A status of zero at offset 8 means success; otherwise the labels stay blank, but
-        ' UpdateMWArr still runs on the reply.
+        ' A status of zero at offset 8 means success; otherwise the labels stay blank and the
+        ' market watch is left as it was.
         If utility.GetNumber(ReplyArr, 8, 4) = 0 Then
             Dim I As Integer
             Dim Ofst As Integer
@@ -196,7 +196,7 @@ Public Class frmMWDCBBO
             If utility.GetNumberBoth(ReplyArr, 76, 4) <> 0 Then lblLTP.Text = Format(utility.GetNumberBoth(ReplyArr, 72, 4) / (SeriesArr(IdxSeriesArr).PriceDenom), "##,##,##0.0000")
             lblLTQ.Text = utility.GetNumber(ReplyArr, 76, 4)
 
-            Dim ClosePrice As Decimal
+            Dim ClosePrice As Decimal = utility.GetNumberBoth(ReplyArr, 92, 4) / (SeriesArr(IdxSeriesArr).PriceDenom)
             If utility.GetNumberBoth(ReplyArr, 80, 4) <> 0 Then lblDayHigh.Text = Format(utility.GetNumberBoth(ReplyArr, 80, 4) / (SeriesArr(IdxSeriesArr).PriceDenom), "##,##,##0.0000")
             ' 9999999 marks a day low that no trade has set yet.
             If utility.GetNumberBoth(ReplyArr, 84, 4) < 9999999 Then lblDayLow.Text = Format(utility.GetNumberBoth(ReplyArr, 84, 4) / (SeriesArr(IdxSeriesArr).PriceDenom), "##,##,##0.0000")
@@ -231,7 +231,7 @@ Public Class frmMWDCBBO
         End If
 
         'Update MWarr only if changed
-        UpdateMWArr(ReplyArr)
+        If utility.GetNumber(ReplyArr, 8, 4) = 0 Then UpdateMWArr(ReplyArr)
     End Sub
 
     Public Function UpdateMWArr(ByRef ReplyArr() As Byte) As Boolean
