@@ -64,9 +64,13 @@ Partial Class frmBook
             Exit Sub
         End If
         Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Warning, "Pending Order Delete Query Sent, Waiting for Reply !")
-        While Not Me.Tag.GetType.IsArray
+        While Not Me.Tag.GetType.IsArray And Not Me.IsDisposed
             Application.DoEvents()
         End While
+        If Me.IsDisposed Then
+            NIML_MsgBridge.RemoveMsgNode(4503)
+            Exit Sub
+        End If
         Dim Reply() As Byte = Me.Tag
         Me.Tag = Nothing
         Start.PostUMSFetchArr.CQ_Append(Reply, Reply.GetLength(0))

@@ -94,10 +94,15 @@ Public Class frmMarketWatchQuery
         If rc = SendData.Length Then
             UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Warning, "Get Market Watch Query Sent, Waiting for Reply !")
             ' DoEvents keeps the window responsive while waiting, which is why the Refresh button
-            ' is disabled first.
-            While Me.Tag.GetType.IsArray = False And ExitFlag = False
+            ' is disabled first. Closing the window ends the wait for a reply that does not come.
+            While Me.Tag.GetType.IsArray = False And ExitFlag = False And Not Me.IsDisposed
                 Application.DoEvents()
             End While
+            If Me.IsDisposed Then
+                MITAREN_MsgBridge.RemoveMsgNode(PacketReplyId)
+                MITAREN_MsgBridge.UMSRouteRegister.Remove(UMSRouteObj)
+                Exit Sub
+            End If
             Dim ReplyArr() As Byte = TryCast(Me.Tag, Byte())
             Me.Tag = Nothing
             ' The reply bytes are read from SocketRcvArr, not from Tag.

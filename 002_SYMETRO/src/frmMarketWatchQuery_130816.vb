@@ -147,10 +147,14 @@ Public Class frmMarketWatchQuery_130816
             Call UpdateFBStatus(Me.lblReplyImage, Me.lblReplyText, eFBStatus.eFBStatus_Warning, "Get Market Watch Query Sent, Waiting for Reply !")
             ' DoEvents pumps messages while waiting, so other handlers of this form can run here.
             ' The Refresh button is disabled above to stop a second request from starting inside
-            ' this loop.
-            Do Until Me.Tag.GetType().IsArray
+            ' this loop. Closing the window ends the wait for a reply that does not come.
+            Do Until Me.Tag.GetType().IsArray Or Me.IsDisposed
                 Application.DoEvents()
             Loop
+            If Me.IsDisposed Then
+                MITAREN_MsgBridge.RemoveMsgNode(PacketReplyId)
+                Exit Sub
+            End If
             Dim ReturnArr() As Byte = Me.Tag
             Me.Tag = Nothing
 

@@ -119,6 +119,8 @@ Partial Public Class frmPendingOrders
 
     Private Sub btnRemoveAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemoveAll.Click
         For Row As Integer = MainGrid.ActiveSheet.RowCount - 1 To 0 Step -1
+            ' A window closed while waiting for a reply sends no further requests.
+            If Me.IsDisposed Then Exit For
             MainGrid.ActiveSheet.ActiveRowIndex = Row
             RemoveData()
         Next

@@ -237,14 +237,18 @@ Partial Public Class frmPendingOrders
         ' and nothing is removed.
         If Rcode = MsgReq.Length() Then
             Utility.UpdateFBStatus(lblReplyImage, lblReplyText, eFBStatus.eFBStatus_Warning, "Pending Order Delete Query Sent, Waiting for Reply !")
-            ' This loop ends only when Tag holds an array, and it has no time limit.
-            ' Application.DoEvents keeps the message pump running while the form waits.
+            ' This loop ends when Tag holds an array, or when the window is closed because no reply
+            ' comes. Application.DoEvents keeps the message pump running while the form waits.
             While True
-                If Me.Tag.GetType.IsArray Then
+                If Me.Tag.GetType.IsArray Or Me.IsDisposed Then
                     Exit While
                 End If
                 Application.DoEvents()
             End While
+            If Me.IsDisposed Then
+                NIML_MsgBridge.RemoveMsgNode(Parts)
+                Exit Function
+            End If
             Reply = Me.Tag
             Me.Tag = Nothing
             Start.PostUMSFetchArr.CQ_Append(Reply, Reply.GetLength(0))

@@ -83,6 +83,36 @@ Public Class OrderBookTests
         Assert.Contains("|5|5|640000|", PendingFile())
         Assert.Equal(5, CInt(CLRM.dsCLRM.Tables("Orders").Rows.Find(Placed.OrderId)("PendOrdQty")))
 
+        ' A removal whose reply never comes (a server that reads and does not answer) ends when its
+        ' window is closed.
+        Dim Lost As New frmPendingOrders()
+        Lost.Show()
+        Dim Live = Init.NIML_MsgBridge
+        Dim Silent As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Silent.Start()
+        Init.NIML_MsgBridge = New MsgBridge()
+        Assert.True(Init.NIML_MsgBridge.ConnectTCP("127.0.0.1", CType(Silent.LocalEndpoint, Net.IPEndPoint).Port))
+        Dim Closer As New Timer With {.Interval = 300}
+        AddHandler Closer.Tick, Sub()
+                                    Closer.Stop()
+                                    Lost.Close()
+                                End Sub
+        ' Only the unmended wait is still running when this comes: it hands over a reply.
+        Dim LateReply As New Timer With {.Interval = 5000}
+        AddHandler LateReply.Tick, Sub()
+                                       LateReply.Stop()
+                                       Lost.Tag = New Byte(Init.RepPacketSize_New - 1) {}
+                                   End Sub
+        Closer.Start()
+        LateReply.Start()
+        Lost.MainGrid.ActiveSheet.ActiveRowIndex = 0
+        Lost.btnRemove.PerformClick()
+        Assert.True(LateReply.Enabled)
+        LateReply.Stop()
+        Init.NIML_MsgBridge.DisConnectAll()
+        Silent.Stop()
+        Init.NIML_MsgBridge = Live
+
         Book.btnRemove.PerformClick()
         Assert.Equal(-1, Placed.ReasonId)
         Assert.Equal(0, Sheet.RowCount)
