@@ -228,10 +228,10 @@ Public Class frmMWDCBBO
             Next I
             lblDPRHighVal.Text = Format(ClosePrice * (1 + SeriesArr(IdxSeriesArr).DPRPerc_High / 100), "######0.00")
             lblDPRLowVal.Text = Format(ClosePrice * (1 - SeriesArr(IdxSeriesArr).DPRPerc_Low / 100), "######0.00")
-        End If
 
-        'Update MWarr only if changed
-        If utility.GetNumber(ReplyArr, 8, 4) = 0 Then UpdateMWArr(ReplyArr)
+            'Update MWarr only if changed
+            UpdateMWArr(ReplyArr)
+        End If
     End Sub
 
     Public Function UpdateMWArr(ByRef ReplyArr() As Byte) As Boolean
